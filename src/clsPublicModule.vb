@@ -1,0 +1,261 @@
+Imports System.IO
+''' <summary>
+''' All fields are a snapshot taken once at construction; the clock is read in UTC, so a long-lived
+''' instance keeps its first status.
+''' </summary>
+Friend NotInheritable Class ScheduleState
+    Friend TimeOfDay As TimeSpan = DateTime.UtcNow.TimeOfDay
+    Friend WeekendToday As Boolean = False
+    Friend IsAvailable As Boolean = False
+    Friend Status As String = String.Empty
+    Friend StartDay As Short = CShort(AppContext.bqx().bug().licenseChecker.bjj.Day)
+    Friend EndDay As Short = CShort(AppContext.bqx().bug().licenseChecker.bkj.Day)
+    Friend LowerHours As Single
+    Friend UpperHours As Single
+    Friend Sub New()
+        ' The weekend test uses the day of week of bjj, not of the UTC clock read above.
+        WeekendToday = IsWeekend()
+        If WeekendToday = False Then
+            IsAvailable = True
+        End If
+        ' A mismatching bku value forces IsAvailable to False, even on a weekday.
+        If AppContext.bqx().bug().licenseChecker.bku <> StringResources.LookupString(1014494763) Then
+            IsAvailable = False
+        End If
+        ' The bounds are bkw or bkx minus (bky + bkz), e.g. 9 - (8 + 1) = 0, making them
+        ' comparable with the UTC hour.
+        LowerHours = Convert.ToSingle(Decimal.Subtract(AppContext.bqx().bug().licenseChecker.bkw, (Decimal.Add(AppContext.bqx().bug().licenseChecker.bky, AppContext.bqx().bug().licenseChecker.bkz))))
+        UpperHours = Convert.ToSingle(Decimal.Subtract(AppContext.bqx().bug().licenseChecker.bkx, (Decimal.Add(AppContext.bqx().bug().licenseChecker.bky, AppContext.bqx().bug().licenseChecker.bkz))))
+        ' TotalHours keeps fractions, so 09:30 is 9.5.
+        If TimeOfDay.TotalHours < LowerHours Then
+            Status = StringResources.LookupString(1014494772)
+        ElseIf TimeOfDay.TotalHours > LowerHours AndAlso TimeOfDay.TotalHours < UpperHours Then
+            Status = StringResources.LookupString(1014497151)
+        Else
+            Status = StringResources.LookupString(1014494780)
+        End If
+    End Sub
+    Friend Function IsWeekend() As Boolean
+        Dim objDayOfWeek As DayOfWeek = AppContext.bqx().bug().licenseChecker.bjj.DayOfWeek
+        ' Sunday is 0 and Saturday is 6, so only Monday to Friday (1 to 5) return False.
+        If objDayOfWeek > 0 AndAlso objDayOfWeek < DayOfWeek.Saturday Then
+            Return False
+        End If
+        Return True
+    End Function
+End Class
+''' <summary>
+''' The whole file is held as one string, and edits stay in memory until Save.
+''' </summary>
+Friend NotInheritable Class KeyValueFile
+    Private pathname As String
+    Private contents As String
+    ''' <summary>
+    ''' This is set to 1 only after a successful read, and every other member throws while it is 0.
+    ''' </summary>
+    Private isInit As Long = 0
+    ''' <summary>
+    ''' 파일 객체 생성 및 설정파일로드
+    ''' </summary>
+    ''' <param name="fn"></param>
+    ''' <remarks></remarks>
+    Public Sub New(ByVal fn As String)
+        Dim fs As FileStream
+        Try
+            pathname = fn
+            ' OpenOrCreate makes a missing file empty, so contents starts as an empty string.
+            fs = New FileStream(Me.pathname, FileMode.OpenOrCreate)
+            Dim sr As StreamReader = New StreamReader(fs)
+            contents = sr.ReadToEnd
+            contents = Replace(contents, StringResources.LookupString(1014484596), String.Empty)
+            contents = Replace(contents, StringResources.LookupString(1014484588), String.Empty)
+            Me.isInit = 1
+        Catch e As Exception
+            ' A failure shows a message box instead of throwing, which leaves the object
+            ' uninitialised.
+            MsgBox(StringResources.LookupString(1014483816) & e.Message)
+        Finally
+            If fs IsNot Nothing Then
+                fs.Close()
+                fs.Close()
+            End If
+        End Try
+    End Sub
+    ''' <summary>
+    ''' 메모리에서 Setting 객체 제거
+    ''' </summary>
+    ''' <remarks></remarks>
+    Public Sub Release()
+        Me.pathname = Nothing
+        Me.contents = Nothing
+        Me.Finalize()
+    End Sub
+    ''' <summary>
+    ''' 키값과 데이터 입력
+    ''' </summary>
+    ''' <param name="strName"></param>
+    ''' <param name="strData"></param>
+    ''' <returns></returns>
+    ''' <remarks>
+    ''' 키값이 없을경우 리턴 1, 이때 새로 생성
+    ''' 키값이 있을 경우 리턴 1, 이때 Replace
+    ''' </remarks>
+    Public Function Update(ByVal strName As String, ByVal strData As String) As Integer
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483716))
+        End If
+        Dim strFind As Integer
+        If Me.contents Is Nothing Then
+            strFind = -1
+        Else
+            ' This matches strName anywhere in the text, including inside a value or a longer key,
+            ' and the first hit wins.
+            strFind = Me.contents.IndexOf(strName)
+        End If
+        Dim startNum As Integer
+        If strFind < 0 Then '새로 생성
+            Me.contents = Me.contents + strName + StringResources.LookupString(1014483741) + strData + StringResources.LookupString(1014484171)
+            Return 1
+        Else
+            ' The +1 skips one character after the first separator that follows the name; e.g.
+            ' name at 10 with the separator 4 later gives 15.
+            startNum = Me.contents.IndexOf(strName) + Me.contents.Substring(Me.contents.IndexOf(strName)).IndexOf(StringResources.LookupString(1014483741)) + 1
+            ' This removes the old value up to the terminator and keeps the terminator, so an
+            ' entry without one makes Remove throw.
+            Me.contents = Me.contents.Remove(startNum, Me.contents.Substring(startNum).IndexOf(StringResources.LookupString(1014484171)))
+            Me.contents = Me.contents.Insert(startNum, strData)
+            Return 1
+        End If
+    End Function
+    ''' <summary>
+    ''' strData 추가
+    ''' </summary>
+    ''' <param name="strData"></param>
+    ''' <returns></returns>
+    ''' <remarks>
+    ''' Manual을 컨트롤 Append 함수대신 쓸수 있도록 함
+    ''' </remarks>
+    Public Function Append(ByVal strData As String) As Integer
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483716))
+        End If
+        ' The constructor strips this trailing string on the next load.
+        Me.contents = Me.contents + strData + StringResources.LookupString(1014484596)
+        Return 1
+    End Function
+    ''' <summary>
+    ''' 데이터 읽기
+    ''' </summary>
+    ''' <param name="strName"></param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Function RequireValue(ByVal strName As String) As String
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483749))
+        End If
+        ' Unlike GetValue, a missing key throws here rather than returning empty.
+        If Me.contents.IndexOf(strName + StringResources.LookupString(1014483741)) < 0 Then
+            Throw New Exception(StringResources.LookupString(1014483775))
+        Else
+            ' For key "abc" at 5, the separator is at 8, so the value starts at 9.
+            Dim sPos As Integer = Me.contents.IndexOf(strName + StringResources.LookupString(1014483741)) + Me.contents.Substring(Me.contents.IndexOf(strName + StringResources.LookupString(1014483741))).IndexOf(StringResources.LookupString(1014483741)) + 1
+            Dim ReturnStr As String = Me.contents.Substring(sPos, Me.contents.Substring(sPos).IndexOf(StringResources.LookupString(1014484171)))
+            Return ReturnStr
+        End If
+    End Function
+    ''' <summary>
+    ''' Return Splited Line
+    ''' </summary>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Function GetEntries() As String()
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483749))
+        End If
+        Try
+            ' A trailing terminator yields a final empty element.
+            Return Split(Me.contents, StringResources.LookupString(1014484171))
+        Catch e As Exception
+            Throw New Exception(StringResources.LookupString(1014483668))
+        End Try
+    End Function
+    ''' <summary>
+    ''' 해당 이름 데이터 리턴 (없으면 빈 문자열)
+    ''' </summary>
+    ''' <param name="strName"></param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Function GetValue(ByVal strName As String) As String
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483698))
+        End If
+        If Me.contents.IndexOf(strName + StringResources.LookupString(1014483741)) < 0 Then
+            Return String.Empty
+        Else
+            Dim chStart As Integer = Me.contents.IndexOf(strName + StringResources.LookupString(1014483741)) + Me.contents.Substring(Me.contents.IndexOf(strName + StringResources.LookupString(1014483741))).IndexOf(StringResources.LookupString(1014483741)) + 1
+            Dim chEnd As String = Me.contents.Substring(chStart, Me.contents.Substring(chStart).IndexOf(StringResources.LookupString(1014484171)))
+            Return chEnd
+        End If
+    End Function
+    ''' <summary>
+    ''' strName 을 구해서 삭제
+    ''' </summary>
+    ''' <param name="StrName"></param>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Function RemoveKey(ByVal StrName As String) As Integer
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483749))
+        End If
+        If Me.contents.IndexOf(StrName) < 0 Then
+            Throw New Exception(StringResources.LookupString(1014483775))
+        End If
+        Dim chStart As Integer = Me.contents.IndexOf(StrName)
+        Dim chEnd As Integer = Me.contents.Substring(chStart).IndexOf(StringResources.LookupString(1014484171))
+        ' The +1 also deletes the terminator, starting from the first occurrence of the name.
+        Me.contents = Me.contents.Remove(chStart, chEnd + 1)
+        Return 1
+    End Function
+    ''' <summary>
+    ''' Clear File
+    ''' </summary>
+    ''' <returns>1</returns>
+    ''' <remarks></remarks>
+    Public Function Clear() As Integer
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483749))
+        End If
+        ' The file on disk stays unchanged until Save.
+        Me.contents = String.Empty
+        Return 1
+    End Function
+    ''' <summary>
+    ''' 들어있는 내용을 파일로 Write
+    ''' </summary>
+    ''' <returns></returns>
+    ''' <remarks></remarks>
+    Public Function Save() As Integer
+        If Me.isInit = 0 Then
+            Throw New Exception(StringResources.LookupString(1014483592))
+        End If
+        Dim intReturnCode As Integer = 0
+        Dim fs As FileStream
+        Dim sw As StreamWriter
+        Try
+            ' Create truncates the existing file; the method returns 1 only if the write
+            ' completes.
+            fs = New FileStream(Me.pathname, FileMode.Create)
+            sw = New StreamWriter(fs)
+            sw.Write(contents)
+            intReturnCode = 1
+        Catch e As Exception
+            MsgBox(e.Message)
+        Finally
+            If fs IsNot Nothing Then
+                sw.Close()
+                fs.Close()
+            End If
+        End Try
+        Return intReturnCode
+    End Function
+End Class

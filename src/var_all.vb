@@ -1,0 +1,267 @@
+Imports System.Security.Cryptography
+
+''' <summary>
+''' encrypt or decrypt
+''' </summary>
+Friend NotInheritable Class RijndaelCipher
+
+    Dim sKey As String
+    Dim sIV As String
+    Dim sKeyVector As String
+    Dim agreementLen As Short
+    Dim blockBits As Short
+
+    ''' <summary>
+    ''' sets the key for the given length in bytes
+    ''' </summary>
+    ''' <param name="keyLength">key length in bytes, 16 or 32</param>
+    Friend Sub New(ByVal keyLength As Short)
+        sIV = String.Empty
+        sKey = String.Empty
+        sKeyVector = String.Empty
+        agreementLen = 0
+        blockBits = 0
+
+        agreementLen = keyLength
+        blockBits = CShort(keyLength * 8)
+        Dim b1 As Byte() = New Byte() {75, 69, 89, 80, 76, 65, 67, 69, 72, 79, 76, 68, 69, 82}
+        Dim b2 As Byte() = New Byte() {75, 69, 89, 80, 76, 65, 67, 69, 72, 79, 76, 68, 69, 82, 75, 69, 89, 80, 76, _
+        65, 67, 69, 72, 79, 76, 68, 69, 82, 75, 69}
+        Dim s1, s2 As String
+        s2 = FileHelper.ase(New Byte() {88, 88})
+        s1 = FileHelper.ase(New Byte() {88, 88})
+        If keyLength = 16 Then
+            sIV = FileHelper.ase(b1) + s2
+        ElseIf keyLength = 32 Then
+            sIV = FileHelper.ase(b2) + s1
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' decrypts text whose first characters are the vector
+    ''' </summary>
+    ''' <param name="txtToDecypt">vector followed by the encrypted text</param>
+    ''' <returns>decrypted text</returns>
+    Friend Function Decrypt(ByVal txtToDecypt As String) As String
+        sKey = txtToDecypt.Substring(0, agreementLen)
+        sKeyVector = txtToDecypt.Substring(agreementLen, txtToDecypt.Length - agreementLen)
+        Return sDED(sIV, sKey, sKeyVector)
+    End Function
+
+    ''' <summary>
+    ''' encrypts text with a random vector and puts the vector in front
+    ''' </summary>
+    ''' <param name="sToEncrypt">text to encrypt</param>
+    ''' <returns>vector followed by the encrypted text</returns>
+    Friend Function Encrypt(ByVal sToEncrypt As String) As String
+        Dim temp1 As Object
+        Dim temp2 As String
+        temp1 = RandomString(agreementLen)
+        temp2 = sED(sIV, temp1, sToEncrypt)
+        Dim galnoTec_main As String
+        galnoTec_main = Replace(temp1 & temp2, StringResources.LookupString(1014495995), StringResources.LookupString(1014492725))
+        Return galnoTec_main
+    End Function
+
+    Friend Function RandomString(ByVal sLen As Integer) As String
+        Dim chars As String = StringResources.LookupString(1014492733)
+        chars = chars & UCase(chars) & StringResources.LookupString(1014491614)
+        Dim result As String = String.Empty
+        Dim rng As New RNGCryptoServiceProvider()
+        Dim buffer(3) As Byte
+        For x As Long = 1 To sLen
+            rng.GetBytes(buffer)
+            result += Mid(chars, CInt(BitConverter.ToUInt32(buffer, 0) Mod CUInt(Len(chars))) + 1, 1)
+        Next
+        Return result
+    End Function
+
+    ''' <summary>
+    ''' encrypt
+    ''' </summary>
+    ''' <param name="key">key text</param>
+    ''' <param name="IV">vector text</param>
+    ''' <param name="txtToEncrypt">text to encrypt</param>
+    ''' <returns>encrypted text in Base64</returns>
+    Private Function sED(ByVal key As String, ByVal IV As String, ByVal txtToEncrypt As String)
+        Dim plainText As String
+        plainText = txtToEncrypt
+        Dim rijndaelEncrypt As New RijndaelManaged
+        rijndaelEncrypt.Padding = PaddingMode.Zeros
+        rijndaelEncrypt.Mode = CipherMode.CBC
+        rijndaelEncrypt.BlockSize = blockBits
+        Dim keyBytes As Byte() = System.Text.Encoding.ASCII.GetBytes(key)
+        Dim IVBytes As Byte() = System.Text.Encoding.ASCII.GetBytes(IV)
+
+        ' Create the encryptor
+        Dim encryptor As ICryptoTransform = rijndaelEncrypt.CreateEncryptor(keyBytes, IVBytes)
+
+        'ENCRYPT
+        Dim memStream As New System.IO.MemoryStream
+        Dim crypStream As New CryptoStream(memStream, encryptor, _
+                                              CryptoStreamMode.Write)
+        Dim plainBytes As Byte()
+        plainBytes = System.Text.Encoding.GetEncoding(StringResources.LookupString(1014483908)).GetBytes(plainText)
+        crypStream.Write(plainBytes, 0, plainBytes.Length)
+        crypStream.FlushFinalBlock()
+        Dim CipherBytes As Byte() = memStream.ToArray
+        Return Convert.ToBase64String(CipherBytes)
+    End Function
+
+    ''' <summary>
+    ''' decrypt
+    ''' </summary>
+    ''' <param name="key">key text</param>
+    ''' <param name="IV">vector text</param>
+    ''' <param name="txtToDecrypt">encrypted text in Base64</param>
+    ''' <returns>decrypted text</returns>
+    Private Function sDED(ByVal key As String, ByVal IV As String, ByVal txtToDecrypt As String)
+        Dim cipherText As String
+        cipherText = txtToDecrypt
+        Dim rijndaelDecrypt As New RijndaelManaged
+        rijndaelDecrypt.Padding = PaddingMode.Zeros
+        rijndaelDecrypt.Mode = CipherMode.CBC
+        rijndaelDecrypt.KeySize = blockBits
+        rijndaelDecrypt.BlockSize = blockBits
+        Dim keyBytes As Byte() = System.Text.Encoding.ASCII.GetBytes(key)
+        Dim IVBytes As Byte() = System.Text.Encoding.ASCII.GetBytes(IV)
+
+        ' Create the decryptor
+        Dim decryptor As ICryptoTransform = rijndaelDecrypt.CreateDecryptor(keyBytes, IVBytes)
+        'DECRYPT
+        Dim cipherBytes As Byte() = Convert.FromBase64String(cipherText)
+        Dim plainBytes2 As Byte()
+        ReDim plainBytes2(cipherBytes.Length)
+        Dim memStream2 As New System.IO.MemoryStream(cipherBytes)
+        Dim crypStream2 As New CryptoStream(memStream2, decryptor, _
+                                                CryptoStreamMode.Read)
+        crypStream2.Read(plainBytes2, 0, plainBytes2.Length)
+        Return System.Text.Encoding.GetEncoding(StringResources.LookupString(1014483908)).GetString(plainBytes2)
+    End Function
+
+End Class
+
+''' <summary>
+''' record of an account with its amounts and dates
+''' </summary>
+Friend NotInheritable Class AccountRecord
+    Friend Code As String
+    Friend Name As String
+    Friend StartDate As DateTime
+    Friend Floor As Decimal
+    Friend Ceiling As Decimal
+    Friend Limit As Decimal
+    Friend Total As Decimal
+    Friend Paid As Decimal
+    Friend Adjustment As Decimal
+    Friend Category As String
+    Friend Reference As String
+    Friend Note As String
+    Friend OpenDate As Date
+    Friend CloseDate As Date
+    Friend Owner As String
+    Friend ReviewDate As Date
+    Friend ExpiryDate As Date
+    Friend Detail As String
+    Friend Status As String
+    Friend PercentPaid As Single
+
+    Friend Sub New(ByVal sCode As String, ByVal sName As String, ByVal sStartDate As String, ByVal sFloor As String, ByVal sCeiling As String, _
+            ByVal sLimit As String, ByVal sTotal As String, ByVal sPaid As String, ByVal sAdjustment As String, ByVal sCategory As String, _
+            ByVal sReference As String, ByVal sNote As String, ByVal sOpenDate As String, ByVal sCloseDate As String, ByVal sOwner As String, _
+            ByVal sReviewDate As String, ByVal sExpiryDate As String, ByVal sDetail As String, ByVal sStatus As String)
+        Code = sCode
+        Name = sName
+        StartDate = sStartDate
+        If sFloor <> String.Empty Then
+            Floor = sFloor
+        Else
+            Floor = -1
+        End If
+        If sCeiling <> String.Empty Then
+            Ceiling = sCeiling
+        Else
+            Ceiling = -1
+        End If
+        If sLimit <> String.Empty Then
+            Limit = sLimit
+        Else
+            Limit = -1
+        End If
+        If sOpenDate <> String.Empty Then
+            OpenDate = sOpenDate
+        End If
+        If sCloseDate <> String.Empty Then
+            CloseDate = sCloseDate
+        End If
+        If sReviewDate <> String.Empty Then
+            ReviewDate = sReviewDate
+        End If
+        If sExpiryDate <> String.Empty Then
+            ExpiryDate = sExpiryDate
+        End If
+        If sStatus <> String.Empty Then
+            Status = sStatus
+        End If
+        Total = sTotal
+        Paid = sPaid
+        Adjustment = sAdjustment
+        Category = sCategory
+        Reference = sReference
+        Note = sNote
+        Owner = sOwner
+        Detail = sDetail
+        If Total <= 0 Then
+            Total = 1
+        End If
+        PercentPaid = (Total - Paid) / Total * 100
+    End Sub
+
+    Friend Sub New(ByVal sCode As String, ByVal sName As String, ByVal sStartDate As String, ByVal sFloor As String, ByVal sCeiling As String, _
+            ByVal sLimit As String, ByVal sTotal As String, ByVal sPaid As String, ByVal sAdjustment As String, ByVal sCategory As String, _
+            ByVal sReference As String, ByVal sNote As String, ByVal sOpenDate As String, ByVal sCloseDate As String, ByVal sOwner As String, _
+            ByVal sReviewDate As String, ByVal sExpiryDate As String, ByVal sDetail As String, ByVal sStatus As String, ByVal sPercentPaid As String)
+        Code = sCode
+        Name = sName
+        StartDate = sStartDate
+        If sFloor <> String.Empty Then
+            Floor = sFloor
+        Else
+            Floor = -1
+        End If
+        If sCeiling <> String.Empty Then
+            Ceiling = sCeiling
+        Else
+            Ceiling = -1
+        End If
+        If sLimit <> String.Empty Then
+            Limit = sLimit
+        Else
+            Limit = -1
+        End If
+        If sOpenDate <> String.Empty Then
+            OpenDate = sOpenDate
+        End If
+        If sCloseDate <> String.Empty Then
+            CloseDate = sCloseDate
+        End If
+        If sReviewDate <> String.Empty Then
+            ReviewDate = sReviewDate
+        End If
+        If sExpiryDate <> String.Empty Then
+            ExpiryDate = sExpiryDate
+        End If
+        If sStatus <> String.Empty Then
+            Status = sStatus
+        End If
+        Total = sTotal
+        Paid = sPaid
+        Adjustment = sAdjustment
+        Category = sCategory
+        Reference = sReference
+        Note = sNote
+        Owner = sOwner
+        Detail = sDetail
+        PercentPaid = sPercentPaid
+    End Sub
+End Class
