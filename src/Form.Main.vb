@@ -19,19 +19,15 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents _treeContextMenu As System.Windows.Forms.ContextMenuStrip
     Friend WithEvents _contextAddPortfolioItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _contextDeletePortfolioItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _separatorOne As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _separatorTwo As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _contextAddSecurityItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _contextDeleteSecurityItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _exportAllAsciiMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _separatorThree As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _exportSingleMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _separatorFive As System.Windows.Forms.ToolStripSeparator
     ''' <summary>
     ''' A Windows Forms Timer raises Tick on the UI thread. Work done in its handler blocks the form
     ''' until it returns, and ticks cannot overlap one another.
     ''' </summary>
-    Friend WithEvents _refreshTimer As System.Windows.Forms.Timer
     Friend WithEvents _updateSelectedMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _messageListBox As System.Windows.Forms.ListBox
     ''' <summary>
@@ -58,7 +54,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents _toolStrip As System.Windows.Forms.ToolStrip
     Friend WithEvents _createPortfolioButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents _addPortfolioButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _separatorEight As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _deletePortfolioButton As System.Windows.Forms.ToolStripButton
     Friend WithEvents _separatorNine As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _addSecurityButton As System.Windows.Forms.ToolStripButton
@@ -79,7 +74,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents _updateItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _separatorSixteen As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _optionsMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _helpItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _separatorSeventeen As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _exitMenuItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _aboutMenuItem As System.Windows.Forms.ToolStripMenuItem
@@ -102,7 +96,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents _updateAllButton As System.Windows.Forms.ToolStripSplitButton
     Friend WithEvents _updateAllItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _updateSelectedItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _separatorFour As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents _reloadAllSecuritiesItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _reloadSelectedSecurityItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents _errorReportingLabel As System.Windows.Forms.Label
@@ -192,126 +185,20 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents _showCorpActions02Picture As System.Windows.Forms.PictureBox
     Friend WithEvents _etc01Label As System.Windows.Forms.Label
     Friend WithEvents _priceLabel As System.Windows.Forms.Label
-    Friend WithEvents _ohlcValueLabel As System.Windows.Forms.Label
-    Friend WithEvents _tabControlFour As System.Windows.Forms.TabControl
-    Friend WithEvents _newsAndInfoTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _newsDateColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _newsMessageColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _newsTypeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _newsSymbolColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _mainMenuStrip As System.Windows.Forms.MenuStrip
-    Friend WithEvents _fileHeaderItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _portfolioArrowItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _newPortfolioItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _statusStrip As System.Windows.Forms.StatusStrip
-    Friend WithEvents _statusMessageLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _optionsHeaderItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _helpHeaderItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _menuSeparatorOne As System.Windows.Forms.ToolStripSeparator
     ''' <summary>
     ''' A ToolStripItem has only one owner, and adding it to a second strip removes it from the
     ''' first. That is why the menu bar, toolbar and context menu each hold separate items for the
     ''' same command. Each of them needs its own handler wiring.
     ''' </summary>
-    Friend WithEvents _addPortfolioTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _deletePortfolioTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _securityArrowItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _addSecurityTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _deleteSecurityTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _menuSeparatorThree As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _exitTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _updateHeaderItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _updateAllTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _updateSelectedTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _menuSeparatorTwo As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _reloadAllTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _reloadSelectedSecurityTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _languageTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _menuSeparatorFour As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _preferencesTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _helpCenterTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _menuSeparatorFive As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _privacyPolicyItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _termsOfServiceItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _menuSeparatorSix As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _appWebsiteItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _userAccountItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _contactUsItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _menuSeparatorSeven As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _aboutAppItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _dataServerHeaderItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _eodServerItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _yahooEodItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _showWelcomeItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _xAxisLabel As System.Windows.Forms.Label
-    Friend WithEvents _yAxisLabel As System.Windows.Forms.Label
-    Friend WithEvents _icons16 As System.Windows.Forms.ImageList
-    Friend WithEvents _optionsTopItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _languageMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _showMarkersPanel As System.Windows.Forms.Panel
-    Friend WithEvents _separatorThirteen As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _stockLinkButton As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents _adWebBrowser As System.Windows.Forms.WebBrowser
-    Friend WithEvents _statusXAxisLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _statusLabelOne As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _statusYAxisLabel As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _statusLabelTwo As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _statusLabelThree As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents _statusRightAlignHelper As System.Windows.Forms.ToolStripStatusLabel
     ''' <summary>
     ''' Every grid column has a field of its own. A column's Index stays fixed when the user drags
     ''' columns into another order, because only DisplayIndex changes.
     ''' </summary>
-    Friend WithEvents _withDateColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _codEventColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _descEventColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _divValueColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _changePercentColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _sbPercentColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _sPriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _splitCommentsColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _commentsColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _announceDateColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _paymentDateColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _relatedToColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _applyToColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _subRightsStartColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _subRightsEndColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _applyToDescColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _facVolColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _withPriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _exPriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _factorDescColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _lastTradeDateLabel As System.Windows.Forms.Label
-    Friend WithEvents _tradeDateColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _tradeTimeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _openPriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _highPriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _lowPriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _closePriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents _interestTradeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _volumeTradeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _changePriceColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents _separatorFifteen As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _exportSecurityCsvMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _webBrowserTabPage As System.Windows.Forms.TabPage
-    Friend WithEvents _webBrowser As System.Windows.Forms.WebBrowser
-    Friend WithEvents _closeAdButton As System.Windows.Forms.Button
     ''' <summary>
     ''' TextChanged is raised on every keystroke. Typing a five-letter symbol raises it five times,
     ''' each time with a partial string.
     ''' </summary>
-    Friend WithEvents _searchSymbolTextBox As System.Windows.Forms.ToolStripTextBox
-    Friend WithEvents _separatorEighteen As System.Windows.Forms.ToolStripSeparator
-    Friend WithEvents _searchSymbolLabel As System.Windows.Forms.ToolStripLabel
-    Friend WithEvents _adFreePicture As System.Windows.Forms.PictureBox
-    Friend WithEvents _exportAllSecurityCsvMenuItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents _exportAllSecurityButton As System.Windows.Forms.ToolStripButton
-    Friend WithEvents _basicChartAdPanel As System.Windows.Forms.Panel
-    Friend WithEvents _closeBasicChartAdButton As System.Windows.Forms.Button
-    Friend WithEvents _adKnowMoreButton As System.Windows.Forms.Button
-    Friend WithEvents _basicChartWebBrowser As System.Windows.Forms.WebBrowser
-    Friend WithEvents _adsLabel As System.Windows.Forms.Label
 
 #Region "Form Global Variables"
 
