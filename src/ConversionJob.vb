@@ -592,8 +592,8 @@ Friend NotInheritable Class ConversionJob
                     total += processed
                     node = New TreeNode
                     node = nodes(nodeIndex).Nodes(i)
-                    My.Forms.MainForm.ShowItemInNode(Me.GetItem(i), node)
-                    ' Bars are cleared only after ShowItemInNode has drawn from them.
+                    My.Forms.MainForm.ShowNodeHistory(Me.GetItem(i), node)
+                    ' Bars are cleared only after ShowNodeHistory has drawn from them.
                     Me.GetItem(i).ClearBars()
                 Else
                     ' Ends the run. The current item and all later ones are left unrefreshed.
