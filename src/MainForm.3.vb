@@ -17,7 +17,6 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents newsMessageColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents newsTypeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents newsSymbolColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents mainMenuStrip As System.Windows.Forms.MenuStrip
     Friend WithEvents fileHeaderItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents portfolioArrowItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents newPortfolioItem As System.Windows.Forms.ToolStripMenuItem

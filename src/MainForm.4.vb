@@ -66,7 +66,7 @@ Partial Friend NotInheritable Class MainForm
             Thread.CurrentThread.CurrentCulture = CurrentCulture
             Thread.CurrentThread.CurrentUICulture = CurrentCulture
             My.Forms.SplashForm.VersionLabel.Text = Application.ProductVersion
-            My.Forms.SplashForm.StatusLabel.Text = MessageText.LoadingText
+            My.Forms.SplashForm.ConnectingLabel.Text = MessageText.LoadingText
             My.Forms.SplashForm.CopyrightLabel.Text = MessageText.CopyrightText
             Application.DoEvents()
             Config = New AppSettings()
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class MainForm
             Thread.CurrentThread.CurrentUICulture = FixedCulture
             ' The splash is hidden before the message box so the box is not left behind it.
             If Not Config.Load() Then
-                My.Forms.SplashForm.StatusLabel.Text = StringResources.LookupString(1014469500)
+                My.Forms.SplashForm.ConnectingLabel.Text = StringResources.LookupString(1014469500)
                 Application.DoEvents()
                 My.Forms.SplashForm.Hide()
                 MessageBox.Show(StringResources.LookupString(1014469393), StringResources.LookupString(1014469261), MessageBoxButtons.OK, MessageBoxIcon.Hand)
@@ -85,16 +85,16 @@ Partial Friend NotInheritable Class MainForm
             ' in settings.
             Thread.CurrentThread.CurrentCulture = Config.Culture
             Thread.CurrentThread.CurrentUICulture = Config.Culture
-            Icons = New IconIndexes(GetIconList)
+            Icons = New IconIndexes(IconImages)
             _license = New ScheduleState()
-            My.Forms.SplashForm.StatusLabel.Text = StringResources.LookupString(1014469281)
+            My.Forms.SplashForm.ConnectingLabel.Text = StringResources.LookupString(1014469281)
             Application.DoEvents()
             LoadData()
             ' Column 1 is hidden only after LoadData has filled the grid.
             DataGrid.Columns(1).Visible = False
             Icon = ImageResources.GetIcon()
             ShowIcon = True
-            My.Forms.SplashForm.StatusLabel.Text = StringResources.LookupString(1014469309)
+            My.Forms.SplashForm.ConnectingLabel.Text = StringResources.LookupString(1014469309)
             Application.DoEvents()
             ApplyLanguage()
             ' This keeps the splash up until about 3 seconds after startTime. If loading already
@@ -132,7 +132,7 @@ Partial Friend NotInheritable Class MainForm
             CheckBox01.Checked = My.Settings.showCorpActions_flag
             ' A saved index outside the combo box items throws ArgumentOutOfRangeException. That
             ' falls into the general catch, which closes the form.
-            ChartTypeComboBox.SelectedIndex = My.Settings.chartType
+            FilterCombo.SelectedIndex = My.Settings.chartType
             ' A maximized state wins over any saved size and position.
             If My.Settings.SD_Form_maximized Then
                 WindowState = FormWindowState.Maximized
@@ -172,11 +172,11 @@ Partial Friend NotInheritable Class MainForm
             ' The form is always maximized here, so the restored size and position take effect
             ' only when the user leaves the maximized state.
             WindowState = FormWindowState.Maximized
-            webBrowser.Navigate(StringResources.LookupString(1014468070) & Config.PageId & StringResources.LookupString(1014468003))
+            WebBrowser02.Navigate(StringResources.LookupString(1014468070) & Config.PageId & StringResources.LookupString(1014468003))
             ' The picture is hidden on the first run (RunCount 0 or 1) and whenever the copy is
             ' registered.
             If Config.RunCount <= 1 OrElse Config.IsRegistered Then
-                adFreePicture.Visible = False
+                PictureBox05.Visible = False
             End If
         Catch notFound As FileNotFoundException
             ' A missing file leads to ApplyUpdate instead of Close, so the form stays open.
@@ -210,44 +210,44 @@ Partial Friend NotInheritable Class MainForm
         SubTabPage.Text = MessageText.SubTabText
         TabPage05.Text = MessageText.DetailTabText
         FirstTab.Text = MessageText.FirstTabText
-        tradeDateColumn.HeaderText = MessageText.TradeDateHeader
-        openPriceColumn.HeaderText = MessageText.OpenPriceHeader
-        highPriceColumn.HeaderText = MessageText.HighPriceHeader
-        lowPriceColumn.HeaderText = MessageText.LowPriceHeader
-        closePriceColumn.HeaderText = MessageText.ClosePriceHeader
-        tradedValueColumn.HeaderText = MessageText.TradedValueHeader
-        volumeTradeColumn.HeaderText = MessageText.VolumeHeader
-        changePriceColumn.HeaderText = MessageText.ChangePriceHeader
-        tradeDateColumn.ToolTipText = MessageText.TradeDateTip
-        openPriceColumn.ToolTipText = MessageText.OpenPriceTip
-        highPriceColumn.ToolTipText = MessageText.HighPriceTip
-        lowPriceColumn.ToolTipText = MessageText.LowPriceTip
-        closePriceColumn.ToolTipText = MessageText.ClosePriceTip
-        tradedValueColumn.ToolTipText = MessageText.TradedValueTip
-        volumeTradeColumn.ToolTipText = MessageText.VolumeTip
-        changePriceColumn.ToolTipText = MessageText.ChangePriceTip
+        GridColumn01.HeaderText = MessageText.TradeDateHeader
+        GridColumn03.HeaderText = MessageText.OpenPriceHeader
+        GridColumn04.HeaderText = MessageText.HighPriceHeader
+        GridColumn05.HeaderText = MessageText.LowPriceHeader
+        GridColumn06.HeaderText = MessageText.ClosePriceHeader
+        GridColumn07.HeaderText = MessageText.TradedValueHeader
+        GridColumn08.HeaderText = MessageText.VolumeHeader
+        GridColumn09.HeaderText = MessageText.ChangePriceHeader
+        GridColumn01.ToolTipText = MessageText.TradeDateTip
+        GridColumn03.ToolTipText = MessageText.OpenPriceTip
+        GridColumn04.ToolTipText = MessageText.HighPriceTip
+        GridColumn05.ToolTipText = MessageText.LowPriceTip
+        GridColumn06.ToolTipText = MessageText.ClosePriceTip
+        GridColumn07.ToolTipText = MessageText.TradedValueTip
+        GridColumn08.ToolTipText = MessageText.VolumeTip
+        GridColumn09.ToolTipText = MessageText.ChangePriceTip
         SecondTab.Text = MessageText.SecondTabText
         FooterTab.Text = MessageText.FooterTabText
-        GetKeyColumn.HeaderText = MessageText.KeyHeader
-        GetLabelColumn.HeaderText = MessageText.LabelHeader
-        GetCountColumn.HeaderText = MessageText.CountHeader
-        GetScoreColumn.HeaderText = MessageText.ScoreHeader
-        GetPriceColumn.HeaderText = MessageText.PriceHeader
-        GetOwnerColumn.HeaderText = MessageText.OwnerHeader
-        GetSizeColumn.HeaderText = MessageText.SizeHeader
-        GetStateColumn.HeaderText = MessageText.StateHeader
-        GetSourceColumn.HeaderText = MessageText.SourceHeader
-        GetTargetColumn.HeaderText = MessageText.TargetHeader
-        GetLinkColumn.HeaderText = MessageText.LinkHeader
-        GetTagColumn.HeaderText = MessageText.TagHeader
-        GetNoteColumn.HeaderText = MessageText.NoteHeader
-        GetTimeColumn.HeaderText = MessageText.TimeHeader
-        facVolColumn.HeaderText = MessageText.FacVolHeader
-        GetDescriptionColumn.HeaderText = MessageText.DescriptionHeader
-        GetAuthorColumn.HeaderText = MessageText.AuthorHeader
-        withPriceColumn.HeaderText = MessageText.WithPriceHeader
-        exPriceColumn.HeaderText = MessageText.ExPriceHeader
-        factorDescColumn.HeaderText = MessageText.FactorDescHeader
+        KeyColumn.HeaderText = MessageText.KeyHeader
+        LabelColumn.HeaderText = MessageText.LabelHeader
+        CountColumn.HeaderText = MessageText.CountHeader
+        ScoreColumn.HeaderText = MessageText.ScoreHeader
+        RankColumn.HeaderText = MessageText.PriceHeader
+        OwnerColumn.HeaderText = MessageText.OwnerHeader
+        SizeColumn.HeaderText = MessageText.SizeHeader
+        StateColumn.HeaderText = MessageText.StateHeader
+        SourceColumn.HeaderText = MessageText.SourceHeader
+        TargetColumn.HeaderText = MessageText.TargetHeader
+        LinkColumn.HeaderText = MessageText.LinkHeader
+        TagColumn.HeaderText = MessageText.TagHeader
+        NoteColumn.HeaderText = MessageText.NoteHeader
+        TimeColumn.HeaderText = MessageText.TimeHeader
+        FooterColumn17.HeaderText = MessageText.FacVolHeader
+        DescriptionColumn.HeaderText = MessageText.DescriptionHeader
+        AuthorColumn.HeaderText = MessageText.AuthorHeader
+        FooterColumn18.HeaderText = MessageText.WithPriceHeader
+        FooterColumn19.HeaderText = MessageText.ExPriceHeader
+        FooterColumn20.HeaderText = MessageText.FactorDescHeader
         ToolButtonOne.Text = MessageText.CommandOneText
         ToolButtonTwo.Text = MessageText.CommandTwoText
         ToolButtonThree.Text = MessageText.CommandThreeText
@@ -255,8 +255,8 @@ Partial Friend NotInheritable Class MainForm
         ToolButtonFive.Text = MessageText.CommandFiveText
         ' CommandSixText is shared by this button and by MenuItem01 and MenuItem05. Changing that
         ' one text changes all three.
-        FooterSplitButton.Text = MessageText.CommandSixText
-        exportAllSecurityButton.Text = MessageText.ExportAllText
+        SplitButton01.Text = MessageText.CommandSixText
+        ToolButtonSeven.Text = MessageText.ExportAllText
         ToolButtonSix.Text = MessageText.CommandSevenText
         SplitButton02.Text = MessageText.CommandEightText
         ToolSplitButton.Text = MessageText.CommandNineText
@@ -265,7 +265,7 @@ Partial Friend NotInheritable Class MainForm
         MenuItem03.Text = MessageText.CommandElevenText
         MenuItem04.Text = MessageText.CommandTwelveText
         MenuItemNineteen.Text = MessageText.CommandThirteenText & StringResources.LookupString(1014482134)
-        GetCloseItem.Text = MessageText.CloseItemText
+        CloseItem.Text = MessageText.CloseItemText
         MenuItem13.Text = MessageText.ToolsItemText
         MenuItem12.Text = MessageText.RecentItemText
         MenuItemFour.Text = MessageText.CommandTwoText
@@ -276,8 +276,8 @@ Partial Friend NotInheritable Class MainForm
         MenuItemTen.Text = MessageText.CommandTenText
         MenuItem06.Text = MessageText.CommandElevenText
         MenuItem07.Text = MessageText.CommandTwelveText
-        exportSecurityCsvMenuItem.Text = MessageText.ExportText
-        exportAllSecurityCsvMenuItem.Text = MessageText.ExportAllText
+        MenuItem15.Text = MessageText.ExportText
+        MenuItem16.Text = MessageText.ExportAllText
         Label03.Text = MessageText.Label03Caption
         Label02.Text = MessageText.Label02Caption
         Label01.Text = MessageText.Label01Caption
@@ -302,7 +302,7 @@ Partial Friend NotInheritable Class MainForm
         ' The four price tips are joined into one tooltip with the same separator string between
         ' them, plus a different closing string.
         InfoToolTip.SetToolTip(Label54, MessageText.OpenPriceTip & StringResources.LookupString(1014467668) & MessageText.HighPriceTip & StringResources.LookupString(1014467668) & MessageText.LowPriceTip & StringResources.LookupString(1014467668) & MessageText.ClosePriceTip & StringResources.LookupString(1014467677))
-        InfoToolTip.SetToolTip(VolumeInfoLabel, MessageText.TradedValueTip & StringResources.LookupString(1014496995) & MessageText.VolumeTip & StringResources.LookupString(1014495500))
+        InfoToolTip.SetToolTip(FooterLabel, MessageText.TradedValueTip & StringResources.LookupString(1014496995) & MessageText.VolumeTip & StringResources.LookupString(1014495500))
         InfoToolTip.SetToolTip(Label51, MessageText.ExchangesTip & StringResources.LookupString(1014467691) & Join(Config.Exchanges, StringResources.LookupString(1014481655)))
         TabPage01.Text = MessageText.TabOneText
         TabPage02.Text = MessageText.TabTwoText
@@ -334,50 +334,50 @@ Partial Friend NotInheritable Class MainForm
         Label04.Text = MessageText.Label04Caption
         Label51.Text = MessageText.Label51Caption
         Label50.Text = MessageText.Label50Caption
-        GetSettingsTab.Text = MessageText.SettingsTabText
-        GetNameColumn.HeaderText = MessageText.NameHeader
-        GetValueColumn.HeaderText = MessageText.ValueHeader
-        GetTypeColumn.HeaderText = MessageText.TypeHeader
-        GetDateColumn.HeaderText = MessageText.SymbolText
-        GetFileMenu.Text = MessageText.FileMenuText
-        GetEditMenu.Text = MessageText.EditMenuText
-        GetOpenItem.Text = MessageText.OpenItemText
-        GetPrintItem.Text = MessageText.PrintItemText
-        GetSaveItem.Text = MessageText.SaveItemText
-        GetExitItem.Text = MessageText.ExitItemText
-        GetHelpItem.Text = MessageText.HelpItemText
-        GetSaveAsItem.Text = MessageText.SaveAsItemText
-        GetCopyItem.Text = MessageText.CopyItemText
-        GetPasteItem.Text = MessageText.PasteItemText
-        GetCutItem.Text = MessageText.CutItemText
-        GetUndoItem.Text = MessageText.UndoItemText
-        GetFindItem.Text = MessageText.FindItemText
-        GetReplaceItem.Text = MessageText.ReplaceItemText
-        GetCheckItem.Text = MessageText.CheckItemText
-        GetPreviewItem.Text = MessageText.PreviewItemText
-        GetPrintSetupItem.Text = MessageText.PrintSetupItemText
-        GetViewMenu.Text = MessageText.ViewMenuText
-        GetRefreshItem.Text = MessageText.ViewMenuText & StringResources.LookupString(1014482134)
-        GetSelectAllItem.Text = MessageText.CloseItemText
-        GetOptionsItem.Text = MessageText.OptionsItemText
-        GetZoomItem.Text = MessageText.ZoomItemText
-        GetToolsItem.Text = MessageText.ToolsItemText
-        GetRecentItem.Text = MessageText.RecentItemText
-        GetLanguageItem.Text = MessageText.LanguageItemText
-        GetThemeItem.Text = MessageText.ThemeItemText
-        GetWindowItem.Text = MessageText.WindowItemText
-        GetLogItem.Text = MessageText.LogItemText
-        GetTabItem.Text = MessageText.TabItemText
-        GetHelpTopicItem.Text = MessageText.HelpTopicItemText
-        searchSymbolLabel.Text = MessageText.SearchLabelText
+        SettingsTab.Text = MessageText.SettingsTabText
+        NameColumn.HeaderText = MessageText.NameHeader
+        ValueColumn.HeaderText = MessageText.ValueHeader
+        TypeColumn.HeaderText = MessageText.TypeHeader
+        DateColumn.HeaderText = MessageText.SymbolText
+        FileMenu.Text = MessageText.FileMenuText
+        EditMenu.Text = MessageText.EditMenuText
+        OpenItem.Text = MessageText.OpenItemText
+        PrintItem.Text = MessageText.PrintItemText
+        SaveItem.Text = MessageText.SaveItemText
+        ExitItem.Text = MessageText.ExitItemText
+        HelpItem.Text = MessageText.HelpItemText
+        AboutItem.Text = MessageText.SaveAsItemText
+        CopyItem.Text = MessageText.CopyItemText
+        PasteItem.Text = MessageText.PasteItemText
+        CutItem.Text = MessageText.CutItemText
+        UndoItem.Text = MessageText.UndoItemText
+        FindItem.Text = MessageText.FindItemText
+        ReplaceItem.Text = MessageText.ReplaceItemText
+        CheckItem.Text = MessageText.CheckItemText
+        PreviewItem.Text = MessageText.PreviewItemText
+        PrintSetupItem.Text = MessageText.PrintSetupItemText
+        ViewMenu.Text = MessageText.ViewMenuText
+        RefreshItem.Text = MessageText.ViewMenuText & StringResources.LookupString(1014482134)
+        SelectAllItem.Text = MessageText.CloseItemText
+        OptionsItem.Text = MessageText.OptionsItemText
+        ZoomItem.Text = MessageText.ZoomItemText
+        ToolsItem.Text = MessageText.ToolsItemText
+        RecentItem.Text = MessageText.RecentItemText
+        LanguageItem.Text = MessageText.LanguageItemText
+        ThemeItem.Text = MessageText.ThemeItemText
+        WindowItem.Text = MessageText.WindowItemText
+        LogItem.Text = MessageText.LogItemText
+        TabItem.Text = MessageText.TabItemText
+        HelpTopicItem.Text = MessageText.HelpTopicItemText
+        ToolLabel.Text = MessageText.SearchLabelText
         ' This overwrites whatever is in the search box, so calling ApplyLanguage again clears a
         ' typed symbol.
-        searchSymbolTextBox.Text = MessageText.SymbolText
+        ToolTextBox.Text = MessageText.SymbolText
         ' Within this form, IsClosing is set only by the small-screen branch of MainForm_Load.
         If IsClosing Then
-            GetStatusText.Text = StringResources.LookupString(1014467700)
+            StatusText.Text = StringResources.LookupString(1014467700)
         Else
-            GetStatusText.Text = StringResources.LookupString(1014467611)
+            StatusText.Text = StringResources.LookupString(1014467611)
         End If
     End Sub
 End Class

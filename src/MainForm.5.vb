@@ -57,39 +57,39 @@ Partial Friend NotInheritable Class MainForm
                 If showGrid = True Then ' datagrid daten eintragen
                     DataGrid.Rows.Add()
                     ' Rows(idx) matches the row just added because the grid was cleared above.
-                    DataGrid.Rows(idx).Cells(0).Value = history.GetBar(idx).BarDate
+                    DataGrid.Rows(idx).Cells(0).Value = history.GetBar(idx).Timestamp
                     DataGrid.Columns(1).Visible = False
-                    If history.Format.HasOpen = True Then
-                        DataGrid.Rows(idx).Cells(2).Value = history.GetBar(idx).OpenPrice
+                    If history.Format.HasBit5 = True Then
+                        DataGrid.Rows(idx).Cells(2).Value = history.GetBar(idx).ValueB
                         DataGrid.Columns(2).Visible = True
                     Else
                         DataGrid.Columns(2).Visible = False
                     End If
-                    If history.Format.HasHigh = True Then
-                        DataGrid.Rows(idx).Cells(3).Value = history.GetBar(idx).HighPrice
+                    If history.Format.HasBit4 = True Then
+                        DataGrid.Rows(idx).Cells(3).Value = history.GetBar(idx).ValueC
                         DataGrid.Columns(3).Visible = True
                     Else
                         DataGrid.Columns(3).Visible = False
                     End If
-                    If history.Format.HasLow = True Then
-                        DataGrid.Rows(idx).Cells(4).Value = history.GetBar(idx).LowPrice
+                    If history.Format.HasBit3 = True Then
+                        DataGrid.Rows(idx).Cells(4).Value = history.GetBar(idx).ValueD
                         DataGrid.Columns(4).Visible = True
                     Else
                         DataGrid.Columns(4).Visible = False
                     End If
-                    DataGrid.Rows(idx).Cells(5).Value = history.GetBar(idx).ClosePrice
-                    If history.Format.HasAmount = True Then
-                        DataGrid.Rows(idx).Cells(6).Value = history.GetBar(idx).Amount
+                    DataGrid.Rows(idx).Cells(5).Value = history.GetBar(idx).ValueE
+                    If history.Format.HasBit6 = True Then
+                        DataGrid.Rows(idx).Cells(6).Value = history.GetBar(idx).ValueF
                         DataGrid.Columns(6).Visible = True
                     Else
                         DataGrid.Columns(6).Visible = False
                     End If
-                    DataGrid.Rows(idx).Cells(7).Value = Convert.ToInt64(history.GetBar(idx).Volume)
+                    DataGrid.Rows(idx).Cells(7).Value = Convert.ToInt64(history.GetBar(idx).ValueG)
                     If idx > 0 Then
                         ' This is the change relative to the previous close. For example, 100
                         ' followed by 105 gives 0.05. The first row has no previous close and gets
                         ' 0.
-                        change = (history.GetBar(idx).ClosePrice - history.GetBar(idx - 1).ClosePrice) / history.GetBar(idx - 1).ClosePrice
+                        change = (history.GetBar(idx).ValueE - history.GetBar(idx - 1).ValueE) / history.GetBar(idx - 1).ValueE
                     Else
                         change = 0
                     End If
@@ -97,22 +97,22 @@ Partial Friend NotInheritable Class MainForm
                 Else ' kursdiagramm vorbereiten
                     ' The point is added with only the high value. The series must allow at least
                     ' four Y values per point, in the order high, low, open, close.
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(idx).BarDate, New Object() {history.GetBar(idx).HighPrice})
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(idx).Timestamp, New Object() {history.GetBar(idx).ValueC})
                     ' Points(idx) is the point just added only if the series held no points before
                     ' this loop.
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(1) = history.GetBar(idx).LowPrice
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(2) = history.GetBar(idx).OpenPrice
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(3) = history.GetBar(idx).ClosePrice
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points(idx)(StringResources.LookupString(1014466820)) = StringResources.LookupString(1014466839)
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points(idx)(StringResources.LookupString(1014466851)) = StringResources.LookupString(1014466872)
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points(idx).Color = Color.DarkSlateGray
-                    PriceChart.Series(StringResources.LookupString(1014489148)).Points(idx).BorderColor = Color.Black
-                    PriceChart.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(idx).BarDate, New Object() {history.GetBar(idx).Volume})
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(1) = history.GetBar(idx).ValueD
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(2) = history.GetBar(idx).ValueB
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(3) = history.GetBar(idx).ValueE
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx)(StringResources.LookupString(1014466820)) = StringResources.LookupString(1014466839)
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx)(StringResources.LookupString(1014466851)) = StringResources.LookupString(1014466872)
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).Color = Color.DarkSlateGray
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).BorderColor = Color.Black
+                    ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(idx).Timestamp, New Object() {history.GetBar(idx).ValueG})
                 End If
             Next
             ' ToOADate counts days as a Double with the time as a fraction. CInt rounds to the
             ' nearest whole day, so 18:00 lands on the next day's number.
-            MarkPointsFrom(node.Text, symbolType, CInt(history.GetBar(0).GetDate().ToOADate), PriceChart.Series(StringResources.LookupString(1014489148)).Points)
+            MarkPointsFrom(node.Text, symbolType, CInt(history.GetBar(0).GetTimestamp().ToOADate), ChartView.Series(StringResources.LookupString(1014489148)).Points)
             UpdateLegendTrend(node.Text)
         End If
         ' immer die letzte Zeile anzeigen
@@ -125,19 +125,19 @@ Partial Friend NotInheritable Class MainForm
         ' Kopfinformation eintragen
         headerState = 0
         title = history.GetName() & StringResources.LookupString(1014492795) & history.GetSymbol()
-        NameLabel.Text = title
-        DateLabel.Text = history.LastDate.ToString(StringResources.LookupString(1014487600))
+        HeaderLabel.Text = title
+        Label55.Text = history.LastDate.ToString(StringResources.LookupString(1014487600))
         If symbolType = Config.CustomTypeName Then
             If flagText = StringResources.LookupString(1014468312) Then
-                PictureBox01.Image = GetIconList.Images(CInt(Icons.CustomActive))
+                PictureBox01.Image = IconImages.Images(CInt(Icons.CustomActive))
             Else
-                PictureBox01.Image = GetIconList.Images(CInt(Icons.CustomInactive))
+                PictureBox01.Image = IconImages.Images(CInt(Icons.CustomInactive))
             End If
         ElseIf symbolType = StringResources.LookupString(1014485036) Then
             If flagText = StringResources.LookupString(1014468312) Then
-                PictureBox01.Image = GetIconList.Images(CInt(Icons.StandardActive))
+                PictureBox01.Image = IconImages.Images(CInt(Icons.StandardActive))
             Else
-                PictureBox01.Image = GetIconList.Images(CInt(Icons.StandardInactive))
+                PictureBox01.Image = IconImages.Images(CInt(Icons.StandardInactive))
             End If
         End If
 
@@ -163,10 +163,10 @@ Partial Friend NotInheritable Class MainForm
         If history.EstimateRecords() > 0 Then
             ' idx - 1 is the last bar in both grid and chart mode, because the loop above always
             ' runs to the end.
-            VolumeLabel.Text = history.GetBar(idx - 1).Amount.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014466775) & history.GetBar(idx - 1).Volume.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014495500)
-            Label54.Text = history.GetBar(idx - 1).OpenPrice.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).HighPrice.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).LowPrice.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ClosePrice.ToString(StringResources.LookupString(1014497059))
+            FooterLabel.Text = history.GetBar(idx - 1).ValueF.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014466775) & history.GetBar(idx - 1).ValueG.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014495500)
+            Label54.Text = history.GetBar(idx - 1).ValueB.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ValueC.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ValueD.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ValueE.ToString(StringResources.LookupString(1014497059))
         Else
-            VolumeLabel.Text = String.Empty
+            FooterLabel.Text = String.Empty
             Label54.Text = String.Empty
         End If
         ' All bar reads above must come before this. After ClearBars the bars have to be loaded
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class MainForm
     End Sub
     Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs)
         ToolButtonSix.Enabled = True
-        UpdateAllButton.Enabled = False
+        SplitButton01.Enabled = False
         ' alles deaktivieren
         DisableControls(StringResources.LookupString(1014466694))
         Dim childIdx As Integer = 0
@@ -268,7 +268,7 @@ Partial Friend NotInheritable Class MainForm
             Next
         Next
 
-        UpdateAllButton.Enabled = True
+        SplitButton01.Enabled = True
         EnableControls() ' Tasks beendet
     End Sub
     Private Sub OnSaveNodeClick(ByVal sender As Object, ByVal e As EventArgs) ' Einzelne Datei aktualisieren
@@ -310,24 +310,24 @@ Partial Friend NotInheritable Class MainForm
         Dim monthText As String
         Dim volume As Long
         For idx = 0 To history.EstimateRecords() - 1
-            volume = Convert.ToInt64(history.GetBar(idx).Volume)
+            volume = Convert.ToInt64(history.GetBar(idx).ValueG)
             ' Months and days below 10 get the prefix string; values of 10 and up are written as
             ' they are.
-            If Convert.ToInt16(history.GetBar(idx).BarDate.Month) < 10 Then
-                monthText = StringResources.LookupString(1014487036) & CStr(history.GetBar(idx).BarDate.Month)
+            If Convert.ToInt16(history.GetBar(idx).Timestamp.Month) < 10 Then
+                monthText = StringResources.LookupString(1014487036) & CStr(history.GetBar(idx).Timestamp.Month)
             Else
-                monthText = CStr(history.GetBar(idx).BarDate.Month)
+                monthText = CStr(history.GetBar(idx).Timestamp.Month)
             End If
-            If Convert.ToInt16(history.GetBar(idx).BarDate.Day) < 10 Then
-                dayText = StringResources.LookupString(1014487036) & CStr(history.GetBar(idx).BarDate.Day)
+            If Convert.ToInt16(history.GetBar(idx).Timestamp.Day) < 10 Then
+                dayText = StringResources.LookupString(1014487036) & CStr(history.GetBar(idx).Timestamp.Day)
             Else
-                dayText = CStr(history.GetBar(idx).BarDate.Day)
+                dayText = CStr(history.GetBar(idx).Timestamp.Day)
             End If
-            dataFile.Append(Convert.ToString(history.GetBar(idx).BarDate.Year) & monthText & dayText & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).OpenPrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).HighPrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).LowPrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).ClosePrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+            dataFile.Append(Convert.ToString(history.GetBar(idx).Timestamp.Year) & monthText & dayText & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).ValueB), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).ValueC), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).ValueD), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).ValueE), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
                             CStr(volume) & StringResources.LookupString(1014484588))
         Next
         dataFile.Save()

@@ -1,4 +1,5 @@
 Imports System.Windows.Forms.DataVisualization.Charting
+Imports CompareMethod = Microsoft.VisualBasic.CompareMethod
 
 Partial Friend NotInheritable Class MainForm
     Inherits System.Windows.Forms.Form
@@ -27,21 +28,21 @@ Partial Friend NotInheritable Class MainForm
             ' Tag that starts with a marker matches no branch. The first matching branch wins. If
             ' none match, scanResult stays 0 and is still logged and saved.
             If InStr(e.Parent.Tag, StringResources.LookupString(1014485036), CompareMethod.Binary) > 1 Then
-                _cacheStore.GetItemAt(idxTab).SetOption(My.Forms.OptionsDialog.OptionCheckBox.Checked)
-                scanResult = _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).Refresh(Placeholder.ChartKind.Trend, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                _cacheStore.GetItemAt(idxTab).SetPaused(My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Trend, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             ElseIf InStr(e.Parent.Tag, StringResources.LookupString(1014468323), CompareMethod.Binary) > 1 Then
-                scanResult = _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).Refresh(Placeholder.ChartKind.MoneyFlow, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.MoneyFlow, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             ElseIf InStr(e.Parent.Tag, StringResources.LookupString(1014468337), CompareMethod.Binary) > 1 Then
-                ' Only this kind ignores the option checkbox, skips SetOption and sorts the bars
+                ' Only this kind ignores the option checkbox, skips SetPaused and sorts the bars
                 ' after refreshing.
-                scanResult = _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).Refresh(Placeholder.ChartKind.Macd, active, False)
-                _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).SortBars(True)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Macd, active, False)
+                _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).SortBars(True)
             ElseIf InStr(e.Parent.Tag, StringResources.LookupString(1014467436), CompareMethod.Binary) > 1 Then
-                _cacheStore.GetItemAt(idxTab).SetOption(My.Forms.OptionsDialog.OptionCheckBox.Checked)
-                scanResult = _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).Refresh(Placeholder.ChartKind.Volume, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                _cacheStore.GetItemAt(idxTab).SetPaused(My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Volume, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             ElseIf InStr(e.Parent.Tag, Config.CurrentKey, CompareMethod.Binary) > 1 Then
-                _cacheStore.GetItemAt(idxTab).SetOption(My.Forms.OptionsDialog.OptionCheckBox.Checked)
-                scanResult = _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).Refresh(Placeholder.ChartKind.Price, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                _cacheStore.GetItemAt(idxTab).SetPaused(My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Price, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             End If
 
             Display.Items.Sort()
@@ -49,10 +50,10 @@ Partial Friend NotInheritable Class MainForm
                 AppendLog(child)
             Next
 
-            AppendLog(e.Text & StringResources.LookupString(1014492795) & _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).Symbol & StringResources.LookupString(1014492677) & scanResult & StringResources.LookupString(1014495500))
+            AppendLog(e.Text & StringResources.LookupString(1014492795) & _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Symbol & StringResources.LookupString(1014492677) & scanResult & StringResources.LookupString(1014495500))
 
-            _cacheStore.GetItemAt(idxTab).GetHistory(e.Text).Save(True, String.Empty)
-            ShowNodeHistory(_cacheStore.GetItemAt(idxTab).GetHistory(e.Text), e)
+            _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Save(True, String.Empty)
+            ShowNodeHistory(_cacheStore.GetItemAt(idxTab).FindItemByName(e.Text), e)
             ' Controls and the cursor are restored only on this path. Any exception is rethrown
             ' wrapped, leaving the controls disabled and the cursor at AppStarting.
             EnableControls()
@@ -149,9 +150,9 @@ Partial Friend NotInheritable Class MainForm
         Else
             Label23.Text = minutes & StringResources.LookupString(1014467414) & seconds
         End If
-        Label20.Text = CStr(_cacheStore.GetItemAt(_currentIndex).GetProcessed())
+        Label20.Text = CStr(_cacheStore.GetItemAt(_currentIndex).GetBytesProcessed())
         ' The clock stops once the current list reports a ratio of 1.
-        If _cacheStore.GetItemAt(_currentIndex).GetRatio() = 1 Then
+        If _cacheStore.GetItemAt(_currentIndex).GetProgress() = 1 Then
             RefreshTimer.Enabled = False
         End If
 
@@ -206,26 +207,26 @@ Partial Friend NotInheritable Class MainForm
         ToolButtonThree.Enabled = True
         ToolButtonFour.Enabled = True
         ToolButtonFive.Enabled = True
-        FooterSplitButton.Enabled = True
+        SplitButton01.Enabled = True
         ToolSplitButton.Enabled = True
         MenuItemEight.Enabled = True
         MenuItemNine.Enabled = True
         ToolButtonSeven.Enabled = True
         Button02.Enabled = True
         Button03.Enabled = True
-        GetEditMenu.Enabled = True
-        GetExitItem.Enabled = True
-        GetPasteItem.Enabled = True
-        GetCheckItem.Enabled = True
-        GetViewMenu.Enabled = True
-        GetLogItem.Enabled = True
+        EditMenu.Enabled = True
+        ExitItem.Enabled = True
+        PasteItem.Enabled = True
+        CheckItem.Enabled = True
+        ViewMenu.Enabled = True
+        LogItem.Enabled = True
         ContextMenu.Enabled = True
         My.Application.DoEvents()
     End Sub
 
     ''' <summary>
     ''' This must cover the same controls as EnableControls. ToolButtonSix is left out because its
-    ''' state, together with FooterSplitButton, decides whether the form may close.
+    ''' state, together with SplitButton01, decides whether the form may close.
     ''' </summary>
     Private Sub DisableControls(ByVal message As String)
         AppendLog(message)
@@ -234,19 +235,19 @@ Partial Friend NotInheritable Class MainForm
         ToolButtonThree.Enabled = False
         ToolButtonFour.Enabled = False
         ToolButtonFive.Enabled = False
-        FooterSplitButton.Enabled = False
+        SplitButton01.Enabled = False
         ToolButtonSeven.Enabled = False
         ToolSplitButton.Enabled = False
         MenuItemEight.Enabled = False
         MenuItemNine.Enabled = False
         Button02.Enabled = False
         Button03.Enabled = False
-        GetEditMenu.Enabled = False
-        GetExitItem.Enabled = False
-        GetPasteItem.Enabled = False
-        GetCheckItem.Enabled = False
-        GetViewMenu.Enabled = False
-        GetLogItem.Enabled = False
+        EditMenu.Enabled = False
+        ExitItem.Enabled = False
+        PasteItem.Enabled = False
+        CheckItem.Enabled = False
+        ViewMenu.Enabled = False
+        LogItem.Enabled = False
         ContextMenu.Enabled = False
         My.Application.DoEvents()
     End Sub
@@ -262,14 +263,14 @@ Partial Friend NotInheritable Class MainForm
             _cacheStore = Nothing
         End If
 
-        ' Closing goes ahead only when ToolButtonSix is disabled and FooterSplitButton is enabled.
+        ' Closing goes ahead only when ToolButtonSix is disabled and SplitButton01 is enabled.
         ' In every other combination the user is asked about the running scan and this close
         ' attempt is cancelled.
-        If Not (Not ToolButtonSix.Enabled And FooterSplitButton.Enabled) Then
+        If Not (Not ToolButtonSix.Enabled And SplitButton01.Enabled) Then
             Dim formCloseHelp As String = MessageText.ScanBusyNote()
             ' When both buttons are disabled, a stop is already pending, so the stop-pending note
             ' replaces the busy note.
-            If Not ToolButtonSix.Enabled And Not FooterSplitButton.Enabled Then
+            If Not ToolButtonSix.Enabled And Not SplitButton01.Enabled Then
                 formCloseHelp = MessageText.StopPendingNote()
             End If
 
@@ -278,11 +279,11 @@ Partial Friend NotInheritable Class MainForm
             If MessageBox.Show(MessageText.CloseQuestion() & StringResources.LookupString(1014484588) & formCloseHelp, Config.AppTitle, MessageBoxButtons.YesNo, MessageBoxIcon.Exclamation) = Windows.Forms.DialogResult.Yes Then
 
                 ToolButtonSix.PerformClick()
-                FooterSplitButton.Enabled = True
+                SplitButton01.Enabled = True
 
             End If
             ' The close is cancelled whatever the answer. After Yes, the cancel button is clicked
-            ' and FooterSplitButton is enabled, so a later close can pass the check above once
+            ' and SplitButton01 is enabled, so a later close can pass the check above once
             ' ToolButtonSix is disabled.
             e.Cancel = True
 
@@ -308,7 +309,7 @@ Partial Friend NotInheritable Class MainForm
             SplitButton02.Enabled = False
 
             'Save the user Settings
-            My.Settings.chartType = tss_CB_Scanner.SelectedIndex
+            My.Settings.chartType = FilterCombo.SelectedIndex
             My.Settings.treeviewWidth = MainSplitter.SplitterDistance
 
             'Save the Dimensions of the window
@@ -345,20 +346,20 @@ Partial Friend NotInheritable Class MainForm
                     Dim totalStocks As Integer = 0
 
                     For i = 0 To _cacheStore.GetCount() - 1
-                        SearchText = SearchText & FileHelper.FormatName(_cacheStore.GetItemAt(i).GetTitle()) & StringResources.LookupString(1014468196)
+                        SearchText = SearchText & FileHelper.FormatName(_cacheStore.GetItemAt(i).GetFolderPath()) & StringResources.LookupString(1014468196)
 
                         Dim firstStock As Integer = 0
                         ' stocksOfList is the last index, so an empty list gives -1. The count
                         ' then shows 0 and the first and last names are skipped. For example, 25
                         ' histories give stocksOfList 24, a count of 25, and names at indexes 0
                         ' and 24.
-                        Dim stocksOfList As Integer = _cacheStore.GetItemAt(i).GetHistoryCount() - 1
+                        Dim stocksOfList As Integer = _cacheStore.GetItemAt(i).GetItemCount() - 1
                         SearchText = SearchText & StringResources.LookupString(1014466421) & (stocksOfList + 1) & StringResources.LookupString(1014468196)
                         totalStocks = totalStocks + (stocksOfList + 1)
 
                         If stocksOfList >= 0 Then
-                            SearchText = SearchText & _cacheStore.GetItemAt(i).GetHistoryAt(firstStock).Name & StringResources.LookupString(1014466307)
-                            SearchText = SearchText & _cacheStore.GetItemAt(i).GetHistoryAt(stocksOfList).Name & StringResources.LookupString(1014468196)
+                            SearchText = SearchText & _cacheStore.GetItemAt(i).GetItem(firstStock).Name & StringResources.LookupString(1014466307)
+                            SearchText = SearchText & _cacheStore.GetItemAt(i).GetItem(stocksOfList).Name & StringResources.LookupString(1014468196)
                         End If
 
                         SearchText &= StringResources.LookupString(1014485702)
@@ -428,11 +429,11 @@ Partial Friend NotInheritable Class MainForm
         Next
 
         s = New Series
-        m_Chart.Series.Add(StringResources.LookupString(1014466178))
+        ChartView.Series.Add(StringResources.LookupString(1014466178))
         ' Index 2 is the newly added series only when exactly two series already exist.
-        m_Chart.Series(2).Name = StringResources.LookupString(1014466190)
-        m_Chart.Series(2).ChartType = SeriesChartType.Line
-        m_Chart.Series(2).Points.DataBindY(b)
+        ChartView.Series(2).Name = StringResources.LookupString(1014466190)
+        ChartView.Series(2).ChartType = SeriesChartType.Line
+        ChartView.Series(2).Points.DataBindY(b)
 
 
     End Sub
@@ -523,23 +524,23 @@ Partial Friend NotInheritable Class MainForm
 
     Friend Sub UpdateChartForSelection(ByVal currentDate As String, ByVal m_symbol As String)
 
-        m_Chart.Series(StringResources.LookupString(1014489148)).Points.Clear()
-        m_Chart.Series(StringResources.LookupString(1014483352)).Points.Clear()
+        ChartView.Series(StringResources.LookupString(1014489148)).Points.Clear()
+        ChartView.Series(StringResources.LookupString(1014483352)).Points.Clear()
         ' A chart type must be selected before the series are drawn, so it defaults to the first
         ' entry.
-        If tss_CB_Scanner.SelectedIndex < 0 Then
-            tss_CB_Scanner.SelectedIndex = 0
+        If FilterCombo.SelectedIndex < 0 Then
+            FilterCombo.SelectedIndex = 0
         End If
 
-        m_Chart.ChartAreas(StringResources.LookupString(1014489148)).AxisX.ScaleView.Zoomable = True
-        m_Chart.ChartAreas(StringResources.LookupString(1014489148)).AxisY.ScaleView.Zoomable = True
-        m_Chart.ChartAreas(StringResources.LookupString(1014489148)).AxisX.ScaleView.ZoomReset(0)
-        m_Chart.ChartAreas(StringResources.LookupString(1014489148)).AxisY.ScaleView.ZoomReset(0)
-        m_Chart.ChartAreas(StringResources.LookupString(1014483352)).AxisX.ScaleView.ZoomReset(0)
-        m_Chart.ChartAreas(StringResources.LookupString(1014483352)).AxisY.ScaleView.ZoomReset(0)
+        ChartView.ChartAreas(StringResources.LookupString(1014489148)).AxisX.ScaleView.Zoomable = True
+        ChartView.ChartAreas(StringResources.LookupString(1014489148)).AxisY.ScaleView.Zoomable = True
+        ChartView.ChartAreas(StringResources.LookupString(1014489148)).AxisX.ScaleView.ZoomReset(0)
+        ChartView.ChartAreas(StringResources.LookupString(1014489148)).AxisY.ScaleView.ZoomReset(0)
+        ChartView.ChartAreas(StringResources.LookupString(1014483352)).AxisX.ScaleView.ZoomReset(0)
+        ChartView.ChartAreas(StringResources.LookupString(1014483352)).AxisY.ScaleView.ZoomReset(0)
 
         ' The vertical cursor moves in steps of 0.01.
-        m_Chart.ChartAreas(StringResources.LookupString(1014489148)).CursorY.Interval = 0.01
+        ChartView.ChartAreas(StringResources.LookupString(1014489148)).CursorY.Interval = 0.01
 
         ' For the current key, the action buttons are enabled only in the matching chart mode or
         ' for symbols listed in HistoricalSymbols. For any other key they are always enabled.
@@ -556,18 +557,18 @@ Partial Friend NotInheritable Class MainForm
                 Me.Label51.Visible = True
             End If
 
-            Me.GetContentPanel.Visible = True
+            Me.ContentPanel.Visible = True
 
         Else
             Me.ActionButtonOne.Enabled = True
             Me.ActionButtonSeven.Enabled = True
             Me.Label04.Visible = False
             Me.Label51.Visible = False
-            Me.GetContentPanel.Visible = False
+            Me.ContentPanel.Visible = False
         End If
 
-        m_Chart.ChartAreas(StringResources.LookupString(1014489148)).AxisX.LabelStyle.Format = StringResources.LookupString(1014487600)
-        m_Chart.ChartAreas(StringResources.LookupString(1014483352)).AxisX.LabelStyle.Format = StringResources.LookupString(1014487600)
+        ChartView.ChartAreas(StringResources.LookupString(1014489148)).AxisX.LabelStyle.Format = StringResources.LookupString(1014487600)
+        ChartView.ChartAreas(StringResources.LookupString(1014483352)).AxisX.LabelStyle.Format = StringResources.LookupString(1014487600)
         ResetLegend()
 
 
@@ -582,36 +583,36 @@ Partial Friend NotInheritable Class MainForm
     Private Sub ApplyChartType()
 
         'Set the chart type of the primary series.
-        m_Chart.BeginInit()
-        If tss_CB_Scanner.Text = StringResources.LookupString(1014466216) Then
-            m_Chart.Series(StringResources.LookupString(1014489148)).ChartType = SeriesChartType.Stock
+        ChartView.BeginInit()
+        If FilterCombo.Text = StringResources.LookupString(1014466216) Then
+            ChartView.Series(StringResources.LookupString(1014489148)).ChartType = SeriesChartType.Stock
         Else
-            If tss_CB_Scanner.Text = StringResources.LookupString(1014466226) Then
-                m_Chart.Series(StringResources.LookupString(1014489148)).ChartType = SeriesChartType.Candlestick
+            If FilterCombo.Text = StringResources.LookupString(1014466226) Then
+                ChartView.Series(StringResources.LookupString(1014489148)).ChartType = SeriesChartType.Candlestick
             Else
-                m_Chart.Series(StringResources.LookupString(1014489148)).ChartType = SeriesChartType.Line
+                ChartView.Series(StringResources.LookupString(1014489148)).ChartType = SeriesChartType.Line
             End If
 
 
         End If
 
-        m_Chart.Series(StringResources.LookupString(1014483352))(StringResources.LookupString(1014466239)) = StringResources.LookupString(1014466128)
+        ChartView.Series(StringResources.LookupString(1014483352))(StringResources.LookupString(1014466239)) = StringResources.LookupString(1014466128)
 
-        m_Chart.EndInit()
+        ChartView.EndInit()
     End Sub
 
     Private Sub ResetLegend()
         ' The list is cleared first because this runs on every selection. Cells are addressed by
         ' position, so the order of the five cells matters.
-        m_Chart.Legends(StringResources.LookupString(1014490082)).CustomItems.Clear()
-        m_Chart.Legends(StringResources.LookupString(1014490082)).CustomItems.Add(New LegendItem(StringResources.LookupString(1014468179), Color.Red, String.Empty))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems.Clear()
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems.Add(New LegendItem(StringResources.LookupString(1014468179), Color.Red, String.Empty))
 
         'Adding legend items
-        m_Chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, StringResources.LookupString(1014469218), System.Drawing.ContentAlignment.MiddleLeft))
-        m_Chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, String.Empty, System.Drawing.ContentAlignment.MiddleLeft))
-        m_Chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Image, String.Empty, System.Drawing.ContentAlignment.MiddleRight))
-        m_Chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, String.Empty, System.Drawing.ContentAlignment.MiddleRight))
-        m_Chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, String.Empty, System.Drawing.ContentAlignment.MiddleLeft))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, StringResources.LookupString(1014469218), System.Drawing.ContentAlignment.MiddleLeft))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, String.Empty, System.Drawing.ContentAlignment.MiddleLeft))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Image, String.Empty, System.Drawing.ContentAlignment.MiddleRight))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, String.Empty, System.Drawing.ContentAlignment.MiddleRight))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, String.Empty, System.Drawing.ContentAlignment.MiddleLeft))
 
     End Sub
 

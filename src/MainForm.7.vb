@@ -11,18 +11,18 @@ Partial Friend NotInheritable Class MainForm
         Dim lowValue, highValue, openValue As Single
         Dim lastDate As DateTime
         Dim lastClose, changePercent As Decimal
-        Dim pointCount As Integer = CInt(chart.Series(StringResources.LookupString(1014489148)).Points.Count)
+        Dim pointCount As Integer = CInt(ChartView.Series(StringResources.LookupString(1014489148)).Points.Count)
         ' Two points are needed, because the change compares the last close with the one before
         ' it.
         If pointCount < 2 Then Exit Sub
         ' YValues(3) is the close, following the High, Low, Open, Close order used when the points
         ' are added.
-        previousClose = CDec(chart.Series(StringResources.LookupString(1014489148)).Points(pointCount - 2).YValues(3))
-        lastClose = CDec(chart.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(3))
+        previousClose = CDec(ChartView.Series(StringResources.LookupString(1014489148)).Points(pointCount - 2).YValues(3))
+        lastClose = CDec(ChartView.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(3))
 
-        openValue = CSng(chart.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(2))
-        highValue = CSng(chart.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(0))
-        lowValue = CSng(chart.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(1))
+        openValue = CSng(ChartView.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(2))
+        highValue = CSng(ChartView.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(0))
+        lowValue = CSng(ChartView.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).YValues(1))
         change = lastClose - previousClose
         ' For example, a previous close of 200 and a last close of 190 give a change of -10 and -5
         ' percent. A previous close of zero makes this Decimal division throw
@@ -33,28 +33,28 @@ Partial Friend NotInheritable Class MainForm
 
 
         If changePercent < 0 Then
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).ForeColor = Color.Red
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(2).Image = Config.ImageFolder & StringResources.LookupString(1014466138)
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).ForeColor = Color.Red
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).ForeColor = Color.Red
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(2).Image = Config.ImageFolder & StringResources.LookupString(1014466138)
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).ForeColor = Color.Red
         ElseIf changePercent > 0 Then
             ' Only a rise gets the sign prefix. A zero change is shown in dark orange with no
             ' prefix.
             sign = StringResources.LookupString(1014495995)
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).ForeColor = Color.Green
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(2).Image = Config.ImageFolder & StringResources.LookupString(1014466167)
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).ForeColor = Color.Green
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).ForeColor = Color.Green
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(2).Image = Config.ImageFolder & StringResources.LookupString(1014466167)
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).ForeColor = Color.Green
         Else
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).ForeColor = Color.DarkOrange
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(2).Image = Config.ImageFolder & StringResources.LookupString(1014466066)
-            chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).ForeColor = Color.DarkOrange
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).ForeColor = Color.DarkOrange
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(2).Image = Config.ImageFolder & StringResources.LookupString(1014466066)
+            ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).ForeColor = Color.DarkOrange
         End If
 
 
-        lastDate = DateTime.FromOADate(chart.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).XValue)
-        chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(0).Text = StringResources.LookupString(1014466099) & symbol & StringResources.LookupString(1014466099) & lastDate.ToString(StringResources.LookupString(1014468566)) & StringResources.LookupString(1014481655) & lastDate.ToString(StringResources.LookupString(1014487600))
-        chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(1).Text = lastClose.ToString(StringResources.LookupString(1014497059))
-        chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).Text = change.ToString(StringResources.LookupString(1014497083))
-        chart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).Text = StringResources.LookupString(1014465771) & sign & changePercent.ToString(StringResources.LookupString(1014497083)) & StringResources.LookupString(1014496976)
+        lastDate = DateTime.FromOADate(ChartView.Series(StringResources.LookupString(1014489148)).Points(pointCount - 1).XValue)
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(0).Text = StringResources.LookupString(1014466099) & symbol & StringResources.LookupString(1014466099) & lastDate.ToString(StringResources.LookupString(1014468566)) & StringResources.LookupString(1014481655) & lastDate.ToString(StringResources.LookupString(1014487600))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(1).Text = lastClose.ToString(StringResources.LookupString(1014497059))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(3).Text = change.ToString(StringResources.LookupString(1014497083))
+        ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(4).Text = StringResources.LookupString(1014465771) & sign & changePercent.ToString(StringResources.LookupString(1014497083)) & StringResources.LookupString(1014496976)
 
     End Sub
 
@@ -104,29 +104,29 @@ Partial Friend NotInheritable Class MainForm
                     ' whose date has no time part can match. Entries with no bar on that day are
                     ' skipped and do not move startIndex.
                     If points(pointIndex).XValue = entryDay Then
-                        chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014469242)
-                        chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImageTransparentColor = Color.White
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014469242)
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImageTransparentColor = Color.White
                         ' Tooltips are appended with &=, so several events on one day stack in one
                         ' tooltip. MarkerImage keeps only the last assignment.
-                        If entry.Code = StringResources.LookupString(1014466976) OrElse entry.Code = StringResources.LookupString(1014466986) OrElse entry.Code = StringResources.LookupString(1014466996) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Floor & StringResources.LookupString(1014496995) & entry.PercentPaid.ToString(StringResources.LookupString(1014497083)) & StringResources.LookupString(1014466110)
+                        If entry.Code = StringResources.LookupString(1014466976) OrElse entry.Code = StringResources.LookupString(1014466986) OrElse entry.Code = StringResources.LookupString(1014466996) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Floor & StringResources.LookupString(1014496995) & entry.PercentPaid.ToString(StringResources.LookupString(1014497083)) & StringResources.LookupString(1014466110)
                         ' This also marks the volume series at the same index. That relies on both
                         ' series holding one point per bar in the same order, as the loaders add
                         ' them.
-                        If entry.Code = StringResources.LookupString(1014464968) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014469146) : chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.AdjustmentText & StringResources.LookupString(1014467621) & entry.Category & StringResources.LookupString(1014484596) : chart.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerStyle = MarkerStyle.Triangle : chart.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerColor = Color.Yellow : chart.Series(StringResources.LookupString(1014483352)).Points(pointIndex).ToolTip &= StringResources.LookupString(1014464978) & MessageText.AdjustmentText & StringResources.LookupString(1014467691) & entry.Adjustment & StringResources.LookupString(1014484596)
-                        If entry.Code = StringResources.LookupString(1014464990) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014465000) : chart.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerImageTransparentColor = Color.White : chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.AdjustmentText & StringResources.LookupString(1014467621) & entry.Category & StringResources.LookupString(1014484596) : chart.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerStyle = MarkerStyle.Triangle : chart.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerColor = Color.Yellow : chart.Series(StringResources.LookupString(1014483352)).Points(pointIndex).ToolTip &= StringResources.LookupString(1014464978) & MessageText.AdjustmentText & StringResources.LookupString(1014467691) & entry.Adjustment & StringResources.LookupString(1014484596)
+                        If entry.Code = StringResources.LookupString(1014464968) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014469146) : ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.AdjustmentText & StringResources.LookupString(1014467621) & entry.Category & StringResources.LookupString(1014484596) : ChartView.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerStyle = MarkerStyle.Triangle : ChartView.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerColor = Color.Yellow : ChartView.Series(StringResources.LookupString(1014483352)).Points(pointIndex).ToolTip &= StringResources.LookupString(1014464978) & MessageText.AdjustmentText & StringResources.LookupString(1014467691) & entry.Adjustment & StringResources.LookupString(1014484596)
+                        If entry.Code = StringResources.LookupString(1014464990) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014465000) : ChartView.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerImageTransparentColor = Color.White : ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.AdjustmentText & StringResources.LookupString(1014467621) & entry.Category & StringResources.LookupString(1014484596) : ChartView.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerStyle = MarkerStyle.Triangle : ChartView.Series(StringResources.LookupString(1014483352)).Points(pointIndex).MarkerColor = Color.Yellow : ChartView.Series(StringResources.LookupString(1014483352)).Points(pointIndex).ToolTip &= StringResources.LookupString(1014464978) & MessageText.AdjustmentText & StringResources.LookupString(1014467691) & entry.Adjustment & StringResources.LookupString(1014484596)
                         If entry.Code = StringResources.LookupString(1014464909) OrElse entry.Code = StringResources.LookupString(1014467006) Then
                             If entry.Code = StringResources.LookupString(1014467006) Then
-                                chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Floor & StringResources.LookupString(1014496995) & entry.PercentPaid.ToString(StringResources.LookupString(1014497083)) & StringResources.LookupString(1014466110)
+                                ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Floor & StringResources.LookupString(1014496995) & entry.PercentPaid.ToString(StringResources.LookupString(1014497083)) & StringResources.LookupString(1014466110)
                             Else
-                                chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Reference & StringResources.LookupString(1014484596)
+                                ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Reference & StringResources.LookupString(1014484596)
                             End If
-                            chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464919)
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464919)
                         End If
-                        If entry.Code = StringResources.LookupString(1014464957) OrElse entry.Code = StringResources.LookupString(1014464839) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Reference & StringResources.LookupString(1014484596) : chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464849)
-                        If entry.Code = StringResources.LookupString(1014464881) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Reference & StringResources.LookupString(1014484596) : chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464891)
-                        If entry.Code = StringResources.LookupString(1014464792) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.CeilingText & StringResources.LookupString(1014467621) & entry.Ceiling & StringResources.LookupString(1014464802) : chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464811)
-                        If entry.Code = StringResources.LookupString(1014464717) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.CeilingText & StringResources.LookupString(1014467621) & entry.Ceiling & StringResources.LookupString(1014464727) & MessageText.LimitText & StringResources.LookupString(1014467621) & entry.Limit & StringResources.LookupString(1014484596) : chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464737)
-                        If entry.Code = StringResources.LookupString(1014464646) OrElse entry.Code = StringResources.LookupString(1014464656) OrElse entry.Code = StringResources.LookupString(1014464666) OrElse entry.Code = StringResources.LookupString(1014464676) Then chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.CeilingText & StringResources.LookupString(1014467621) & entry.Ceiling & StringResources.LookupString(1014464727) & MessageText.LimitText & StringResources.LookupString(1014467621) & entry.Limit & StringResources.LookupString(1014467668) & entry.Reference & StringResources.LookupString(1014484596) : chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464686)
+                        If entry.Code = StringResources.LookupString(1014464957) OrElse entry.Code = StringResources.LookupString(1014464839) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Reference & StringResources.LookupString(1014484596) : ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464849)
+                        If entry.Code = StringResources.LookupString(1014464881) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & entry.Reference & StringResources.LookupString(1014484596) : ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464891)
+                        If entry.Code = StringResources.LookupString(1014464792) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.CeilingText & StringResources.LookupString(1014467621) & entry.Ceiling & StringResources.LookupString(1014464802) : ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464811)
+                        If entry.Code = StringResources.LookupString(1014464717) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.CeilingText & StringResources.LookupString(1014467621) & entry.Ceiling & StringResources.LookupString(1014464727) & MessageText.LimitText & StringResources.LookupString(1014467621) & entry.Limit & StringResources.LookupString(1014484596) : ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464737)
+                        If entry.Code = StringResources.LookupString(1014464646) OrElse entry.Code = StringResources.LookupString(1014464656) OrElse entry.Code = StringResources.LookupString(1014464666) OrElse entry.Code = StringResources.LookupString(1014464676) Then ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).ToolTip &= entry.Name & StringResources.LookupString(1014467691) & MessageText.CeilingText & StringResources.LookupString(1014467621) & entry.Ceiling & StringResources.LookupString(1014464727) & MessageText.LimitText & StringResources.LookupString(1014467621) & entry.Limit & StringResources.LookupString(1014467668) & entry.Reference & StringResources.LookupString(1014484596) : ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).MarkerImage = Config.ImageFolder & StringResources.LookupString(1014464686)
 
                         startIndex = pointIndex
                         Exit For
@@ -156,7 +156,7 @@ Partial Friend NotInheritable Class MainForm
                 Dim groupName As String = Split(CStr(node.Parent.Tag), StringResources.LookupString(1014484171))(1)
                 Dim itemIndex As Integer = Convert.ToInt16(Split(CStr(node.Parent.Tag), StringResources.LookupString(1014484171))(2))
 
-                Dim history As PriceHistory = _cacheStore.GetItemAt(itemIndex).GetHistory(node.Text)
+                Dim history As PriceHistory = _cacheStore.GetItemAt(itemIndex).FindItemByName(node.Text)
                 history.LoadAllBars()
                 UpdateChartForSelection(groupName, node.Text)
 
@@ -174,17 +174,17 @@ Partial Friend NotInheritable Class MainForm
                     For j As Integer = 0 To history.EstimateRecords - 1 - offset
                         ' Points(j) below addresses the point just added, so the series must be
                         ' empty when this loop starts.
-                        chart.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(j + offset).BarDate, history.GetBar(j + offset).High)
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(j + offset).Timestamp, history.GetBar(j + offset).ValueC)
                         ' Y values are stored as High, Low, Open, Close. The point is created with
                         ' High as value 0, and the rest are filled in by index.
-                        chart.Series(StringResources.LookupString(1014489148)).Points(j).YValues(1) = history.GetBar(j + offset).Low
-                        chart.Series(StringResources.LookupString(1014489148)).Points(j).YValues(2) = history.GetBar(j + offset).Open
-                        chart.Series(StringResources.LookupString(1014489148)).Points(j).YValues(3) = history.GetBar(j + offset).Close
-                        chart.Series(StringResources.LookupString(1014489148)).Points(j)(StringResources.LookupString(1014466820)) = StringResources.LookupString(1014466839)
-                        chart.Series(StringResources.LookupString(1014489148)).Points(j)(StringResources.LookupString(1014466851)) = StringResources.LookupString(1014466872)
-                        chart.Series(StringResources.LookupString(1014489148)).Points(j).Color = Color.DarkSlateGray
-                        chart.Series(StringResources.LookupString(1014489148)).Points(j).BorderColor = Color.Black
-                        chart.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(j + offset).BarDate, history.GetBar(j + offset).Volume)
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(1) = history.GetBar(j + offset).ValueD
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(2) = history.GetBar(j + offset).ValueB
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(3) = history.GetBar(j + offset).ValueE
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j)(StringResources.LookupString(1014466820)) = StringResources.LookupString(1014466839)
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j)(StringResources.LookupString(1014466851)) = StringResources.LookupString(1014466872)
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).Color = Color.DarkSlateGray
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).BorderColor = Color.Black
+                        ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(j + offset).Timestamp, history.GetBar(j + offset).ValueG)
                     Next
 
                 End If
@@ -192,7 +192,7 @@ Partial Friend NotInheritable Class MainForm
                 If history.EstimateRecords > 0 Then
                     ' Events are marked only from the first drawn bar's day, so events before the
                     ' visible window get no marker.
-                    MarkPointsFrom(node.Text, groupName, CInt(history.GetBar(offset).GetDate.ToOADate), chart.Series(StringResources.LookupString(1014489148)).Points)
+                    MarkPointsFrom(node.Text, groupName, CInt(history.GetBar(offset).GetTimestamp.ToOADate), ChartView.Series(StringResources.LookupString(1014489148)).Points)
                     UpdateLegendTrend(node.Text)
                 End If
 
@@ -223,7 +223,7 @@ Partial Friend NotInheritable Class MainForm
                 Dim groupName As String = Split(CStr(node.Parent.Tag), StringResources.LookupString(1014484171))(1)
                 Dim itemIndex As Integer = Convert.ToInt16(Split(CStr(node.Parent.Tag), StringResources.LookupString(1014484171))(2))
 
-                Dim history As PriceHistory = _cacheStore.GetItemAt(itemIndex).GetHistory(node.Text)
+                Dim history As PriceHistory = _cacheStore.GetItemAt(itemIndex).FindItemByName(node.Text)
                 history.LoadAllBars()
                 UpdateChartForSelection(groupName, node.Text)
 
@@ -236,12 +236,12 @@ Partial Friend NotInheritable Class MainForm
                     For barIndex = 0 To history.EstimateRecords - 1
                         ' The test is strictly later than fromDay, so a bar dated on fromDate
                         ' itself is not drawn.
-                        If history.GetBar(barIndex).BarDate.ToOADate > fromDay Then
-                            chart.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(barIndex).BarDate, history.GetBar(barIndex).High)
-                            chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(1) = history.GetBar(barIndex).Low
-                            chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(2) = history.GetBar(barIndex).Open
-                            chart.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(3) = history.GetBar(barIndex).Close
-                            chart.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(barIndex).BarDate, history.GetBar(barIndex).Volume)
+                        If history.GetBar(barIndex).Timestamp.ToOADate > fromDay Then
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(barIndex).Timestamp, history.GetBar(barIndex).ValueC)
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(1) = history.GetBar(barIndex).ValueD
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(2) = history.GetBar(barIndex).ValueB
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(3) = history.GetBar(barIndex).ValueE
+                            ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(barIndex).Timestamp, history.GetBar(barIndex).ValueG)
                             pointIndex += 1
                         End If
                     Next
@@ -249,7 +249,7 @@ Partial Friend NotInheritable Class MainForm
 
                 ' These calls run even when nothing was drawn. UpdateLegendTrend returns early
                 ' below two points, and MarkPointsFrom finds no point to match.
-                MarkPointsFrom(node.Text, groupName, fromDay, chart.Series(StringResources.LookupString(1014489148)).Points)
+                MarkPointsFrom(node.Text, groupName, fromDay, ChartView.Series(StringResources.LookupString(1014489148)).Points)
                 UpdateLegendTrend(node.Text)
 
                 history.ClearBars()

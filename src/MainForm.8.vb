@@ -141,13 +141,13 @@ Partial Friend Class MainForm
     Private Sub OnLinkClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Three menu items open the same help address, and any sender not listed opens the home
         ' address.
-        If sender Is GetLanguageItem Then
+        If sender Is LanguageItem Then
             Process.Start(Config.HelpAddress)
-        ElseIf sender Is GetThemeItem Then
+        ElseIf sender Is ThemeItem Then
             Process.Start(Config.HelpAddress)
-        ElseIf sender Is GetTabItem Then
+        ElseIf sender Is TabItem Then
             Process.Start(Config.HelpAddress)
-        ElseIf sender Is GetPrintSetupItem Then
+        ElseIf sender Is PrintSetupItem Then
             Process.Start(StringResources.LookupString(1014465491))
         Else
             Process.Start(Config.HomeAddress)
@@ -156,7 +156,7 @@ Partial Friend Class MainForm
 
     Private Sub OnLaunchClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' The splash is hidden first so it does not stay up behind the modal welcome dialog.
-        AppContext.Forms.SplashForm.Hide()
+        My.Forms.SplashForm.Hide()
         If HasChanges Then
             Dim welcome As New WelcomeForm
             welcome.ShowDialog()
@@ -186,11 +186,11 @@ Partial Friend Class MainForm
         If e.AxisName = AxisName.X Then
             'Update date
             Dim myDate As Date = Date.FromOADate(NewPosition)
-            GetInfoLabel.Text = myDate.ToShortDateString
-            DateTimePicker2.Text = myDate.ToShortDateString
+            InfoLabel.Text = myDate.ToShortDateString
+            PositionStatus.Text = myDate.ToShortDateString
         Else
-            MinTextBox.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
-            GetEncodingStatus.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
+            DetailLabel.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
+            EncodingStatus.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
         End If
 
     End Sub
@@ -263,7 +263,7 @@ Partial Friend Class MainForm
 
     Private Sub NavigateToHtml(ByVal path As String, ByVal name As String, ByVal QIDS As String)
         Dim cipher As New RijndaelCipher(16)
-        MiniBrowse.Navigate(path & StringResources.LookupString(1014485711) & Config.ServerAddress & StringResources.LookupString(1014465196) & cipher.Encrypt(Config.UserKey) & StringResources.LookupString(1014465208) & name & StringResources.LookupString(1014465095) & QIDS)
+        PageBrowser.Navigate(path & StringResources.LookupString(1014485711) & Config.ServerAddress & StringResources.LookupString(1014465196) & cipher.Encrypt(Config.UserKey) & StringResources.LookupString(1014465208) & name & StringResources.LookupString(1014465095) & QIDS)
     End Sub
 
     Private Sub OnRefreshClick2(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -276,11 +276,11 @@ Partial Friend Class MainForm
                 cursorChanged = True
             End If
             If MainTabs.SelectedIndex = 0 AndAlso GetViewMode() = StringResources.LookupString(1014484531) Then
-                PriceChart.Legends(StringResources.LookupString(1014490082)).CustomItems.Clear()
+                ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems.Clear()
                 ' The legend is reset to a single red custom item, shown while the refresh below
                 ' runs.
-                PriceChart.Legends(StringResources.LookupString(1014490082)).CustomItems.Add(New LegendItem(StringResources.LookupString(1014468179), Color.Red, String.Empty))
-                PriceChart.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, StringResources.LookupString(1014465108), ContentAlignment.MiddleLeft))
+                ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems.Add(New LegendItem(StringResources.LookupString(1014468179), Color.Red, String.Empty))
+                ChartView.Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells.Add(New LegendCell(LegendCellType.Text, StringResources.LookupString(1014465108), ContentAlignment.MiddleLeft))
             End If
             ' Lets the wait cursor and the new legend paint before the refresh blocks the UI
             ' thread.
@@ -329,25 +329,25 @@ Partial Friend Class MainForm
     ''' </summary>
     Private Sub OnShowBrowserView(ByVal sender As System.Object, ByVal e As System.EventArgs)
         MainTabs.Visible = True
-        MiniBrowse.Visible = False
-        UserDataList.Visible = False
+        PageBrowser.Visible = False
+        Button04.Visible = False
 
-        MiniBrowse.ScrollBarsEnabled = False
+        PageBrowser.ScrollBarsEnabled = False
         DetailSplitter.Panel2Collapsed = False
     End Sub
 
     Private Sub OnSearchKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
         If (e.KeyCode = Keys.Return) Then
             Dim myStr As String
-            myStr = Trim(StockSymbolBox.Text)
-            If StockSymbolBox.Text.IndexOf(StringResources.LookupString(1014492795)) >= 0 Then
+            myStr = Trim(ToolTextBox.Text)
+            If ToolTextBox.Text.IndexOf(StringResources.LookupString(1014492795)) >= 0 Then
                 ' The part up to the separator is trimmed and upper-cased, and the text from three
                 ' characters past the separator's start is kept as typed. Fewer than three
                 ' characters from the separator to the end makes Substring throw.
-                myStr = Trim(StockSymbolBox.Text.Substring(0, StockSymbolBox.Text.IndexOf(StringResources.LookupString(1014492795)) + 1))
-                StockSymbolBox.Text = myStr.ToUpper & StringResources.LookupString(1014492795) & StockSymbolBox.Text.Substring(StockSymbolBox.Text.IndexOf(StringResources.LookupString(1014492795)) + 3, StockSymbolBox.Text.Length - StockSymbolBox.Text.IndexOf(StringResources.LookupString(1014492795)) - 3)
+                myStr = Trim(ToolTextBox.Text.Substring(0, ToolTextBox.Text.IndexOf(StringResources.LookupString(1014492795)) + 1))
+                ToolTextBox.Text = myStr.ToUpper & StringResources.LookupString(1014492795) & ToolTextBox.Text.Substring(ToolTextBox.Text.IndexOf(StringResources.LookupString(1014492795)) + 3, ToolTextBox.Text.Length - ToolTextBox.Text.IndexOf(StringResources.LookupString(1014492795)) - 3)
             Else
-                StockSymbolBox.Text = myStr.ToUpper
+                ToolTextBox.Text = myStr.ToUpper
             End If
             ' The tree is searched with the trimmed head in myStr, not with the rebuilt box text.
             NavigationTree.SelectedNode = FileHelper.FindNode(myStr, NavigationTree.Nodes)
@@ -359,30 +359,30 @@ Partial Friend Class MainForm
     Private Sub OnLoadDeferred(ByVal sender As System.Object, ByVal e As System.EventArgs)
         ' Queued with BeginInvoke so SelectAll runs after the current event has been handled,
         ' rather than inside it.
-        Me.BeginInvoke(New Action(Sub() StockSymbolBox.SelectAll()))
+        Me.BeginInvoke(New Action(Sub() ToolTextBox.SelectAll()))
     End Sub
 
     Private Sub OnBrowserNavigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs)
         ' URLs without the marker switch the window to a full-page browser layout.
-        If MiniBrowse.Url.ToString.IndexOf(StringResources.LookupString(1014465125)) = -1 Then
+        If PageBrowser.Url.ToString.IndexOf(StringResources.LookupString(1014465125)) = -1 Then
             MainTabs.Visible = False
-            MiniBrowse.Dock = DockStyle.Fill
-            UserDataList.Visible = True
-            MiniBrowse.ScrollBarsEnabled = True
+            PageBrowser.Dock = DockStyle.Fill
+            Button04.Visible = True
+            PageBrowser.ScrollBarsEnabled = True
             DetailSplitter.Panel2Collapsed = True
             ' PendingText must not be Nothing here, or IndexOf throws. The match is by substring,
             ' so a URL already contained in the text is not appended again.
-            If PendingText.IndexOf(MiniBrowse.Url.ToString) = -1 Then
-                PendingText = PendingText & StringResources.LookupString(1014465024) & MiniBrowse.Url.ToString & StringResources.LookupString(1014468196)
+            If PendingText.IndexOf(PageBrowser.Url.ToString) = -1 Then
+                PendingText = PendingText & StringResources.LookupString(1014465024) & PageBrowser.Url.ToString & StringResources.LookupString(1014468196)
             End If
         End If
     End Sub
 
     Private Sub OnBrowserNavigatedRecordUrl(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs)
-        ' Same recording rule as OnBrowserNavigated, but for ReportBrowser and with its own marker
+        ' Same recording rule as OnBrowserNavigated, but for WebBrowser02 and with its own marker
         ' and prefix.
-        If ReportBrowser.Url.ToString.IndexOf(StringResources.LookupString(1014465044)) = -1 AndAlso PendingText.IndexOf(ReportBrowser.Url.ToString) = -1 Then
-            PendingText = PendingText & StringResources.LookupString(1014465082) & ReportBrowser.Url.ToString & StringResources.LookupString(1014468196)
+        If WebBrowser02.Url.ToString.IndexOf(StringResources.LookupString(1014465044)) = -1 AndAlso PendingText.IndexOf(WebBrowser02.Url.ToString) = -1 Then
+            PendingText = PendingText & StringResources.LookupString(1014465082) & WebBrowser02.Url.ToString & StringResources.LookupString(1014468196)
         End If
     End Sub
 
@@ -414,8 +414,8 @@ Partial Friend Class MainForm
     End Sub
 
     Private Sub OnHomeClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        MonthlyPayDays1.Navigate(StringResources.LookupString(1014480201))
-        Panel2.Visible = False
+        WebBrowser03.Navigate(StringResources.LookupString(1014480201))
+        Panel01.Visible = False
     End Sub
 
 End Class
