@@ -1,9 +1,10 @@
 ''' <summary>
 ''' Second part of Placeholder: the chart-folder kinds. A folder kind (SetMode 0 to 4) and the kind
 ''' ProcessNode passes to PriceHistory.Refresh for the same folder share a value, and each value
-''' Refresh acts on is one of those. Best and Fetcher are the defaults of ConversionJob and
-''' PriceHistory, and both download through QuoteFetcher. Currency has no source of its own, so
-''' Refresh rejects it.
+''' Refresh acts on is one of those: stock folders download through QuoteFetcher (Fetcher, also
+''' the default of PriceHistory and, as Best, of ConversionJob), index folders through
+''' QuoteDownloader, and fund and custom folders hold manual and imported bars that Refresh does
+''' not download. Currency has none of these, so Refresh rejects it.
 ''' </summary>
 Partial Friend NotInheritable Class Placeholder
     Friend Enum ChartKind
