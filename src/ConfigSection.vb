@@ -17,7 +17,7 @@ Friend NotInheritable Class ConfigSection
 
         ' All three conditions must hold. Otherwise Entries is an empty array rather than Nothing,
         ' so its Length can always be read.
-        If (inTableSource = StringResources.LookupString(1014483309)) AndAlso (Not inTableName.StartsWith(StringResources.LookupString(1014483327))) AndAlso AppContext.Current().MainForm().RealtimeCheckBox().Checked Then
+        If (inTableSource = StringResources.LookupString(1014483309)) AndAlso (Not inTableName.StartsWith(StringResources.LookupString(1014483327))) AndAlso My.Forms.MainForm.CheckBox01.Checked Then
             LoadEntries()
         Else
             ReDim Entries(-1)
@@ -29,10 +29,10 @@ Friend NotInheritable Class ConfigSection
         Dim sArr() As String
         Dim svpArr() As String
 
-        ' Parsing runs under the app culture. The Finally then sets the license checker's default
-        ' culture, not whatever was in place before the call.
-        Thread.CurrentThread.CurrentCulture = AppContext.Current().MainForm().appCulture
-        Thread.CurrentThread.CurrentUICulture = AppContext.Current().MainForm().appCulture
+        ' Parsing runs under the app culture. The Finally then sets the user's culture (Config.Culture),
+        ' not whatever was in place before the call.
+        Thread.CurrentThread.CurrentCulture = My.Forms.MainForm.FixedCulture
+        Thread.CurrentThread.CurrentUICulture = My.Forms.MainForm.FixedCulture
 
         Try
             ' The reply is split on LF, and the last piece, the text after the final line break,
@@ -59,8 +59,8 @@ Friend NotInheritable Class ConfigSection
         Catch ex As Exception
             MessageBox.Show("Keine Echtzeitdaten!")
         Finally
-            Thread.CurrentThread.CurrentCulture = AppContext.Current().MainForm().licenseChecker.DefaultCulture
-            Thread.CurrentThread.CurrentUICulture = AppContext.Current().MainForm().licenseChecker.DefaultCulture
+            Thread.CurrentThread.CurrentCulture = My.Forms.MainForm.Config.Culture
+            Thread.CurrentThread.CurrentUICulture = My.Forms.MainForm.Config.Culture
         End Try
 
     End Sub
@@ -72,11 +72,11 @@ Friend NotInheritable Class ConfigSection
     ''' </summary>
     Friend Function FetchText() As String
         Dim clientId, result As String
-        Dim userName As String = AppContext.Current().MainForm().licenseChecker.UserName
+        Dim userName As String = My.Forms.MainForm.Config.UserName
         Dim serverUrl As String
-        Dim password As String = AppContext.Current().MainForm().licenseChecker.Password
-        serverUrl = AppContext.Current().MainForm().licenseChecker.ServerUrl
-        clientId = AppContext.Current().MainForm().licenseChecker.MachineId
+        Dim password As String = My.Forms.MainForm.Config.Password
+        serverUrl = My.Forms.MainForm.Config.ServerUrl
+        clientId = My.Forms.MainForm.Config.MachineId
         Dim postBytes() As Byte
         Dim utf8 As UTF8Encoding
         Dim decryptor, encryptor As RijndaelCipher

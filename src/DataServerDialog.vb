@@ -1,6 +1,6 @@
 Friend NotInheritable Class DataServerDialog
 
-    Private MarkerHosts As AppSettings = AppContext.Current.Session.licenseChecker
+    Private MarkerHosts As AppSettings = My.Forms.MainForm.Config
 
     Private Sub btnOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click
         ' Saving needs the disclaimer box ticked. Otherwise the box is made bold on yellow, and
@@ -10,7 +10,7 @@ Friend NotInheritable Class DataServerDialog
             ' The display text is stored, not the index. The Load handler compares the session's
             ' lastSelection with the literal "Financial Modeling Prep", so combo item texts must
             ' stay in step with it.
-            FileHelper.WriteText(AppContext.Current.Session.recentFilePath, Me.DataServerCombo.Text)
+            FileHelper.WriteText(My.Forms.MainForm.Title, Me.DataServerCombo.Text)
             Me.Close()
         Else
             MessageBox.Show(MessageText.WarningMarketDataServer)
@@ -36,8 +36,8 @@ Friend NotInheritable Class DataServerDialog
 
 
     Private Sub btnYahooExchanges_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles YahooExchangesButton.Click
-        AppContext.Current.OptionDetailsForm.ShowDialog()
-        AppContext.Current.OptionDetailsForm.Dispose()
+        My.Forms.OptionDetailsForm.ShowDialog()
+        My.Forms.OptionDetailsForm.Dispose()
     End Sub
 
 
@@ -167,7 +167,7 @@ Friend NotInheritable Class DataServerDialog
             Me.DisclaimerCheck.Checked = True
         End If
 
-        If AppContext.Current.Session.lastSelection = "Financial Modeling Prep" Then
+        If My.Forms.MainForm.FooterText = "Financial Modeling Prep" Then
             Me.DataServerCombo.SelectedIndex = 1
         End If
 
@@ -188,8 +188,8 @@ Friend NotInheritable Class DataServerDialog
         If Me.DataServerCombo.Text = "Financial Modeling Prep" Then
             If Me.DisclaimerCheck.Checked = True Then
                 If MarkerHosts.hFmpDisclaimer = StringResources.LookupString(1014481644) Then
-                    AppContext.Current.DisclaimerDialog.ShowDialog()
-                    If AppContext.Current.DisclaimerDialog.DialogResult = Windows.Forms.DialogResult.OK Then
+                    My.Forms.DisclaimerForm.ShowDialog()
+                    If My.Forms.DisclaimerForm.DialogResult = Windows.Forms.DialogResult.OK Then
                         Me.DisclaimerCheck.Checked = True
                         Me.DisclaimerCheck.Font = New Font(Me.Font, FontStyle.Regular)
                         Me.DisclaimerCheck.BackColor = SystemColors.Control
@@ -199,8 +199,8 @@ Friend NotInheritable Class DataServerDialog
                 End If
             End If
         ElseIf Me.DataServerCombo.Text = MarkerHosts.hYahoo AndAlso Me.DisclaimerCheck.Checked = True AndAlso MarkerHosts.hYahooDisclaimer = StringResources.LookupString(1014481644) Then
-            AppContext.Current.DisclaimerDialog.ShowDialog()
-            If AppContext.Current.DisclaimerDialog.DialogResult = Windows.Forms.DialogResult.OK Then
+            My.Forms.DisclaimerForm.ShowDialog()
+            If My.Forms.DisclaimerForm.DialogResult = Windows.Forms.DialogResult.OK Then
                 Me.DisclaimerCheck.Checked = True
                 Me.DisclaimerCheck.Font = New Font(Me.Font, FontStyle.Regular)
                 Me.DisclaimerCheck.BackColor = SystemColors.Control
@@ -216,8 +216,8 @@ Friend NotInheritable Class DataServerDialog
     ''' if no acceptance is stored for the selected server, so an earlier acceptance stays ticked.
     ''' </summary>
     Private Sub linkOpenTOS_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles OpenTosLink.LinkClicked
-        AppContext.Current.DisclaimerDialog.ShowDialog()
-        If AppContext.Current.DisclaimerDialog.DialogResult = Windows.Forms.DialogResult.OK Then
+        My.Forms.DisclaimerForm.ShowDialog()
+        If My.Forms.DisclaimerForm.DialogResult = Windows.Forms.DialogResult.OK Then
             Me.DisclaimerCheck.Checked = True
         Else
             If Me.DataServerCombo.Text = "Financial Modeling Prep" Then

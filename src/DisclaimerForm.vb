@@ -8,13 +8,13 @@ Friend NotInheritable Class DisclaimerForm
     ''' Same settings object the options form holds, so timestamps written in the OK handler change
     ''' those settings directly.
     ''' </summary>
-    Private dummy As AppSettings = AppContext.Forms.OptionsForm.Settings
+    Private dummy As AppSettings = My.Forms.MainForm.Config
     Private URL As String = "www.terms-site.example/tos/"
     ''' <summary>
     ''' Read once when the form is constructed; a later change to the setting is not picked up by
     ''' this instance.
     ''' </summary>
-    Private sFileName As String = AppContext.Forms.OptionsForm.Settings.subTosInfoFile
+    Private sFileName As String = My.Forms.MainForm.Config.subTosInfoFile
 
     Public Sub New()
 
@@ -41,7 +41,7 @@ Friend NotInheritable Class DisclaimerForm
         lblReadCarefully.Font = New Font(Me.Font, FontStyle.Bold)
         btnDisclaimerCancel.Text = MessageText.Trans_001()
 
-        If AppContext.Forms.MainForm.btnMenu.Text = "TWSE" Then
+        If My.Forms.MainForm.dataServerHeaderItem.Text = "TWSE" Then
             lblServerNameDisclaimer.Text = MessageText.Trans_032()
             lblDisclaimer_title.Text = MessageText.Trans_033()
             cbAgreeDisclaimer.Text = MessageText.Trans_013() + MessageText.Trans_033() + "."
@@ -67,7 +67,7 @@ Friend NotInheritable Class DisclaimerForm
                 Me.Close()
             End Try
 
-        ElseIf AppContext.Forms.MainForm.btnMenu.Text = dummy.SecondMarketName Then
+        ElseIf My.Forms.MainForm.dataServerHeaderItem.Text = dummy.SecondMarketName Then
             lblServerNameDisclaimer.Text = MessageText.Trans_027()
             lblDisclaimer_title.Text = MessageText.Trans_031()
             cbAgreeDisclaimer.Text = MessageText.Trans_013() + MessageText.Trans_031() + "."
@@ -110,9 +110,9 @@ Friend NotInheritable Class DisclaimerForm
     ''' nothing is stored but the result is still OK.
     ''' </summary>
     Private Sub btnDisclaimerOK_Click(sender As Object, e As EventArgs) Handles btnDisclaimerOK.Click
-        If AppContext.Forms.MainForm.btnMenu.Text = "TWSE" Then
+        If My.Forms.MainForm.dataServerHeaderItem.Text = "TWSE" Then
             dummy.DisclaimerClickedDateTime = Now.ToString("yyyy-MM-dd HH:mm:ss")
-        ElseIf AppContext.Forms.MainForm.btnMenu.Text = dummy.SecondMarketName Then
+        ElseIf My.Forms.MainForm.dataServerHeaderItem.Text = dummy.SecondMarketName Then
             dummy.SecondDisclaimerClickedDateTime = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -1,7 +1,7 @@
 Friend NotInheritable Class HistoryParser
     Friend _entries() As HistoryEntry
     Friend Sub New()
-        Dim p() As String = Split(AppContext.Instance().Session().licenseChecker.HistoryText, StringResources.LookupString(1014485702))
+        Dim p() As String = Split(My.Forms.MainForm.Config.HistoryText, StringResources.LookupString(1014485702))
         ' Drops the piece after the final separator, so it never becomes an entry.
         ReDim Preserve p(0 To UBound(p) - 1)
         ' With no records left, _entries stays Nothing.

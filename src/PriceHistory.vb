@@ -35,13 +35,13 @@ Friend NotInheritable Class PriceHistory
     Friend CloseScale As Single
     Friend VolumeScale As Single
     Friend Format As ByteFlags
-    Friend Log As ItemBatch = AppContext.Current().Settings().importLog
+    Friend Log As ItemBatch = My.Forms.MainForm.Display
     ''' <summary>
     ''' These are read once at construction, and Refresh reads them again on every call.
     ''' </summary>
-    Friend NeedsRefresh As Boolean = AppContext.Current().Settings().licenseChecker.RefreshAll
-    Friend Source As String = AppContext.Current().Settings().licenseChecker.DataSource
-    Friend Provider As String = AppContext.Current().Settings().licenseChecker.DataProvider
+    Friend NeedsRefresh As Boolean = My.Forms.MainForm.Config.ForceUpdate
+    Friend Source As String = My.Forms.MainForm.Config.DataSource
+    Friend Provider As String = My.Forms.MainForm.Config.DataProvider
 
     ''' <summary>
     ''' The private constructors take the index position, so FindIndex can return it without
@@ -340,7 +340,7 @@ Friend NotInheritable Class PriceHistory
         Return BarsLoaded
     End Function
     Friend Function IsCurrent() As Boolean
-        Dim lastTradingDay As Date = AppContext.Current().Settings().licenseChecker.LastTradingDay
+        Dim lastTradingDay As Date = My.Forms.MainForm.Config.LastTradingDay
         If (LastDate >= lastTradingDay) Then
             Return True
         End If
@@ -710,13 +710,13 @@ Friend NotInheritable Class PriceHistory
 
     Friend Function Refresh(ByVal sourceKind As Placeholder.ChartKind, ByVal adjusted As Boolean, ByVal fromLast As Boolean) As Long
         ' Parsing and formatting during the download use the application culture. The Finally
-        ' block sets the thread to the license checker's UserCulture, not to the culture that was
+        ' block sets the thread to the user's culture (Config.Culture), not to the culture that was
         ' active before the call.
-        Thread.CurrentThread.CurrentCulture = AppContext.Current().Settings().appCulture
-        Thread.CurrentThread.CurrentUICulture = AppContext.Current().Settings().appCulture
-        Me.NeedsRefresh = AppContext.Current().Settings().licenseChecker.RefreshAll
-        Me.Source = AppContext.Current().Settings().licenseChecker.DataSource
-        Me.Provider = AppContext.Current().Settings().licenseChecker.DataProvider
+        Thread.CurrentThread.CurrentCulture = My.Forms.MainForm.FixedCulture
+        Thread.CurrentThread.CurrentUICulture = My.Forms.MainForm.FixedCulture
+        Me.NeedsRefresh = My.Forms.MainForm.Config.ForceUpdate
+        Me.Source = My.Forms.MainForm.Config.DataSource
+        Me.Provider = My.Forms.MainForm.Config.DataProvider
         Try
             Try
                 If Period = StringResources.LookupString(1014497151) Then
@@ -757,7 +757,7 @@ Friend NotInheritable Class PriceHistory
                             Dim downloader As New QuoteDownloader()
                             ' When fromLast is set and startDate is the day before today, nothing
                             ' is downloaded while the session clock reads under 20 hours.
-                            If fromLast AndAlso startDate.AddDays(1) = Date.Today AndAlso AppContext.Current().Settings().sessionState.TimeOfDay.TotalHours < 20 Then
+                            If fromLast AndAlso startDate.AddDays(1) = Date.Today AndAlso My.Forms.MainForm._license.TimeOfDay.TotalHours < 20 Then
                                 newBars = Nothing
                             Else
                                 Dim fromDate As Date
@@ -793,7 +793,7 @@ Friend NotInheritable Class PriceHistory
                         Case Placeholder.ChartKind.Imported
                         Case Placeholder.ChartKind.Fetcher
                             Dim fetcher As New QuoteFetcher()
-                            If fromLast AndAlso startDate.AddDays(1) = Date.Today AndAlso AppContext.Current().Settings().sessionState.TimeOfDay.TotalHours < 20 Then
+                            If fromLast AndAlso startDate.AddDays(1) = Date.Today AndAlso My.Forms.MainForm._license.TimeOfDay.TotalHours < 20 Then
                                 newBars = Nothing
                             Else
                                 Try
@@ -806,7 +806,7 @@ Friend NotInheritable Class PriceHistory
                                     NeedsRefresh = fetched.IsComplete
                                     If NeedsRefresh Then
                                         startDate = fetched.StartTime
-                                        If AppContext.Current().Settings().licenseChecker.RefreshAll Then
+                                        If My.Forms.MainForm.Config.ForceUpdate Then
                                             Log.Add(StringResources.LookupString(1014496817) & Name & StringResources.LookupString(1014495734))
                                         Else
                                             Log.Add(StringResources.LookupString(1014496817) & Name & StringResources.LookupString(1014495632))
@@ -927,8 +927,8 @@ Friend NotInheritable Class PriceHistory
                 Throw New Exception(StringResources.LookupString(1014495458) & ex.ToString())
             End Try
         Finally
-            Thread.CurrentThread.CurrentCulture = AppContext.Current().Settings().licenseChecker.UserCulture
-            Thread.CurrentThread.CurrentUICulture = AppContext.Current().Settings().licenseChecker.UserCulture
+            Thread.CurrentThread.CurrentCulture = My.Forms.MainForm.Config.Culture
+            Thread.CurrentThread.CurrentUICulture = My.Forms.MainForm.Config.Culture
         End Try
     End Function
 

@@ -69,23 +69,23 @@ Friend NotInheritable Class QuoteDownloader
 
                     ' With a cutoff, only rows after the cutoff date are dropped. Without one, one
                     ' mode also drops today's row (>=) while the other drops only future rows (>).
-                    If AppContext.Current.Workspace.sessionState.HasCutoff Then
-                        If rowDate > AppContext.Current.Workspace.licenseChecker.CutoffDate Then
+                    If Not My.Forms.MainForm._license.IsAvailable Then
+                        If rowDate > My.Forms.MainForm.Config.LastTradingDay Then
                             skip = True
                         End If
                     Else
-                        If rowDate >= AppContext.Current.Workspace.licenseChecker.CurrentDate.Date AndAlso AppContext.Current.Workspace.sessionState.Mode = StringResources.LookupString(1014497151) Then
+                        If rowDate >= My.Forms.MainForm.Config.CurrentDate.Date AndAlso My.Forms.MainForm._license.Status = StringResources.LookupString(1014497151) Then
                             skip = True
                         End If
 
-                        If rowDate > AppContext.Current.Workspace.licenseChecker.CurrentDate.Date AndAlso AppContext.Current.Workspace.sessionState.Mode = StringResources.LookupString(1014494772) Then
+                        If rowDate > My.Forms.MainForm.Config.CurrentDate.Date AndAlso My.Forms.MainForm._license.Status = StringResources.LookupString(1014494772) Then
                             skip = True
                         End If
                     End If
                     Dim isOlder As Boolean = False
                     ' Only rows dated before yesterday count as older. If today is the 10th, rows
                     ' up to the 8th can be adjusted, but the 9th and 10th keep raw prices.
-                    If AppContext.Current.Workspace.licenseChecker.CurrentDate.Date.AddDays(-1) > rowDate Then
+                    If My.Forms.MainForm.Config.CurrentDate.Date.AddDays(-1) > rowDate Then
                         isOlder = True
                     End If
                     ' A row with the same date as the last kept sample removes that sample and one
@@ -110,7 +110,7 @@ Friend NotInheritable Class QuoteDownloader
                                     _resultHolder.IsLocked = True
                                     If _resultHolder.Notes.Count = 0 Then
                                         _resultHolder.AddNote(StringResources.LookupString(1014467306) & symbol & StringResources.LookupString(1014448269))
-                                        AppContext.Current.Workspace.LogMessage(StringResources.LookupString(1014467306) & symbol & StringResources.LookupString(1014448269))
+                                        My.Forms.MainForm.AppendLog(StringResources.LookupString(1014467306) & symbol & StringResources.LookupString(1014448269))
                                     End If
                                 End If
                             Else
@@ -131,10 +131,10 @@ Friend NotInheritable Class QuoteDownloader
             _resultHolder.Samples = samples
             Return _resultHolder
         Catch webEx As Net.WebException
-            AppContext.Current.Workspace.LogMessage(StringResources.LookupString(1014448200) & symbol & StringResources.LookupString(1014492795) & webEx.Message)
+            My.Forms.MainForm.AppendLog(StringResources.LookupString(1014448200) & symbol & StringResources.LookupString(1014492795) & webEx.Message)
             Return _resultHolder
         Catch ex As Exception
-            AppContext.Current.Workspace.LogMessage(StringResources.LookupString(1014448214) & symbol & StringResources.LookupString(1014492795) & ex.Message)
+            My.Forms.MainForm.AppendLog(StringResources.LookupString(1014448214) & symbol & StringResources.LookupString(1014492795) & ex.Message)
             Return _resultHolder
         End Try
     End Function

@@ -8,7 +8,7 @@ Public Class SD_PortfList
 
     Public Sub New()
         ' Each record ends with "#", so the last split element is empty and is dropped below.
-        Dim portfArray() As String = Split(App.Ctrl.mdiPrin.ss.sd_port, "#")
+        Dim portfArray() As String = Split(My.Forms.MainForm.Config.sd_port, "#")
         ReDim Preserve portfArray(portfArray.Length - 2)
         For Each itemArray As String In portfArray
             Dim tmpPortf As New SD_Portf
@@ -28,7 +28,7 @@ Public Class SD_PortfList
         Next
 
         Dim tmpPortfEtf As New SD_Portf
-        If App.Ctrl.mdiPrin.ss.ln_lang = "pt" Then
+        If My.Forms.MainForm.Config.Culture.TwoLetterISOLanguageName = "pt" Then
             tmpPortfEtf.symbol = "revas"
             tmpPortfEtf.name = "Revas"
             tmpPortfEtf.description = "Securities-Related Asset Classes"

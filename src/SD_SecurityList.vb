@@ -4,7 +4,7 @@ Public Class SD_SecurityList
     Public Sub New()
 
         ' Each record ends with "#", so the trailing empty element is dropped.
-        Dim securityArray() As String = Split(App.Ctrl.mdiPrin.ss.sd_Security, "#")
+        Dim securityArray() As String = Split(My.Forms.MainForm.Config.sd_Security, "#")
         ReDim Preserve securityArray(securityArray.Length - 2)
         For Each itemArray As String In securityArray
             Dim tmpItem As New SD_Security

@@ -13,8 +13,8 @@ Public Class WebBrowserGeneric
         InitializeComponent()
 
         ' The size is 80 percent of the main window, so 1000 by 700 becomes 800 by 560.
-        Me.Width = App.Ctrl.mdiPrin.Width * 0.8
-        Me.Height = App.Ctrl.mdiPrin.Height * 0.8
+        Me.Width = My.Forms.MainForm.Width * 0.8
+        Me.Height = My.Forms.MainForm.Height * 0.8
         WebBrowser1.Navigate(UrlLink)
         Timer1.Enabled = True
 

@@ -49,7 +49,7 @@ Friend Class WelcomeForm
         Me.ShowIcon = True
 
         ' Only this one choice id selects the other server; every other value falls back to Yahoo.
-        If AppContext.DataCache.ActiveProfile.licenseChecker.mygbChoiceId.ToString() <> StringResources.LookupString(1014492586) Then
+        If My.Forms.MainForm.FooterText.ToString() <> StringResources.LookupString(1014492586) Then
             Me.YahooServerRadio.Checked = True
         Else
             Me.KtServerRadio.Checked = True
@@ -61,9 +61,9 @@ Friend Class WelcomeForm
         _closeRequested = True
 
         If YahooServerRadio.Checked Then
-            AppContext.DataCache.ActiveProfile.lastSelection = StringResources.LookupString(1014485036)
+            My.Forms.MainForm.FooterText = StringResources.LookupString(1014485036)
         Else
-            AppContext.DataCache.ActiveProfile.lastSelection = StringResources.LookupString(1014483309)
+            My.Forms.MainForm.FooterText = StringResources.LookupString(1014483309)
         End If
 
         ' Close raises FormClosing, which writes the same choice to the settings file.
@@ -83,7 +83,7 @@ Friend Class WelcomeForm
             gbChoiceId = StringResources.LookupString(1014483309)
         End If
 
-        FileHelper.WriteProfileConfiguration(AppContext.DataCache.ActiveProfile.recentFilePath, gbChoiceId)
+        FileHelper.WriteProfileConfiguration(My.Forms.MainForm.Title, gbChoiceId)
     End Sub
 
 End Class

@@ -8,24 +8,24 @@ Friend NotInheritable Class ScheduleState
     Friend WeekendToday As Boolean = False
     Friend IsAvailable As Boolean = False
     Friend Status As String = String.Empty
-    Friend StartDay As Short = CShort(AppContext.bqx().bug().licenseChecker.bjj.Day)
-    Friend EndDay As Short = CShort(AppContext.bqx().bug().licenseChecker.bkj.Day)
+    Friend StartDay As Short = CShort(My.Forms.MainForm.Config.CurrentDate.Day)
+    Friend EndDay As Short = CShort(My.Forms.MainForm.Config.LastTradingDay.Day)
     Friend LowerHours As Single
     Friend UpperHours As Single
     Friend Sub New()
-        ' The weekend test uses the day of week of bjj, not of the UTC clock read above.
+        ' The weekend test uses the day of week of Config.CurrentDate, not of the UTC clock read above.
         WeekendToday = IsWeekend()
         If WeekendToday = False Then
             IsAvailable = True
         End If
-        ' A mismatching bku value forces IsAvailable to False, even on a weekday.
-        If AppContext.bqx().bug().licenseChecker.bku <> StringResources.LookupString(1014494763) Then
+        ' A mismatching MarketStatus value forces IsAvailable to False, even on a weekday.
+        If My.Forms.MainForm.Config.MarketStatus <> StringResources.LookupString(1014494763) Then
             IsAvailable = False
         End If
-        ' The bounds are bkw or bkx minus (bky + bkz), e.g. 9 - (8 + 1) = 0, making them
+        ' The bounds are OpenHour or CloseHour minus (ZoneHours + DaylightHours), e.g. 9 - (8 + 1) = 0, making them
         ' comparable with the UTC hour.
-        LowerHours = Convert.ToSingle(Decimal.Subtract(AppContext.bqx().bug().licenseChecker.bkw, (Decimal.Add(AppContext.bqx().bug().licenseChecker.bky, AppContext.bqx().bug().licenseChecker.bkz))))
-        UpperHours = Convert.ToSingle(Decimal.Subtract(AppContext.bqx().bug().licenseChecker.bkx, (Decimal.Add(AppContext.bqx().bug().licenseChecker.bky, AppContext.bqx().bug().licenseChecker.bkz))))
+        LowerHours = Convert.ToSingle(Decimal.Subtract(My.Forms.MainForm.Config.OpenHour, (Decimal.Add(My.Forms.MainForm.Config.ZoneHours, My.Forms.MainForm.Config.DaylightHours))))
+        UpperHours = Convert.ToSingle(Decimal.Subtract(My.Forms.MainForm.Config.CloseHour, (Decimal.Add(My.Forms.MainForm.Config.ZoneHours, My.Forms.MainForm.Config.DaylightHours))))
         ' TotalHours keeps fractions, so 09:30 is 9.5.
         If TimeOfDay.TotalHours < LowerHours Then
             Status = StringResources.LookupString(1014494772)
@@ -36,7 +36,7 @@ Friend NotInheritable Class ScheduleState
         End If
     End Sub
     Friend Function IsWeekend() As Boolean
-        Dim objDayOfWeek As DayOfWeek = AppContext.bqx().bug().licenseChecker.bjj.DayOfWeek
+        Dim objDayOfWeek As DayOfWeek = My.Forms.MainForm.Config.CurrentDate.DayOfWeek
         ' Sunday is 0 and Saturday is 6, so only Monday to Friday (1 to 5) return False.
         If objDayOfWeek > 0 AndAlso objDayOfWeek < DayOfWeek.Saturday Then
             Return False
