@@ -7,8 +7,8 @@ Friend NotInheritable Class DataServerDialog
         ' the Load handler resets that when the dialog next opens.
         If Me.DisclaimerCheck.Checked = True Then
             Me.DialogResult = Windows.Forms.DialogResult.OK
-            ' The display text is stored, not the index. The Load handler compares the session's
-            ' lastSelection with the literal "Financial Modeling Prep", so combo item texts must
+            ' The display text is stored, not the index. The Load handler compares the main form's
+            ' FooterText with the literal "Financial Modeling Prep", so combo item texts must
             ' stay in step with it.
             FileHelper.WriteText(My.Forms.MainForm.Title, Me.DataServerCombo.Text)
             Me.Close()

@@ -71,7 +71,7 @@ Friend Class WelcomeForm
     End Sub
 
     ''' <summary>
-    ''' Runs on every close path, so the radio choice is saved even when lastSelection was left
+    ''' Runs on every close path, so the radio choice is saved even when FooterText was left
     ''' unchanged.
     ''' </summary>
     Private Sub me_closing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
