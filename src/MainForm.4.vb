@@ -380,4 +380,39 @@ Partial Friend NotInheritable Class MainForm
             StatusText.Text = StringResources.LookupString(1014467611)
         End If
     End Sub
+
+    ''' <summary>
+    ''' Fills the tree and _cacheStore from the folders the folder index lists, in index order, so
+    ''' that root node i and job i stay at the same position. The tree shows the images that Icons
+    ''' indexes.
+    ''' </summary>
+    Private Sub LoadData()
+        NavigationTree.ImageList = IconImages
+        For Each entry As String() In FileHelper.ReadIndex()
+            ' A folder deleted since it was entered is left out rather than stopping the start.
+            If Directory.Exists(entry(0)) Then
+                AddFolderNode(entry(0), entry(1), CBool(entry(2)))
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The grids start empty: RefreshNodeView fills the quote grid and ApplySeriesSettings the
+    ''' event grid for the selected security.
+    ''' </summary>
+    Private Sub SetupGrids()
+        DataGrid.Rows.Clear()
+        FooterGrid.Rows.Clear()
+    End Sub
+
+    ''' <summary>
+    ''' The chart starts without points, drawn in the type the chart-type box shows, with the legend
+    ''' item that UpdateLegendTrend writes into.
+    ''' </summary>
+    Private Sub SetupCharts()
+        ChartView.Series(StringResources.LookupString(1014489148)).Points.Clear()
+        ChartView.Series(StringResources.LookupString(1014483352)).Points.Clear()
+        ApplyChartType()
+        ResetLegend()
+    End Sub
 End Class

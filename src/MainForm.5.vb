@@ -201,7 +201,7 @@ Partial Friend NotInheritable Class MainForm
         End If
         Return result
     End Function
-    Private Sub OnTreeMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Private Sub OnTreeMouseUp(ByVal sender As Object, ByVal e As MouseEventArgs) Handles NavigationTree.MouseUp
         If e.Button = MouseButtons.Right Then
             If GetViewMode() = StringResources.LookupString(1014484531) Then
                 ' These items are enabled only in the view mode where RefreshNodeView does its
@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class MainForm
             Throw New Exception(StringResources.LookupString(1014466795), ex)
         End Try
     End Sub
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemEight.Click, ToolButtonSeven.Click, MenuItem16.Click
         ToolButtonSix.Enabled = True
         SplitButton01.Enabled = False
         ' alles deaktivieren
@@ -271,7 +271,7 @@ Partial Friend NotInheritable Class MainForm
         SplitButton01.Enabled = True
         EnableControls() ' Tasks beendet
     End Sub
-    Private Sub OnSaveNodeClick(ByVal sender As Object, ByVal e As EventArgs) ' Einzelne Datei aktualisieren
+    Private Sub OnSaveNodeClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNine.Click, MenuItem15.Click ' Einzelne Datei aktualisieren
         If InStr(NavigationTree.SelectedNode.Tag, StringResources.LookupString(1014468372)) = 0 And NavigationTree.SelectedNode.Tag <> StringResources.LookupString(1014468383) Then
             Dim entryName As String
             Dim history As PriceHistory
@@ -336,7 +336,7 @@ Partial Friend NotInheritable Class MainForm
 L0:
         Return False
     End Function
-    Private Sub OnNewItemClick(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnNewItemClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonOne.Click, MenuItem14.Click, MenuItemTwelve.Click, OpenItem.Click
         ' file neu anlegen (verzeichnis)
         Dim folderPath As String = String.Empty
         Dim prefix As String
@@ -473,9 +473,105 @@ Abbruch:
             Me.Cursor = Cursors.Default
         End If
     End Sub
-    Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonTwo.Click, MenuItemFour.Click, MenuItemThirteen.Click, PrintItem.Click
         Dim unused As Boolean = False
         AddFolder()
 
+    End Sub
+
+    ''' <summary>
+    ''' Adds a folder that already exists: the user picks it and gives its type and flag as for a new
+    ''' one, and it is entered in the folder index so that LoadData finds it on the next start.
+    ''' </summary>
+    Private Sub AddFolder()
+        Dim folderPath As String
+        Using dialog As New FolderBrowserDialog
+            If dialog.ShowDialog() <> DialogResult.OK Then Exit Sub
+            folderPath = dialog.SelectedPath
+        End Using
+        If Not folderPath.EndsWith(StringResources.LookupString(1014484744)) Then folderPath &= StringResources.LookupString(1014484744)
+        For i As Integer = 0 To _cacheStore.GetCount() - 1
+            If String.Compare(_cacheStore.GetItemAt(i).GetFolderPath(), folderPath, True) = 0 Then
+                MessageBox.Show(MessageText.FolderAlreadyInUse())
+                Exit Sub
+            End If
+        Next
+        My.Forms.NewFolderForm.ShowDialog()
+        If My.Forms.NewFolderForm.DialogResult = DialogResult.OK Then
+            FileHelper.CreateIndex(folderPath, My.Forms.NewFolderForm.TypeComboBox.Text, My.Forms.NewFolderForm.OptionCheckBox.Checked)
+            Dim newNode As TreeNode = AddFolderNode(folderPath, My.Forms.NewFolderForm.TypeComboBox.Text, My.Forms.NewFolderForm.OptionCheckBox.Checked)
+            NavigationTree.SelectedNode = newNode
+            newNode.Expand()
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' Builds a folder node and its job the way OnNewItemClick does, then adds one child node per
+    ''' history the job loaded from the folder's files.
+    ''' </summary>
+    Private Function AddFolderNode(ByVal folderPath As String, ByVal typeName As String, ByVal flag As Boolean) As TreeNode
+        Dim newNode As New TreeNode
+        If My.Forms.SettingsForm.ShowFullPathCheckBox.Checked = False Then
+            newNode.Text = FileHelper.GetShortName(folderPath)
+        Else
+            newNode.Text = folderPath
+        End If
+        ' As in OnNewItemClick, the index field is GetCount() taken before the Add below.
+        newNode.Tag = StringResources.LookupString(1014468410) & typeName & StringResources.LookupString(1014484171) & _cacheStore.GetCount() & StringResources.LookupString(1014484171) & flag
+        newNode.ToolTipText = MessageText.TypeCaption() & typeName & StringResources.LookupString(1014484596) & MessageText.ChartCaption() & FileHelper.FormatFlagText(flag) & StringResources.LookupString(1014484596) & MessageText.PathCaption() & folderPath
+        ' ConversionJob loads the item files only when both of them exist; a folder that got no
+        ' security yet has neither.
+        Dim job As New ConversionJob(folderPath, File.Exists(folderPath & StringResources.LookupString(1014484709)) AndAlso File.Exists(folderPath & StringResources.LookupString(1014497031)), flag)
+        _cacheStore.Add(job)
+        Select Case typeName
+            Case StringResources.LookupString(1014485036)
+                job.SetMode(0, Placeholder.ChartKind.Stock)
+                newNode.ImageIndex = If(flag, CInt(Icons.StandardActive), CInt(Icons.StandardInactive))
+            Case StringResources.LookupString(1014468323)
+                job.SetMode(1, Placeholder.ChartKind.Index)
+            Case StringResources.LookupString(1014468337)
+                job.SetMode(2, Placeholder.ChartKind.Fund)
+            Case StringResources.LookupString(1014467436)
+                job.SetMode(3, Placeholder.ChartKind.Currency)
+            Case Config.CustomTypeName
+                job.SetMode(4, Placeholder.ChartKind.Custom)
+                newNode.ImageIndex = If(flag, CInt(Icons.CustomActive), CInt(Icons.CustomInactive))
+        End Select
+        newNode.SelectedImageIndex = newNode.ImageIndex
+        ' Child i is item i of the job: OnRefreshClick and ConversionJob.Run pair them by position.
+        For i As Integer = 0 To job.GetItemCount() - 1
+            Dim child As New TreeNode(job.GetItem(i).Name)
+            child.Tag = job.GetItem(i).Symbol
+            ShowNodeHistory(job.GetItem(i), child)
+            newNode.Nodes.Add(child)
+        Next
+        NavigationTree.Nodes.Add(newNode)
+        Return newNode
+    End Function
+
+    ''' <summary>
+    ''' Returns the view token when the selected tree node is a security, that is a child of a folder
+    ''' node whose Tag carries neither of the markers that OnRefreshClick and LoadNodeByIndex skip.
+    ''' Any other selection, or none, gives an empty string.
+    ''' </summary>
+    Friend Function GetViewMode() As String
+        Dim node As TreeNode = NavigationTree.SelectedNode
+        If node IsNot Nothing AndAlso node.Parent IsNot Nothing AndAlso InStr(CStr(node.Tag), StringResources.LookupString(1014468372)) = 0 AndAlso CStr(node.Tag) <> StringResources.LookupString(1014468383) Then
+            Return StringResources.LookupString(1014484531)
+        End If
+        Return String.Empty
+    End Function
+
+    ''' <summary>
+    ''' Lists the section's entries in the event grid, one row each, with the date in the first
+    ''' column and the other fields in the order AccountRecord declares them. Entries stays Nothing
+    ''' when ConfigSection.LoadEntries got no valid reply; the grid is then left empty.
+    ''' </summary>
+    Private Sub ApplySeriesSettings(ByVal entry As ConfigSection)
+        FooterGrid.Rows.Clear()
+        If entry.Entries Is Nothing Then Exit Sub
+        For Each record As AccountRecord In entry.Entries
+            FooterGrid.Rows.Add(record.StartDate, record.Code, record.Name, record.Floor, record.Ceiling, record.Limit, record.Total, record.Paid, record.Adjustment, record.Category, record.Reference, record.Note, record.OpenDate, record.CloseDate, record.Owner, record.ReviewDate, record.ExpiryDate, record.Detail, record.Status, record.PercentPaid)
+        Next
     End Sub
 End Class

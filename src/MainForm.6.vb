@@ -65,7 +65,19 @@ Partial Friend NotInheritable Class MainForm
         End Try
 
     End Sub
-    Private Sub RefreshButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    ''' <summary>
+    ''' Shows a history in its tree node after a refresh: the tooltip names it and gives its last
+    ''' date and, while the refreshed bars are still loaded, its last change. The selected security
+    ''' is drawn again from the saved file.
+    ''' </summary>
+    Friend Sub ShowNodeHistory(ByVal history As PriceHistory, ByVal node As TreeNode)
+        node.ToolTipText = history.GetName() & StringResources.LookupString(1014492795) & history.GetSymbol() & StringResources.LookupString(1014484596) & history.LastDate.ToString(StringResources.LookupString(1014487600)) & StringResources.LookupString(1014484596) & history.BuildChangeText()
+        If node Is NavigationTree.SelectedNode Then
+            RefreshNodeView(node)
+        End If
+    End Sub
+    Private Sub RefreshButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolButtonSix.Click
 
         ToolButtonSix.Enabled = False
         AppendLog(StringResources.LookupString(1014465645))
@@ -77,7 +89,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OpenOptionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpenOptionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemNineteen.Click, RefreshItem.Click
 
         Dim tempNotificationBinary As Boolean
         ' The setting is captured before the dialog opens so that a change can be detected
@@ -130,16 +142,16 @@ Partial Friend NotInheritable Class MainForm
             Next
         End With
     End Function
-    Private Sub ShowHelpClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowHelpClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwenty.Click
         My.Forms.HelpDialog.ShowDialog()
 
     End Sub
 
-    Private Sub ExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyOne.Click, CopyItem.Click
         Me.Close()
     End Sub
 
-    Private Sub UpdateClockTick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub UpdateClockTick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RefreshTimer.Tick
 
         ' DateDiff truncates here, so 125 seconds give minutes 2 and seconds 125 - 120 = 5.
         ' Seconds below 10 use the other separator text.
@@ -158,7 +170,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnMenuDropDownClosed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs)
+    Private Sub OnMenuDropDownClosed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs) Handles ContextMenu.Closed
         ' The item is addressed by position, so reordering the context menu changes which item
         ' this re-enables.
         ContextMenu.Items(7).Enabled = True
@@ -385,7 +397,7 @@ Partial Friend NotInheritable Class MainForm
         End If
 
     End Sub
-    Private Sub CopyItemsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyItemsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button02.Click
 
         'Copy all the Step information to ClipBoard
         If ItemList.Items.Count > 0 Then
@@ -407,7 +419,7 @@ Partial Friend NotInheritable Class MainForm
         End If
 
     End Sub
-    Private Sub ClearItemsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ClearItemsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button03.Click
 
         'Clean all the status items
         ItemList.Items.Clear()
@@ -416,7 +428,7 @@ Partial Friend NotInheritable Class MainForm
 
 #Region "Chart"
 
-    Private Sub GenerateRandomSeries(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GenerateRandomSeries(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button01.Click
 
         Dim s As Series
         Dim a As New ArrayList
@@ -437,7 +449,7 @@ Partial Friend NotInheritable Class MainForm
 
 
     End Sub
-    Private Sub OnCellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs)
+    Private Sub OnCellFormatting(ByVal sender As Object, ByVal e As DataGridViewCellFormattingEventArgs) Handles DataGrid.CellFormatting
 
         If e.ColumnIndex = DataGrid.Columns.Item(StringResources.LookupString(1014489677)).Index AndAlso Not e.Value Is Nothing Then
             ' e.Value is compared late-bound, so it must be numeric. Zero keeps the default color.
@@ -460,7 +472,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     ''' <param name="sender"></param>
     ''' <param name="e"></param>
-    Private Sub DrawTabItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs)
+    Private Sub DrawTabItem(ByVal sender As Object, ByVal e As System.Windows.Forms.DrawItemEventArgs) Handles MainTabs.DrawItem
 
         Dim g As Graphics = e.Graphics
         Dim tp As TabPage = MainTabs.TabPages(e.Index)
@@ -497,10 +509,10 @@ Partial Friend NotInheritable Class MainForm
         linearGraphic.Dispose()
 
     End Sub
-    Private Sub HandlePaintEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub HandlePaintEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SubTabPage.Paint
 
     End Sub
-    Private Sub PaintHeaderBar(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub PaintHeaderBar(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles HeaderLabel.Paint
         Dim x As Integer = 0
         Dim y As Integer = 0
         Dim w As Integer = e.ClipRectangle.Width
@@ -574,7 +586,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ChartTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ChartTypeChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FilterCombo.SelectedIndexChanged
         ApplyChartType()
 
 

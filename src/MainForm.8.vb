@@ -9,7 +9,7 @@ Partial Friend Class MainForm
     ''' Builds the chart tooltip from a hit test. Any exception while building the text is caught
     ''' and shown in a message box instead of propagating out of the chart event.
     ''' </summary>
-    Private Sub ShowChartTooltip(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs)
+    Private Sub ShowChartTooltip(ByVal sender As System.Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.ToolTipEventArgs) Handles ChartView.GetToolTipText
         Try
             With e
                 Select Case .HitTestResult.ChartElementType
@@ -66,7 +66,7 @@ Partial Friend Class MainForm
         End Try
     End Sub
 
-    Private Sub OnShowCorpActionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnShowCorpActionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox01.CheckedChanged
         ' Checking the box also sets Catalog.Items to Nothing; unchecking leaves it as it is.
         If CheckBox01.Checked Then
             SettingsAccess.AppSettings.showCorpActions_flag = True
@@ -89,56 +89,56 @@ Partial Friend Class MainForm
     ''' Each range handler reloads the selected node with a fixed count: 10, 23, 68, 138, 250, 500,
     ''' 1250 or 0.
     ''' </summary>
-    Private Sub OnRange10Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange10Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonSix.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 10)
     End Sub
 
-    Private Sub OnRange23Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange23Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonFive.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 23)
     End Sub
 
-    Private Sub OnRange68Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange68Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonFour.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 68)
     End Sub
 
-    Private Sub OnRange138Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange138Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonThree.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 138)
     End Sub
 
-    Private Sub OnRange250Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange250Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonTwo.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 250)
     End Sub
 
-    Private Sub OnRange500Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange500Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonEight.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 500)
     End Sub
 
-    Private Sub OnRange1250Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange1250Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonOne.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 1250)
     End Sub
 
-    Private Sub OnRange0Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRange0Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ActionButtonSeven.Click
         Dim node As TreeNode = NavigationTree.SelectedNode
         LoadNodeByIndex(node, 0)
     End Sub
 
-    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyTwo.Click, HelpTopicItem.Click
         Dim about As New AboutForm
         about.ShowDialog()
     End Sub
 
-    Private Sub OnVersionInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnVersionInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label03.Click
         MessageBox.Show(MessageText.Version_Info_Text(), Config.ProductTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub OnLinkClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnLinkClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LanguageItem.Click, ThemeItem.Click, TabItem.Click, PrintSetupItem.Click, WindowItem.Click, HomeLabel.Click
         ' Three menu items open the same help address, and any sender not listed opens the home
         ' address.
         If sender Is LanguageItem Then
@@ -168,7 +168,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnConfirmClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnConfirmClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogItem.Click
         Dim welcome As New WelcomeForm
         welcome.ShowDialog()
         If welcome._closeRequested Then
@@ -176,7 +176,11 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnChartCursorPositionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.CursorEventArgs)
+    Private Sub OnDataServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviewItem.Click
+        My.Forms.DataServerDialog.ShowDialog()
+    End Sub
+
+    Private Sub OnChartCursorPositionChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataVisualization.Charting.CursorEventArgs) Handles ChartView.CursorPositionChanged
         UpdateAxisLabels(e.Axis, e.NewPosition)
     End Sub
 
@@ -253,7 +257,7 @@ Partial Friend Class MainForm
         Return True
     End Function
 
-    Private Sub OnHelpClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnHelpClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitButton02.ButtonClick, MenuItem13.Click, ToolsItem.Click
         Try
             Process.Start(StringResources.LookupString(1014487244))
         Catch ex As Exception
@@ -266,7 +270,7 @@ Partial Friend Class MainForm
         PageBrowser.Navigate(path & StringResources.LookupString(1014485711) & Config.ServerAddress & StringResources.LookupString(1014465196) & cipher.Encrypt(Config.UserKey) & StringResources.LookupString(1014465208) & name & StringResources.LookupString(1014465095) & QIDS)
     End Sub
 
-    Private Sub OnRefreshClick2(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnRefreshClick2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NavigationTree.AfterSelect, MainTabs.SelectedIndexChanged
         ' AndAlso binds tighter than OrElse, so this runs on tab 0 always, or on tab 1 only when
         ' the grid is empty.
         If MainTabs.SelectedIndex = 0 OrElse MainTabs.SelectedIndex = 1 AndAlso DataGrid.RowCount = 0 Then
@@ -292,7 +296,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnDrawHeaderPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs)
+    Private Sub OnDrawHeaderPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles DetailLabel.Paint, InfoLabel.Paint
 
         Dim rect As Rectangle
         Dim label As System.Windows.Forms.Control
@@ -327,7 +331,7 @@ Partial Friend Class MainForm
     ''' <summary>
     ''' Undoes the full-page browser layout set in OnBrowserNavigated.
     ''' </summary>
-    Private Sub OnShowBrowserView(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnShowBrowserView(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button04.Click
         MainTabs.Visible = True
         PageBrowser.Visible = False
         Button04.Visible = False
@@ -336,7 +340,7 @@ Partial Friend Class MainForm
         DetailSplitter.Panel2Collapsed = False
     End Sub
 
-    Private Sub OnSearchKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub OnSearchKeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles ToolTextBox.KeyDown
         If (e.KeyCode = Keys.Return) Then
             Dim myStr As String
             myStr = Trim(ToolTextBox.Text)
@@ -356,13 +360,13 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnLoadDeferred(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnLoadDeferred(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolTextBox.Enter
         ' Queued with BeginInvoke so SelectAll runs after the current event has been handled,
         ' rather than inside it.
         Me.BeginInvoke(New Action(Sub() ToolTextBox.SelectAll()))
     End Sub
 
-    Private Sub OnBrowserNavigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs)
+    Private Sub OnBrowserNavigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles PageBrowser.Navigated
         ' URLs without the marker switch the window to a full-page browser layout.
         If PageBrowser.Url.ToString.IndexOf(StringResources.LookupString(1014465125)) = -1 Then
             MainTabs.Visible = False
@@ -378,7 +382,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnBrowserNavigatedRecordUrl(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs)
+    Private Sub OnBrowserNavigatedRecordUrl(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles WebBrowser02.Navigated
         ' Same recording rule as OnBrowserNavigated, but for WebBrowser02 and with its own marker
         ' and prefix.
         If WebBrowser02.Url.ToString.IndexOf(StringResources.LookupString(1014465044)) = -1 AndAlso PendingText.IndexOf(WebBrowser02.Url.ToString) = -1 Then
@@ -386,7 +390,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnOpenWebsiteClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenWebsiteClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PictureBox05.Click
         Try
             Process.Start(StringResources.LookupString(1014494954) & Config.AccountName & StringResources.LookupString(1014494893) & Config.ProductCode)
         Catch ex As Exception
@@ -405,7 +409,7 @@ Partial Friend Class MainForm
         dialog.Dispose()
     End Sub
 
-    Private Sub OnOpenSupportClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnOpenSupportClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click, RecentItem.Click
         Try
             Process.Start(StringResources.LookupString(1014480344) & Config.AccountName & StringResources.LookupString(1014494893) & Config.ProductCode)
         Catch ex As Exception
@@ -413,7 +417,7 @@ Partial Friend Class MainForm
         End Try
     End Sub
 
-    Private Sub OnHomeClick(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OnHomeClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button05.Click
         WebBrowser03.Navigate(StringResources.LookupString(1014480201))
         Panel01.Visible = False
     End Sub
