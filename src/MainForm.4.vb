@@ -406,13 +406,11 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     ''' <summary>
-    ''' The chart starts without points, drawn in the type the chart-type box shows, with the legend
-    ''' item that UpdateLegendTrend writes into.
+    ''' The chart starts without points and with the legend item that UpdateLegendTrend writes into.
     ''' </summary>
     Private Sub SetupCharts()
         ChartView.Series(StringResources.LookupString(1014489148)).Points.Clear()
         ChartView.Series(StringResources.LookupString(1014483352)).Points.Clear()
-        ApplyChartType()
         ResetLegend()
     End Sub
 End Class
