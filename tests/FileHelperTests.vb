@@ -31,7 +31,7 @@ Public Class FileHelperTests
         Dim folder As String = "data" & Separator & "Folder1" & Separator
         Assert.Equal("Folder1", FileHelper.GetShortName(folder))
         Assert.Equal("Folder1", FileHelper.FormatName(folder))
-        Dim tree As New TreeView()
+        Dim tree As New TreeNode()
         tree.Nodes.Add("Folder1").Nodes.Add("ABC")
         tree.Nodes.Add("Folder2").Nodes.Add("XYZ")
         Assert.Same(tree.Nodes(1).Nodes(0), FileHelper.FindNode("xyz", tree.Nodes))
