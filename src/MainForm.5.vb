@@ -541,7 +541,6 @@ Abbruch:
         ' Child i is item i of the job: OnRefreshClick and ConversionJob.Run pair them by position.
         For i As Integer = 0 To job.GetItemCount() - 1
             Dim child As New TreeNode(job.GetItem(i).Name)
-            child.Tag = job.GetItem(i).Symbol
             ShowNodeHistory(job.GetItem(i), child)
             newNode.Nodes.Add(child)
         Next
