@@ -519,8 +519,7 @@ Abbruch:
         ' As in OnNewItemClick, the index field is GetCount() taken before the Add below.
         newNode.Tag = StringResources.LookupString(1014468410) & typeName & StringResources.LookupString(1014484171) & _cacheStore.GetCount() & StringResources.LookupString(1014484171) & flag
         newNode.ToolTipText = MessageText.TypeCaption() & typeName & StringResources.LookupString(1014484596) & MessageText.ChartCaption() & FileHelper.FormatFlagText(flag) & StringResources.LookupString(1014484596) & MessageText.PathCaption() & folderPath
-        ' ConversionJob loads the item files only when both of them exist; a folder that got no
-        ' security yet has neither.
+        ' ConversionJob can load the item files only when both of them exist.
         Dim job As New ConversionJob(folderPath, File.Exists(folderPath & StringResources.LookupString(1014484709)) AndAlso File.Exists(folderPath & StringResources.LookupString(1014497031)), flag)
         _cacheStore.Add(job)
         Select Case typeName
