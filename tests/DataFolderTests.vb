@@ -1,6 +1,5 @@
 Imports System.IO
 
-' Kept as .wip until ConversionJob is in the shared build.
 Public Class DataFolderTests
 
     Private Shared ReadOnly Separator As String = StringResources.LookupString(1014484744)
