@@ -227,6 +227,7 @@ Partial Friend NotInheritable Class MainForm
         End Try
     End Sub
     Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemEight.Click, ToolButtonSeven.Click, MenuItem16.Click
+        CancelRequested = False
         ToolButtonSix.Enabled = True
         SplitButton01.Enabled = False
         ' alles deaktivieren
@@ -262,13 +263,13 @@ Partial Friend NotInheritable Class MainForm
                     ' runs.
                     My.Application.DoEvents()
                 End If
-                ' Exit For leaves only the inner loop. The outer loop moves on to the next root,
-                ' and CancelRequested is not reset here.
+                ' Exit For leaves only the inner loop. The outer loop moves on to the next root.
                 If CancelRequested = True Then RefreshTimer.Enabled = False : Exit For
             Next
         Next
 
         SplitButton01.Enabled = True
+        ToolButtonSix.Enabled = False
         EnableControls() ' Tasks beendet
     End Sub
     Private Sub OnSaveNodeClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNine.Click, MenuItem15.Click ' Einzelne Datei aktualisieren

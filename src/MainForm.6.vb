@@ -89,6 +89,60 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
+    ''' <summary>
+    ''' Adds a security to the selected folder, or to the folder of the selected security: root node
+    ''' i is job i of _cacheStore. The new history gets a child node as AddFolderNode makes them.
+    ''' </summary>
+    Private Sub OnAddSecurityClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolButtonFour.Click, MenuItemSix.Click, MenuItemSixteen.Click
+        Dim folderNode As TreeNode = NavigationTree.SelectedNode
+        If folderNode Is Nothing Then Exit Sub
+        If folderNode.Parent IsNot Nothing Then folderNode = folderNode.Parent
+        Dim code As String = Trim(InputBox(MessageText.SymbolText, Config.AppTitle))
+        If code = String.Empty Then Exit Sub
+        Try
+            Dim history As PriceHistory = _cacheStore.GetItemAt(folderNode.Index).AddItem(code, code, DateTime.Today)
+            Dim child As New TreeNode(history.Name)
+            ShowNodeHistory(history, child)
+            folderNode.Nodes.Add(child)
+            NavigationTree.SelectedNode = child
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, Config.AppTitle)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Updates the selected security; GetViewMode tells when one is selected.
+    ''' </summary>
+    Private Sub OnUpdateSelectedClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTen.Click, MenuItem02.Click, MenuItem09.Click
+        If GetViewMode() = String.Empty Then Exit Sub
+        Try
+            ProcessNode(NavigationTree.SelectedNode)
+        Catch ex As Exception
+            MessageBox.Show(ex.ToString(), Config.AppTitle)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Updates every folder in tree order on this thread, with RefreshTimer showing the time and
+    ''' progress, until the stop button sets CancelRequested.
+    ''' </summary>
+    Private Sub OnUpdateAllClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SplitButton01.ButtonClick, MenuItem01.Click, MenuItem05.Click, MenuItem08.Click
+        CancelRequested = False
+        ToolButtonSix.Enabled = True
+        DisableControls(StringResources.LookupString(1014467135))
+        SelectAllNodes()
+        _lastUpdateTime = DateTime.Now
+        For i As Integer = 0 To _cacheStore.GetCount() - 1
+            If CancelRequested Then Exit For
+            _currentIndex = i
+            RefreshTimer.Enabled = True
+            _cacheStore.GetItemAt(i).Run(CShort(i), False)
+        Next
+        RefreshTimer.Enabled = False
+        ToolButtonSix.Enabled = False
+        EnableControls()
+    End Sub
+
     Private Sub OpenOptionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemNineteen.Click, RefreshItem.Click
 
         Dim tempNotificationBinary As Boolean
