@@ -31,7 +31,10 @@ Friend NotInheritable Class AppSettings
     Friend Culture As CultureInfo = CultureInfo.CurrentCulture
     Friend AppTitle As String = Application.ProductName
     Friend ProductTitle As String = Application.ProductName
-    Friend ImageFolder As String = AppDomain.CurrentDomain.BaseDirectory
+    ''' <summary>
+    ''' The image names are appended directly, so the folder ends with the separator.
+    ''' </summary>
+    Friend ImageFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
     Friend HistoryFolder As String = AppDomain.CurrentDomain.BaseDirectory
     Friend LogEnabled As Boolean = True
     Friend SilentExit As Boolean = False

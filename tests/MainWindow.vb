@@ -56,21 +56,27 @@ Friend Module MainWindow
     End Function
 
     ''' <summary>
-    ''' The main form as MainForm_Load leaves it when the licence check passes, shown.
+    ''' The main form as MainForm_Load leaves it when the licence check passes. Unless firstRun,
+    ''' the file named by Title holds the data-server choice, so the welcome dialog (OnLaunchClick,
+    ''' on Shown) does not come, and the form is shown; a first run leaves Show to the test.
+    ''' StartBoxes keeps what the start's message boxes said.
     ''' </summary>
-    Friend Function Open() As MainForm
+    Friend Function Open(Optional firstRun As Boolean = False) As MainForm
         Dim form As MainForm = My.Forms.MainForm
+        If firstRun Then File.Delete(form.Title) Else File.WriteAllText(form.Title, form.FooterText)
         Dim load As MethodInfo = GetType(MainForm).GetMethod("MainForm_Load", BindingFlags.Instance Or BindingFlags.NonPublic)
         RemoveHandler form.Load, CType([Delegate].CreateDelegate(GetType(EventHandler), form, load), EventHandler)
         ' Before the check.
         form.Config = New AppSettings()
         form.Config.Load()
         Thread.CurrentThread.CurrentCulture = form.Config.Culture
+        Thread.CurrentThread.CurrentUICulture = form.Config.Culture
         form.Icons = New IconIndexes(form.IconImages)
         form._license = New ScheduleState()
         CallPrivate(form, "LoadData")
         form.DataGrid.Columns(1).Visible = False
         form.Icon = ImageResources.GetIcon()
+        form.ShowIcon = True
         form.ApplyLanguage()
         ' After the check, in MainForm_Load's order.
         CallPrivate(form, "SetupGrids")
@@ -88,11 +94,19 @@ Friend Module MainWindow
         ElseIf My.Settings.formResized Then
             form.Width = My.Settings.SD_Form_width
             form.Height = My.Settings.SD_Form_height
-            form.Top = My.Settings.SD_Form_top
-            form.Left = My.Settings.SD_Form_left
+            If My.Settings.SD_Form_top < -8 OrElse My.Settings.SD_Form_left < -8 Then
+                If Screen.AllScreens.Length > 1 Then
+                    form.Top = My.Settings.SD_Form_top
+                    form.Left = My.Settings.SD_Form_left
+                End If
+            Else
+                form.Top = My.Settings.SD_Form_top
+                form.Left = My.Settings.SD_Form_left
+            End If
         End If
         If Not form.HasChanges Then
             form.NavigationTree.SelectedNode = FileHelper.FindNode(form.PendingSelectPath, form.NavigationTree.Nodes)
+            form.NavigationTree.Select()
         End If
         If Not File.Exists(form.Title) Then
             form.HasChanges = True
@@ -105,12 +119,27 @@ Friend Module MainWindow
             End If
         End If
         CallPrivate(form, "NavigateToHtml", StringResources.LookupString(1014469176), String.Empty, String.Empty)
+        form.WindowState = FormWindowState.Maximized
         form.WebBrowser02.Navigate(StringResources.LookupString(1014468070) & form.Config.PageId & StringResources.LookupString(1014468003))
         If form.Config.RunCount <= 1 OrElse form.Config.IsRegistered Then form.PictureBox05.Visible = False
-        form.Show()
-        Application.DoEvents()
+        Using boxes As New Answers(Press(DialogResult.OK))
+            Try
+                If Microsoft.Win32.Registry.GetValue(StringResources.LookupString(1014467888), StringResources.LookupString(1014467739), Nothing) Is Nothing Then
+                    Microsoft.Win32.Registry.SetValue(StringResources.LookupString(1014467888), StringResources.LookupString(1014467739), 10001)
+                End If
+            Catch regEx As Exception
+                MessageBox.Show(StringResources.LookupString(1014467757), StringResources.LookupString(1014485551), MessageBoxButtons.OK, MessageBoxIcon.Asterisk)
+            End Try
+            StartBoxes = boxes.Seen
+        End Using
+        If Not firstRun Then
+            form.Show()
+            Application.DoEvents()
+        End If
         Return form
     End Function
+
+    Friend StartBoxes As List(Of String)
 
     ''' <summary>
     ''' Answers the modal dialogs and message boxes that open while it lives, one answer each, in
