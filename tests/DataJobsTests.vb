@@ -141,7 +141,7 @@ Public Class DataJobsTests
 
     ' The jobs of one security (show, zoom, export one, update selected) all read the
     ' folder node's Tag; its fields split on 1014484171 put the flag where the index is read
-    ' (MainForm.5.vb:39, MainForm.7.vb:160, MainForm.5.vb:283, MainForm.6.vb:22). No security
+    ' (MainForm.5.vb:41, MainForm.7.vb:157, MainForm.5.vb:284, MainForm.6.vb:22). No security
     ' can be made here (see the first test), so the node is the one AddFolderNode would add.
     <Fact>
     Public Sub SecurityJobsStopAtTheFolderTag()
