@@ -368,7 +368,7 @@ Partial Friend Class MainForm
 
     Private Sub OnBrowserNavigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles PageBrowser.Navigated
         ' URLs without the marker switch the window to a full-page browser layout.
-        If PageBrowser.Url.ToString.IndexOf(StringResources.LookupString(1014465125)) = -1 Then
+        If e.Url.ToString.IndexOf(StringResources.LookupString(1014465125)) = -1 Then
             MainTabs.Visible = False
             PageBrowser.Dock = DockStyle.Fill
             Button04.Visible = True
@@ -376,8 +376,8 @@ Partial Friend Class MainForm
             DetailSplitter.Panel2Collapsed = True
             ' PendingText must not be Nothing here, or IndexOf throws. The match is by substring,
             ' so a URL already contained in the text is not appended again.
-            If PendingText.IndexOf(PageBrowser.Url.ToString) = -1 Then
-                PendingText = PendingText & StringResources.LookupString(1014465024) & PageBrowser.Url.ToString & StringResources.LookupString(1014468196)
+            If PendingText.IndexOf(e.Url.ToString) = -1 Then
+                PendingText = PendingText & StringResources.LookupString(1014465024) & e.Url.ToString & StringResources.LookupString(1014468196)
             End If
         End If
     End Sub
@@ -385,8 +385,8 @@ Partial Friend Class MainForm
     Private Sub OnBrowserNavigatedRecordUrl(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles WebBrowser02.Navigated
         ' Same recording rule as OnBrowserNavigated, but for WebBrowser02 and with its own marker
         ' and prefix.
-        If WebBrowser02.Url.ToString.IndexOf(StringResources.LookupString(1014465044)) = -1 AndAlso PendingText.IndexOf(WebBrowser02.Url.ToString) = -1 Then
-            PendingText = PendingText & StringResources.LookupString(1014465082) & WebBrowser02.Url.ToString & StringResources.LookupString(1014468196)
+        If e.Url.ToString.IndexOf(StringResources.LookupString(1014465044)) = -1 AndAlso PendingText.IndexOf(e.Url.ToString) = -1 Then
+            PendingText = PendingText & StringResources.LookupString(1014465082) & e.Url.ToString & StringResources.LookupString(1014468196)
         End If
     End Sub
 
