@@ -9,10 +9,12 @@ Public Class DataJobsTests
     Private Shared ReadOnly Stock As String = StringResources.LookupString(1014485036)
 
     ''' <summary>
-    ''' Enters count new folders as CreateIndex does (F and F plus separator, where ConversionJob
-    ''' looks), opens the main window behind the licence check and runs body on it.
+    ''' Enters count new folders of the type id as CreateIndex does (F and F plus separator, where
+    ''' ConversionJob looks), each holding securities named S, folder number, k, written through the
+    ''' program's codec as ConversionJob reads them (header and track record k - 1 behind one empty
+    ''' block), ending today, security k with k - 1 bars; opens the main window and runs body on it.
     ''' </summary>
-    Private Shared Sub WithFolders(count As Integer, body As Action(Of MainForm, List(Of String)))
+    Private Shared Sub WithFolders(count As Integer, body As Action(Of MainForm, List(Of String)), Optional securities As Integer = 0, Optional type As Integer = 1014485036)
         Dim folders As New List(Of String)
         Dim index As String = StringResources.LookupString(1014467512) & Sep & "folders.txt"
         Try
@@ -21,7 +23,23 @@ Public Class DataJobsTests
                            Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
                            Directory.CreateDirectory(folder & Sep)
                            Directory.CreateDirectory(folder)
-                           FileHelper.CreateIndex(folder, Stock, False)
+                           Dim header As New List(Of Byte)(New Byte(52) {}), track As New List(Of Byte)(New Byte(191) {})
+                           For k As Integer = 1 To securities
+                               Dim meta As New BinaryRecord With {.Kind = CShort(k), .Title = "25856", .Width = 28, .Height = 7, .Owner = "S" & i & k,
+                                   .StartDate = Date.Today, .EndDate = Date.Today, .Marker = "D", .Label = "S" & i & k}
+                               header.AddRange(BinaryFileCodec.BuildSourceRecord(meta))
+                               track.AddRange(BinaryFileCodec.BuildLargeRecord(New TrackRecord With {.Number = 66, .Kind = CShort(k), .Flags = 7,
+                                   .Description = meta.Label, .Title = meta.Label, .Code = "D", .StartDate = Date.Today, .EndDate = Date.Today}))
+                               Dim bars As Sample() = Enumerable.Repeat(New Sample(Date.Today, 1, 2, 3, 4, 5, 6), k - 1).ToArray()
+                               File.WriteAllBytes(folder & Sep & meta.Describe(), New Byte(27) {}.Concat(BinaryFileCodec.BuildTableBytes(bars, 7, New ByteFlags(127))).ToArray())
+                           Next
+                           ' AddFolderNode looks for them at the entry (MainForm.5.vb:524), ConversionJob
+                           ' after adding the separator again (ConversionJob.vb:59): both get them.
+                           For Each at As String In {folder, folder & Sep}
+                               File.WriteAllBytes(at & StringResources.LookupString(1014484709), header.ToArray())
+                               File.WriteAllBytes(at & StringResources.LookupString(1014497031), track.ToArray())
+                           Next
+                           FileHelper.CreateIndex(folder, StringResources.LookupString(type), False)
                            folders.Add(folder)
                        Next
                        body(Open(), folders)
@@ -63,46 +81,89 @@ Public Class DataJobsTests
                        End Sub)
     End Sub
 
-    ' Update all: the controls are disabled and the stop button enabled while it runs, and the
-    ' other way round after; a stop pressed while it runs ends it before the next folder, and the
-    ' next run clears the request and runs every folder in order.
+    ' Update all, on index folders whose securities are up to date: LoadData shows each folder's
+    ' securities by name; the controls are disabled and the stop button enabled while it runs, and
+    ' the other way round after; each security shows its progress and name and logs its line, the
+    ' clock ticks; a stop pressed at the first security ends the run there, before folder 2, and
+    ' the next run clears the request and runs every security of every folder in order.
     <Fact>
-    Public Sub UpdateAllRunsEachFolderUntilStopped()
+    Public Sub UpdateAllShowsProgressAndRunsEachFolderUntilStopped()
         WithFolders(2, Sub(form, folders)
-                           Dim states As New List(Of String)
+                           Assert.Equal({"S11", "S12", "S21", "S22"}, form.NavigationTree.Nodes.Cast(Of TreeNode).SelectMany(Function(f) f.Nodes.Cast(Of TreeNode)).Select(Function(n) n.Text))
+                           Dim states As New List(Of String), shown As New List(Of String)
                            Dim pressStop As Boolean = True
-                           AddHandler form.ToolButtonOne.EnabledChanged,
+                           AddHandler form.ToolButtonOne.EnabledChanged, Sub() states.Add(form.ToolButtonOne.Enabled & "/" & form.ToolButtonSix.Enabled)
+                           AddHandler form.Label39.TextChanged,
                                Sub()
-                                   states.Add(form.ToolButtonOne.Enabled & "/" & form.ToolButtonSix.Enabled)
-                                   If pressStop AndAlso Not form.ToolButtonOne.Enabled Then form.ToolButtonSix.PerformClick()
+                                   shown.Add(form.Label39.Text & "/" & form.ProgressBar01.Value)
+                                   If pressStop Then form.ToolButtonSix.PerformClick()
+                                   Threading.Thread.Sleep(150)
+                                   Application.DoEvents()
                                End Sub
+                           Dim logged = Function() form.ItemList.Items.Cast(Of String)().Where(Function(line) line.EndsWith(StringResources.LookupString(1014492705))).ToList()
                            Dim current = Field(form, "_currentIndex")
-                           current.SetValue(form, -1)
+                           form.Label20.Text = String.Empty
                            form.SplitButton01.PerformButtonClick()
-                           Assert.Equal(-1, current.GetValue(form))
+                           Assert.Equal(0, current.GetValue(form))
                            Assert.True(form.CancelRequested)
+                           Assert.Equal({"S11/50"}, shown)
+                           Assert.Equal({"S11" & StringResources.LookupString(1014492795) & "S11" & StringResources.LookupString(1014492705)}, logged())
+                           Assert.StartsWith("0" & StringResources.LookupString(1014465555), form.Label23.Text)
+                           Assert.Equal("0", form.Label20.Text)
                            pressStop = False
+                           form.Label39.Text = String.Empty
+                           shown.Clear()
                            form.SplitButton01.PerformButtonClick()
                            Assert.Equal(1, current.GetValue(form))
                            Assert.False(form.CancelRequested)
                            Assert.False(form.RefreshTimer.Enabled)
+                           Assert.Equal({"S11/50", "S12/100", "S21/50", "S22/100"}, shown)
+                           Assert.Equal({"S11", "S11", "S12", "S21", "S22"}, logged().Select(Function(line) line.Substring(0, 3)))
                            Assert.Equal({"False/True", "True/False", "False/True", "True/False"}, states)
-                       End Sub)
+                       End Sub, 2, 1014468323)
     End Sub
 
-    ' Export all: with every folder done the stop button is disabled again, so a close passes.
+    ' Update all on a stock folder: each security is refreshed, but Refresh downloads nothing, as
+    ' the period code 1014497151 is compared with the one byte the record keeps (PriceHistory.vb:722);
+    ' the line is logged, then Save looks for the master file under its shared name beside the
+    ' folder (PriceHistory.vb:602, a box) and throws at the same period code (PriceHistory.vb:945, 1125),
+    ' which ends the run with the controls still disabled.
     <Fact>
-    Public Sub ExportAllLeavesTheFormFreeToClose()
+    Public Sub UpdateAllRefreshesAndStopsWhereTheSecurityIsSaved()
         WithFolders(1, Sub(form, folders)
-                           form.ToolButtonSeven.PerformClick()
-                           Assert.False(form.ToolButtonSix.Enabled)
-                           Assert.True(form.ToolButtonOne.Enabled)
+                           Using answers As New Answers(Press(DialogResult.OK))
+                               Dim stopped = Assert.Throws(Of Exception)(Sub() form.SplitButton01.PerformButtonClick())
+                               Assert.Equal(StringResources.LookupString(1014496194) & "S11", stopped.Message)
+                               Assert.StartsWith("|" & StringResources.LookupString(1014496161), answers.Seen.Single())
+                               Assert.Contains(StringResources.LookupString(1014496899), answers.Seen.Single())
+                           End Using
+                           Assert.Equal("S11" & StringResources.LookupString(1014492795) & "S11" & StringResources.LookupString(1014492677) & "0" & StringResources.LookupString(1014495500), form.ItemList.Items(form.ItemList.Items.Count - 1))
+                           Assert.True(form.ToolButtonSix.Enabled And Not form.ToolButtonOne.Enabled)
+                       End Sub, 1)
+    End Sub
+
+    ' Export all: SaveRecords writes each security's file beside the folder it makes for them
+    ' (both names are the node text plus a hidden one, MainForm.5.vb:303-306): the one without bars
+    ' gets the heading line, the one with a bar stops at its first bar, which LoadAllBars left
+    ' unread for the period code (PriceHistory.vb:498, MainForm.5.vb:314), and is logged as failed.
+    ' With every folder done the stop button is disabled again, so a close passes.
+    <Fact>
+    Public Sub ExportAllWritesEachSecurityAndLeavesTheFormFreeToClose()
+        WithFolders(1, Sub(form, folders)
                            Using answers As New Answers()
+                               form.ToolButtonSeven.PerformClick()
+                               Dim written = Function(name As String) File.ReadAllText(folders(0) & StringResources.LookupString(1014467560) & name & StringResources.LookupString(1014467575))
+                               Assert.Equal(StringResources.LookupString(1014467458) & StringResources.LookupString(1014484596), written("S11"))
+                               Assert.Empty(written("S12"))
+                               Assert.True(Directory.Exists(folders(0) & StringResources.LookupString(1014467546)))
+                               Assert.Equal({"S11" & StringResources.LookupString(1014466742), "S12" & StringResources.LookupString(1014466637)}, form.ItemList.Items.Cast(Of String)().Skip(form.ItemList.Items.Count - 2))
+                               Assert.False(form.ToolButtonSix.Enabled)
+                               Assert.True(form.ToolButtonOne.Enabled)
                                form.Close()
                                Assert.Empty(answers.Seen)
                            End Using
                            Assert.True(form.IsDisposed)
-                       End Sub)
+                       End Sub, 2)
     End Sub
 
     ' New folder: the type is asked, the folder made and its node added; the job stops in
@@ -141,8 +202,7 @@ Public Class DataJobsTests
 
     ' The jobs of one security (show, zoom, export one, update selected) all read the
     ' folder node's Tag; its fields split on 1014484171 put the flag where the index is read
-    ' (MainForm.5.vb:41, MainForm.7.vb:157, MainForm.5.vb:284, MainForm.6.vb:22). No security
-    ' can be made here (see the first test), so the node is the one AddFolderNode would add.
+    ' (MainForm.5.vb:41, MainForm.7.vb:157, MainForm.5.vb:284, MainForm.6.vb:22).
     <Fact>
     Public Sub SecurityJobsStopAtTheFolderTag()
         WithFolders(1, Sub(form, folders)
@@ -151,8 +211,7 @@ Public Class DataJobsTests
                            Dim logged As Integer = form.ItemList.Items.Count
                            form.MenuItemTen.PerformClick()
                            Assert.Equal(logged, form.ItemList.Items.Count)
-                           Dim security As New TreeNode("ABC")
-                           folder.Nodes.Add(security)
+                           Dim security As TreeNode = folder.Nodes(0)
                            Assert.Throws(Of FormatException)(Sub() form.NavigationTree.SelectedNode = security)
                            Assert.Equal(StringResources.LookupString(1014465108), ChartView(form).Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(0).Text)
                            Assert.Throws(Of FormatException)(Sub() form.ActionButtonTwo.PerformClick())
@@ -164,6 +223,6 @@ Public Class DataJobsTests
                                Assert.Contains(StringResources.LookupString(1014465615), answers.Seen.Single())
                            End Using
                            Assert.Equal(StringResources.LookupString(1014467135), form.ItemList.Items(form.ItemList.Items.Count - 1))
-                       End Sub)
+                       End Sub, 1)
     End Sub
 End Class
