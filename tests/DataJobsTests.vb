@@ -6,7 +6,6 @@ Imports System.IO
 ''' </summary>
 Public Class DataJobsTests
     Private Shared ReadOnly Sep As String = StringResources.LookupString(1014484744)
-    Private Shared ReadOnly Stock As String = StringResources.LookupString(1014485036)
 
     ''' <summary>
     ''' Enters count new folders of the type id as CreateIndex does (F and F plus separator, where
