@@ -183,6 +183,65 @@ Public Class DataJobsTests
                        End Sub)
     End Sub
 
+    ''' <summary>
+    ''' Answers Mono's folder dialog: expands My Computer, the root and each folder down to folder,
+    ''' selects it and presses OK, or Cancel when the selected node is not folder (OK would give "").
+    ''' </summary>
+    Private Shared Function Pick(folder As String) As Action(Of Form)
+        Return Sub(dialog)
+                   Dim tree As TreeView = dialog.Controls.OfType(Of TreeView)().Single(), node As TreeNode = tree.Nodes(0)
+                   Dim real = Function(n As TreeNode) If(n Is Nothing, Nothing, CStr(n.GetType().GetProperty("RealPath").GetValue(n)))
+                   Dim down As New List(Of String)({"MyComputer://", "/"}), at As New DirectoryInfo(folder)
+                   While at.Parent IsNot Nothing
+                       down.Insert(2, at.FullName)
+                       at = at.Parent
+                   End While
+                   For Each folderStep As String In down
+                       node?.Expand()
+                       node = node?.Nodes.Cast(Of TreeNode)().FirstOrDefault(Function(n) real(n) = folderStep)
+                   Next
+                   tree.SelectedNode = node
+                   Press(If(real(tree.SelectedNode) = folder, DialogResult.OK, DialogResult.Cancel))(dialog)
+               End Sub
+    End Function
+
+    ' Add an existing folder: it is picked and its type asked; the index enters it with the
+    ' separator appended (MainForm.5.vb:493), CreateIndex and ConversionJob append it again
+    ' (FileHelper.vb:35, ConversionJob.vb:59: a character compared with the hidden separator), so
+    ' the empty files go beside it and the job looks there (the test makes that folder); the
+    ' node is added and selected, named as the settings say (the short name is split on the
+    ' separator, FileHelper.vb:98, so it is the path as chosen). Adding it again asks no
+    ' FolderAlreadyInUse, as the jobs' paths carry the separator twice (MainForm.5.vb:495).
+    <Fact>
+    Public Sub AddFolderEntersItAndAddsItsNodeTwice()
+        WithFolders(0, Sub(form, folders)
+                           Dim chosen As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+                           folders.Add(chosen)
+                           Directory.CreateDirectory(chosen & Sep & Sep)
+                           Directory.CreateDirectory(chosen)
+                           Dim kind = Sub(dialog As Form)
+                                          CType(dialog, NewFolderForm).TypeComboBox.SelectedIndex = 1
+                                          Press(DialogResult.OK)(dialog)
+                                      End Sub
+                           ' The form shown again is the same one, which an Answers answers once.
+                           Dim add = Function()
+                                         Using answers As New Answers(Pick(chosen), kind)
+                                             form.ToolButtonTwo.PerformClick()
+                                             Return answers.Seen.Skip(1)
+                                         End Using
+                                     End Function
+                           Assert.Equal({My.Forms.NewFolderForm.Text & "|"}, add())
+                           Assert.Equal(chosen, form.NavigationTree.SelectedNode.Text)
+                           My.Forms.SettingsForm.ShowFullPathCheckBox.Checked = True
+                           Assert.Equal({My.Forms.NewFolderForm.Text & "|"}, add())
+                           Assert.Equal(chosen & Sep, form.NavigationTree.SelectedNode.Text)
+                           Assert.Same(form.NavigationTree.Nodes(1), form.NavigationTree.SelectedNode)
+                           Assert.Equal({chosen & Sep, StringResources.LookupString(1014468323), "False"}, FileHelper.ReadIndex().Single())
+                           Assert.True(File.Exists(chosen & Sep & Sep & StringResources.LookupString(1014484709)) And File.Exists(chosen & Sep & Sep & StringResources.LookupString(1014497031)))
+                           Assert.Empty(Directory.GetFileSystemEntries(chosen))
+                       End Sub)
+    End Sub
+
     ' Search: Return selects the node whose text is the trimmed entry (any case) and shows the
     ' entry upper-cased; entering the box selects its text.
     <Fact>
