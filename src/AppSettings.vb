@@ -37,6 +37,7 @@ Friend NotInheritable Class AppSettings
     Friend ImageFolder As String = AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar) & Path.DirectorySeparatorChar
     Friend HistoryFolder As String = AppDomain.CurrentDomain.BaseDirectory
     Friend LogEnabled As Boolean = True
+    Friend Notification As Boolean = False
     Friend SilentExit As Boolean = False
     Friend ForceUpdate As Boolean = False
     Friend ExitMode As Integer = 0
@@ -126,6 +127,7 @@ Friend NotInheritable Class AppSettings
             If values.ContainsKey("Culture") Then Culture = New CultureInfo(values("Culture"), False)
             If values.ContainsKey("RunCount") Then RunCount = CInt(values("RunCount"))
             If values.ContainsKey("LogEnabled") Then LogEnabled = CBool(values("LogEnabled"))
+            If values.ContainsKey("Notification") Then Notification = CBool(values("Notification"))
             If values.ContainsKey("SilentExit") Then SilentExit = CBool(values("SilentExit"))
             If values.ContainsKey("ForceUpdate") Then ForceUpdate = CBool(values("ForceUpdate"))
             If values.ContainsKey("ExitMode") Then ExitMode = CInt(values("ExitMode"))
@@ -190,6 +192,7 @@ Friend NotInheritable Class AppSettings
         WriteText(file, "Culture", Culture.Name)
         WriteText(file, "RunCount", CStr(RunCount))
         WriteText(file, "LogEnabled", CStr(LogEnabled))
+        WriteText(file, "Notification", CStr(Notification))
         WriteText(file, "SilentExit", CStr(SilentExit))
         WriteText(file, "ForceUpdate", CStr(ForceUpdate))
         WriteText(file, "ExitMode", CStr(ExitMode))

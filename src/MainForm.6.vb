@@ -148,7 +148,7 @@ Partial Friend NotInheritable Class MainForm
         Dim tempNotificationBinary As Boolean
         ' The setting is captured before the dialog opens so that a change can be detected
         ' afterwards.
-        tempNotificationBinary = My.Forms.OptionsDialog.NotificationCheckBox.Checked
+        tempNotificationBinary = Config.Notification
 
         My.Forms.OptionsDialog.ShowDialog()
         If My.Forms.OptionsDialog.DialogResult = Windows.Forms.DialogResult.OK Then
@@ -159,7 +159,9 @@ Partial Friend NotInheritable Class MainForm
             ' default. Otherwise the previous value is kept.
             If My.Forms.OptionsDialog.SelectedPath <> Config.DefaultFolder.ToString Then
                 DefaultPath = My.Forms.OptionsDialog.SelectedPath
+                Config.DefaultFolder = DefaultPath
             End If
+            Config.Notification = My.Forms.OptionsDialog.NotificationCheckBox.Checked
 
             'Notification and language changes need a restart
             If tempNotificationBinary <> My.Forms.OptionsDialog.NotificationCheckBox.Checked OrElse DefaultPath <> StringResources.LookupString(1014481644) Then
