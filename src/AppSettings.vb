@@ -69,10 +69,10 @@ Friend NotInheritable Class AppSettings
     Friend DialogValue As String = String.Empty
     Friend DefaultDialogValue As String = String.Empty
     ''' <summary>
-    ''' A server disclaimer not yet accepted holds the looked-up marker that DataServerDialog
-    ''' compares with.
+    ''' hYahoo is the text of DataServerDialog's Yahoo item. A server disclaimer not yet accepted
+    ''' holds the looked-up marker that DataServerDialog compares with, an accepted one its time.
     ''' </summary>
-    Friend hYahoo As String = String.Empty
+    Friend hYahoo As String = "Yahoo!"
     Friend hYahooDisclaimer As String = StringResources.LookupString(1014481644)
     Friend hFmpDisclaimer As String = StringResources.LookupString(1014481644)
     Friend hEdition As String = String.Empty

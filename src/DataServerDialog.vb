@@ -11,6 +11,7 @@ Friend NotInheritable Class DataServerDialog
             ' FooterText with the literal "Financial Modeling Prep", so combo item texts must
             ' stay in step with it.
             FileHelper.WriteText(My.Forms.MainForm.Title, Me.DataServerCombo.Text)
+            My.Forms.MainForm.FooterText = Me.DataServerCombo.Text
             Me.Close()
         Else
             MessageBox.Show(MessageText.WarningMarketDataServer)
@@ -180,8 +181,8 @@ Friend NotInheritable Class DataServerDialog
 
     ''' <summary>
     ''' This runs when the user checks the box and no acceptance is stored. The disclaimer dialog
-    ''' then decides the box's state. Setting Checked to False re-enters this handler, but with the
-    ''' box unchecked it ends without asking again.
+    ''' then decides the box's state, and its acceptance is stored. Setting Checked to False re-enters
+    ''' this handler, but with the box unchecked it ends without asking again.
     ''' </summary>
     Private Sub cbDisclaimer_CheckedChanged(sender As Object, e As EventArgs) Handles DisclaimerCheck.CheckedChanged
 
@@ -191,6 +192,7 @@ Friend NotInheritable Class DataServerDialog
                     My.Forms.DisclaimerForm.ShowDialog()
                     If My.Forms.DisclaimerForm.DialogResult = Windows.Forms.DialogResult.OK Then
                         Me.DisclaimerCheck.Checked = True
+                        MarkerHosts.hFmpDisclaimer = Now.ToString("yyyy-MM-dd HH:mm:ss")
                         Me.DisclaimerCheck.Font = New Font(Me.Font, FontStyle.Regular)
                         Me.DisclaimerCheck.BackColor = SystemColors.Control
                     Else
@@ -202,6 +204,7 @@ Friend NotInheritable Class DataServerDialog
             My.Forms.DisclaimerForm.ShowDialog()
             If My.Forms.DisclaimerForm.DialogResult = Windows.Forms.DialogResult.OK Then
                 Me.DisclaimerCheck.Checked = True
+                MarkerHosts.hYahooDisclaimer = Now.ToString("yyyy-MM-dd HH:mm:ss")
                 Me.DisclaimerCheck.Font = New Font(Me.Font, FontStyle.Regular)
                 Me.DisclaimerCheck.BackColor = SystemColors.Control
             Else
@@ -212,12 +215,14 @@ Friend NotInheritable Class DataServerDialog
     End Sub
 
     ''' <summary>
-    ''' The link always shows the disclaimer, even once accepted. On refusal the box is cleared only
+    ''' The link always shows the disclaimer, even once accepted; an acceptance is stored for the
+    ''' selected server before the box is ticked, so ticking it asks nothing more. On refusal the box is cleared only
     ''' if no acceptance is stored for the selected server, so an earlier acceptance stays ticked.
     ''' </summary>
     Private Sub linkOpenTOS_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles OpenTosLink.LinkClicked
         My.Forms.DisclaimerForm.ShowDialog()
         If My.Forms.DisclaimerForm.DialogResult = Windows.Forms.DialogResult.OK Then
+            If Me.DataServerCombo.Text = MarkerHosts.hYahoo Then MarkerHosts.hYahooDisclaimer = Now.ToString("yyyy-MM-dd HH:mm:ss") Else MarkerHosts.hFmpDisclaimer = Now.ToString("yyyy-MM-dd HH:mm:ss")
             Me.DisclaimerCheck.Checked = True
         Else
             If Me.DataServerCombo.Text = "Financial Modeling Prep" Then
