@@ -163,6 +163,8 @@ Friend Module MainWindow
             For Each open As Form In Application.OpenForms.Cast(Of Form)().ToList()
                 If open.Modal AndAlso open.Visible AndAlso Not _answered.Contains(open) Then
                     _answered.Add(open)
+                    ' A dialog shown again (a default instance of My.Forms) is answered again.
+                    AddHandler open.VisibleChanged, Sub() If Not open.Visible Then _answered.Remove(open)
                     Seen.Add(open.Text & "|" & MessageOf(open))
                     ' A dialog nobody expected is closed, so that the test fails instead of hanging.
                     If _answers.Count > 0 Then _answers.Dequeue()(open) Else open.Close()
