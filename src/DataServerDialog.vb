@@ -216,8 +216,9 @@ Friend NotInheritable Class DataServerDialog
 
     ''' <summary>
     ''' The link always shows the disclaimer, even once accepted; an acceptance is stored for the
-    ''' selected server before the box is ticked, so ticking it asks nothing more. On refusal the box is cleared only
-    ''' if no acceptance is stored for the selected server, so an earlier acceptance stays ticked.
+    ''' selected server before the box is ticked, so ticking it asks nothing more. On refusal the
+    ''' box is cleared only if no acceptance is stored for the selected server, so an earlier
+    ''' acceptance stays ticked.
     ''' </summary>
     Private Sub linkOpenTOS_LinkClicked(sender As Object, e As LinkLabelLinkClickedEventArgs) Handles OpenTosLink.LinkClicked
         My.Forms.DisclaimerForm.ShowDialog()
