@@ -43,6 +43,7 @@ Friend NotInheritable Class ConfigSection
             ' The first line must equal this marker; only the lines after it become entries.
             If sArr(0) <> "time_sale?format=JSON" Then
                 MessageBox.Show("Ungültige Anfrage!")
+                ReDim Entries(-1)
             Else
                 ReDim Entries(sArr.Length - 2)
                 Dim iA As Short = 0
@@ -50,7 +51,7 @@ Friend NotInheritable Class ConfigSection
                     If iA > 0 Then
                         svpArr = Split(sArr(iA), "|")
                         ' Each line is pipe-separated and needs at least 20 fields. A short line
-                        ' throws, and the entries filled so far stay in place.
+                        ' throws, and Entries is left empty.
                         Entries(iA - 1) = New AccountRecord(svpArr(0), svpArr(1), svpArr(2), svpArr(3), svpArr(4), svpArr(5), svpArr(6), svpArr(7), svpArr(8), svpArr(9), svpArr(10), svpArr(11), svpArr(12), svpArr(13), svpArr(14), svpArr(15), svpArr(16), svpArr(17), svpArr(18), svpArr(19))
                     End If
                     iA += 1
@@ -58,6 +59,7 @@ Friend NotInheritable Class ConfigSection
             End If
         Catch ex As Exception
             MessageBox.Show("Keine Echtzeitdaten!")
+            ReDim Entries(-1)
         Finally
             Thread.CurrentThread.CurrentCulture = My.Forms.MainForm.Config.Culture
             Thread.CurrentThread.CurrentUICulture = My.Forms.MainForm.Config.Culture
@@ -110,10 +112,13 @@ Friend NotInheritable Class ConfigSection
             requestStream.Write(postBytes, 0, postBytes.Length)
             requestStream.Close()
             response = DirectCast(request.GetResponse, HttpWebResponse)
-            reader = New StreamReader(response.GetResponseStream, Encoding.GetEncoding(StringResources.LookupString(1014483908)))
-            responseText = reader.ReadToEnd
-            response.Close()
-            reader.Close()
+            Try
+                reader = New StreamReader(response.GetResponseStream, Encoding.GetEncoding(StringResources.LookupString(1014483908)))
+                responseText = reader.ReadToEnd
+                reader.Close()
+            Finally
+                response.Close()
+            End Try
             ' CR is removed and one leading LF is dropped so that only the payload reaches
             ' Decrypt.
             responseText = Replace(responseText, Chr(13), String.Empty)

@@ -563,7 +563,7 @@ Abbruch:
 
     ''' <summary>
     ''' Lists the section's entries in the event grid, one row each, with the date in the first
-    ''' column and the other fields in the order AccountRecord declares them. Entries stays Nothing
+    ''' column and the other fields in the order AccountRecord declares them. Entries is empty
     ''' when ConfigSection.LoadEntries got no valid reply; the grid is then left empty.
     ''' </summary>
     Private Sub ApplySeriesSettings(ByVal entry As ConfigSection)

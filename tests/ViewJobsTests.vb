@@ -240,4 +240,23 @@ Public Class ViewJobsTests
             Assert.True(form.Config.IsExpired Or Not form.Config.IsValid)
         End Sub)
     End Sub
+
+    ' Corporate-action markers with the box on: the entries' request fails at its hidden server
+    ' address, LoadEntries gets the fallback text and says so; the section then holds no entries,
+    ' so marking reads none (Entries left Nothing made the loop throw).
+    <Fact>
+    Public Sub CorporateActionsWithoutAReplyMarkNothing()
+        Run(Sub(form)
+            form.CheckBox01.Checked = True
+            Try
+                Using answers As New Answers(Press(DialogResult.OK), Press(DialogResult.OK))
+                    form.MarkPointsFrom("S", Id(1014483309), 0, ChartView(form).Series(Id(1014489148)).Points)
+                    Assert.Equal("|Keine Echtzeitdaten!", answers.Seen.Last())
+                End Using
+                Assert.Empty(form.Catalog.Find("S").Entries)
+            Finally
+                My.Settings.Reload()
+            End Try
+        End Sub)
+    End Sub
 End Class
