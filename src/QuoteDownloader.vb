@@ -1,11 +1,11 @@
 ''' <summary>
-''' Downloads quotes and price history. History results go into the one _resultHolder, so notes,
-''' lock state and samples carry over between calls on the same instance.
+''' Downloads quotes and price history. History results go into the one _resultHolder, so notes
+''' and lock state carry over between calls on the same instance.
 ''' </summary>
 Friend NotInheritable Class QuoteDownloader
     ''' <summary>
     ''' FetchHistory returns this same instance on success and on every caught error. After an error
-    ''' its Samples still hold whatever an earlier call stored.
+    ''' its Samples are Nothing.
     ''' </summary>
     Public _resultHolder As New ImportRecord
 
@@ -13,9 +13,10 @@ Friend NotInheritable Class QuoteDownloader
         Try
             Dim request As System.Net.WebRequest
             request = System.Net.WebRequest.Create(StringResources.LookupString(1014496095) + symbol + StringResources.LookupString(1014496014))
-            Dim response As System.Net.WebResponse = request.GetResponse
-            Dim reader As New System.IO.StreamReader(response.GetResponseStream)
-            Dim content As String = reader.ReadToEnd
+            Dim content As String
+            Using response As System.Net.WebResponse = request.GetResponse, reader As New System.IO.StreamReader(response.GetResponseStream)
+                content = reader.ReadToEnd
+            End Using
             Dim fields As String() = Split(Replace(Replace(Replace(content, StringResources.LookupString(1014496032), String.Empty), StringResources.LookupString(1014484588), String.Empty), StringResources.LookupString(1014484596), String.Empty), StringResources.LookupString(1014484171))
             Dim dateParts(2) As String
             dateParts = Split(fields(0), StringResources.LookupString(1014484195))
@@ -35,6 +36,7 @@ Friend NotInheritable Class QuoteDownloader
     Public Function FetchHistory(ByVal symbol As String, ByVal endDate As Date, ByVal startDate As Date, ByVal quiet As Boolean, ByVal adjustPrices As Boolean) As ImportRecord
         'http://ichart.yahoo.com/table.csv?s=CSCO&a=11&b=14&c=2010&d=11&e=18&f=2010&g=d&ignore=.csv
         Dim samples As Sample() = Nothing
+        _resultHolder.Samples = Nothing
         Try
             If symbol = StringResources.LookupString(1014480685) OrElse symbol = StringResources.LookupString(1014448484) Then symbol = StringResources.LookupString(1014448495)
             ' Months are sent zero-based and days and years as is. For example, 14 December sends
@@ -45,10 +47,10 @@ Friend NotInheritable Class QuoteDownloader
             request.Timeout = 15000
             request.AutomaticDecompression = Net.DecompressionMethods.GZip
             request.KeepAlive = True
-            Dim response As Net.HttpWebResponse = request.GetResponse
-            Dim reader As New System.IO.StreamReader(response.GetResponseStream)
-            Dim content As String = reader.ReadToEnd
-            response.Close()
+            Dim content As String
+            Using response As Net.HttpWebResponse = request.GetResponse, reader As New System.IO.StreamReader(response.GetResponseStream)
+                content = reader.ReadToEnd
+            End Using
             Dim lines As String() = Split(Replace(content, StringResources.LookupString(1014484588), String.Empty), StringResources.LookupString(1014484596))
             ' Element 0 is a header and the last element is never read, so at most Length - 2 rows
             ' are kept. For example, 12 elements gives samples(0..9). Fewer than four elements
@@ -156,10 +158,10 @@ Friend NotInheritable Class QuoteDownloader
         If symbol = StringResources.LookupString(1014480685) Then symbol = StringResources.LookupString(1014448484)
         Try
             Dim request As Net.HttpWebRequest = Net.WebRequest.Create(StringResources.LookupString(1014495920) + symbol + StringResources.LookupString(1014495848))
-            Dim response As Net.HttpWebResponse = request.GetResponse
-            Dim reader As New System.IO.StreamReader(response.GetResponseStream)
-            Dim content As String = reader.ReadToEnd
-            response.Close()
+            Dim content As String
+            Using response As Net.HttpWebResponse = request.GetResponse, reader As New System.IO.StreamReader(response.GetResponseStream)
+                content = reader.ReadToEnd
+            End Using
             Dim lines As String() = Split(Replace(content, StringResources.LookupString(1014484588), String.Empty), StringResources.LookupString(1014484596))
             Dim fields As String() = Split(lines(0), StringResources.LookupString(1014484171))
             ' Indexes up to 8 are read below, so nine fields are required.
