@@ -12,10 +12,13 @@ Friend NotInheritable Class QuoteDownloader2
         Try
             Request = System.Net.WebRequest.Create(StringResources.LookupString(1014448134) & e & StringResources.LookupString(1014448179))
             Response = Request.GetResponse()
-            reader = New System.IO.StreamReader(Response.GetResponseStream())
-            'used stream to change the source of the page to a string
-            address = reader.ReadToEnd()
-            Response.Close()
+            Try
+                reader = New System.IO.StreamReader(Response.GetResponseStream())
+                'used stream to change the source of the page to a string
+                address = reader.ReadToEnd()
+            Finally
+                Response.Close()
+            End Try
             Link = Split(Replace(address, StringResources.LookupString(1014484588), String.Empty), StringResources.LookupString(1014484596))
             DataDay = Split(Link(0), StringResources.LookupString(1014484171))
             Dim MyDate As Date = BoundaryDate(DataDay(9))
@@ -35,7 +38,7 @@ Friend NotInheritable Class QuoteDownloader2
 
     Public Function FetchQuoteHistory(ByVal e As String) As Sample()
         Dim Request As System.Net.HttpWebRequest
-        Dim Response As System.Net.HttpWebResponse
+        Dim Response As System.Net.HttpWebResponse = Nothing
         Dim reader As System.IO.StreamReader
         Dim address As String
         Dim Link As String()
@@ -53,14 +56,13 @@ Friend NotInheritable Class QuoteDownloader2
             reader = New System.IO.StreamReader(Response.GetResponseStream())
             'used stream to change the source of the page to a string
             address = reader.ReadToEnd()
-            Response.Close()
             ii = 1
             Link = Split(Replace(address, StringResources.LookupString(1014484588), String.Empty), StringResources.LookupString(1014484596))
             ' This value comes from the fifth line of the response and is added to every record's
             ' timestamp in ConverTimetoTime.
             ngay = Split(Link(4), StringResources.LookupString(1014467414))(1)
-            ' With 14 lines or fewer, dt is never allocated and the function returns Nothing.
-            If Link.Length - 14 > 0 Then
+            ' With 15 lines or fewer, dt is never allocated and the function returns Nothing.
+            If Link.Length - 15 > 0 Then
                 ' The array gets Link.Length - 16 slots, one for each line from 15 to Length - 2.
                 ReDim dt(Link.Length - 17)
                 For i = 15 To Link.Length - 2 '1 hàng trống cuối tep
@@ -73,6 +75,8 @@ Friend NotInheritable Class QuoteDownloader2
             Return dt
         Catch ex As Net.WebException
             Return Nothing
+        Finally
+            If Response IsNot Nothing Then Response.Close()
         End Try
     End Function
 
@@ -82,7 +86,7 @@ Friend NotInheritable Class QuoteDownloader2
         ' Adding 2209161600 seconds (25569 days) turns seconds since 1/1/1970 into a day serial
         ' where 1/1/1970 is day 25569. Example: e = 0 gives 25569, minus 2 gives 25567 days after
         ' 1/1/1900, which is 1/1/1970.
-        Dim Ngay As Single = (CSng(e) + 2209161600) / 24 / 60 / 60
+        Dim Ngay As Double = (CDbl(e) + 2209161600) / 24 / 60 / 60
         Dim MyDt As Date = DateAdd(DateInterval.Day, Ngay - 2, #1/1/1900#)
         ' The time of day is dropped here. ConverTimetoTime supplies it separately.
         UnixTimeToDate = New Date(MyDt.Year, MyDt.Month, MyDt.Day)
