@@ -22,20 +22,23 @@ Friend NotInheritable Class HistoryDownloader
             Dim httpres As System.Net.WebResponse
             Dim StrmRd As System.IO.StreamReader
             Dim rBuf As String
-            ' Dates are written through CStr, so the URL depends on the current culture's short
-            ' date format.
+            ' Dates are written in the app culture's short date format, whatever the thread's
+            ' culture.
             http =
                 System.Net.WebRequest.Create(StringResources.LookupString(1014484410) & e &
                                              StringResources.LookupString(1014484346) &
-                                             GetSecondDatePart(CStr(de)) & StringResources.LookupString(1014485520) & GetFirstDatePart(CStr(de)) &
-                                             StringResources.LookupString(1014485520) & GetThirdDatePart(CStr(de)) & StringResources.LookupString(1014484246) &
-                                             GetSecondDatePart(CStr(ds)) & StringResources.LookupString(1014485520) & GetFirstDatePart(CStr(ds)) &
-                                             StringResources.LookupString(1014485520) & GetThirdDatePart(CStr(ds)) & StringResources.LookupString(1014484264))
+                                             GetSecondDatePart(de.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014485520) & GetFirstDatePart(de.ToString("d", My.Forms.MainForm.FixedCulture)) &
+                                             StringResources.LookupString(1014485520) & GetThirdDatePart(de.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014484246) &
+                                             GetSecondDatePart(ds.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014485520) & GetFirstDatePart(ds.ToString("d", My.Forms.MainForm.FixedCulture)) &
+                                             StringResources.LookupString(1014485520) & GetThirdDatePart(ds.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014484264))
             httpres = http.GetResponse()
 
             StrmRd = New System.IO.StreamReader(httpres.GetResponseStream())
-            rBuf = StrmRd.ReadToEnd()
-            httpres.Close()
+            Try
+                rBuf = StrmRd.ReadToEnd()
+            Finally
+                httpres.Close()
+            End Try
             ' tempCount starts at 2 to match the loop's first row, so tempCount - 2 indexes from
             ' 0.
             tempCount = 2
@@ -100,7 +103,7 @@ Friend NotInheritable Class HistoryDownloader
         stT(2) = CType(Convert.ToInt16(ss(0)), Integer)
         stT(3) = StringResources.LookupString(1014484195)
         stT(4) = ss(2)
-        ParseDate = CDate(String.Concat(stT))
+        ParseDate = Date.Parse(String.Concat(stT), My.Forms.MainForm.FixedCulture)
     End Function
 
     Private Function GetFirstDatePart(dt As String) As String

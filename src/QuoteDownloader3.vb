@@ -21,9 +21,10 @@ Friend NotInheritable Class QuoteDownloader3
             Dim Data() As String, NewData As Sample
 
             Dim req As System.Net.WebRequest = System.Net.WebRequest.Create(StringResources.LookupString(1014496095) & e & StringResources.LookupString(1014496014))
-            Dim res As System.Net.WebResponse = req.GetResponse()
-            Dim strmRd As System.IO.StreamReader = New System.IO.StreamReader(res.GetResponseStream())
-            Dim rBuf As String = strmRd.ReadToEnd()
+            Dim rBuf As String
+            Using res As System.Net.WebResponse = req.GetResponse(), strmRd As System.IO.StreamReader = New System.IO.StreamReader(res.GetResponseStream())
+                rBuf = strmRd.ReadToEnd()
+            End Using
 
             ' Three substrings are removed before splitting. Fields 1 to 5 go into the Sample in
             ' order, with 0 passed in the sixth position.
@@ -58,9 +59,12 @@ Friend NotInheritable Class QuoteDownloader3
             http = System.Net.HttpWebRequest.Create(StringResources.LookupString(1014496053) & e & StringResources.LookupString(1014495979) & MonthName(de.Month, True) & StringResources.LookupString(1014495995) & de.Day & StringResources.LookupString(1014495995) & de.Year & StringResources.LookupString(1014495875) & MonthName(ds.Month, True) & StringResources.LookupString(1014495995) & ds.Day & StringResources.LookupString(1014495995) & ds.Year & StringResources.LookupString(1014495893))
             httpres = http.GetResponse()
 
-            StrmRd = New System.IO.StreamReader(httpres.GetResponseStream())
-            rBuf = StrmRd.ReadToEnd()
-            httpres.Close()
+            Try
+                StrmRd = New System.IO.StreamReader(httpres.GetResponseStream())
+                rBuf = StrmRd.ReadToEnd()
+            Finally
+                httpres.Close()
+            End Try
             tempCount = 1
             ' Piece 0 is skipped by the loop below as a header.
             Data = Split(Replace(rBuf, StringResources.LookupString(1014484588), String.Empty), StringResources.LookupString(1014484596))
@@ -104,10 +108,10 @@ Friend NotInheritable Class QuoteDownloader3
             Dim RR() As String, RD() As String
 
             Dim req As System.Net.HttpWebRequest = System.Net.WebRequest.Create(StringResources.LookupString(1014495920) & e & StringResources.LookupString(1014495848))
-            Dim res As System.Net.HttpWebResponse = req.GetResponse()
-            Dim strmRd As System.IO.StreamReader = New System.IO.StreamReader(res.GetResponseStream())
-            Dim rBuf As String = strmRd.ReadToEnd()
-            res.Close()
+            Dim rBuf As String
+            Using res As System.Net.HttpWebResponse = req.GetResponse(), strmRd As System.IO.StreamReader = New System.IO.StreamReader(res.GetResponseStream())
+                rBuf = strmRd.ReadToEnd()
+            End Using
             RR = Split(Replace(rBuf, StringResources.LookupString(1014484588), String.Empty), StringResources.LookupString(1014484596))
             RD = Split(RR(0), StringResources.LookupString(1014484171))
             If RD(2).IndexOf(StringResources.LookupString(1014495750)) >= 0 Then
