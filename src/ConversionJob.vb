@@ -44,8 +44,8 @@ Friend NotInheritable Class ConversionJob
     ''' </summary>
     Private _threadStatus() As String = New String(_threadCount) {} 'ten cac ma dang duoc cac thread cap nhat
     ''' <summary>
-    ''' Run replaces this with a fresh thread on every call, because a Thread cannot be started
-    ''' twice.
+    ''' Each background run that starts gets a fresh thread here, because a Thread cannot be
+    ''' started twice.
     ''' </summary>
     Private _worker As New Thread(AddressOf RunWorker)  'thread cap nhat he thong
     Private _currentItemName As String = String.Empty
@@ -245,9 +245,9 @@ Friend NotInheritable Class ConversionJob
                 If IO.Directory.Exists(New_Path) Then
                     Dim fileList() As String = IO.Directory.GetFiles(Me._folderPath)
                     For i As Integer = 0 To fileList.Length - 1
-                        ' File.Copy without overwrite throws if a file of that name already exists
-                        ' in the target. Only top-level files are copied.
-                        System.IO.File.Copy(fileList(i), fileList(i).Replace(Me._folderPath, New_Path))
+                        ' A file of that name already in the target is overwritten only when
+                        ' overfileisExist is True. Only top-level files are copied.
+                        System.IO.File.Copy(fileList(i), fileList(i).Replace(Me._folderPath, New_Path), overfileisExist)
                     Next
                     For i As Integer = 0 To Me._items.Count - 1
                         ' Each item is saved again into the new folder after the raw copies are in
@@ -535,11 +535,11 @@ Friend NotInheritable Class ConversionJob
     ''' </summary>
     Public Function Run(ByVal nodeIndex As Short, ByVal inBackground As Boolean) As Long
         Dim processed As Integer
-        Me._worker = New Thread(AddressOf RunWorker)
         If inBackground Then
             ' Only one background run may be active at a time. The inline path makes no such
             ' check.
             If Me._isRunning Then Throw New InvalidOperationException(StringResources.LookupString(1014492759))
+            Me._worker = New Thread(AddressOf RunWorker)
             Try
                 Me._isRunning = True
                 ' Both counters are reset before the worker starts, so the new run begins from
@@ -654,7 +654,8 @@ Friend NotInheritable Class ConversionJob
                             b = False
                             Me._threadStatus(i) = String.Empty
                             Interlocked.Increment(Me._completedCount)
-                            Interlocked.Exchange(Me._bytesProcessed, Me._bytesProcessed + Belive1(i)._result)
+                            ' The result is taken out of the loader, so a later pass adds it only once.
+                            Interlocked.Add(Me._bytesProcessed, Interlocked.Exchange(Belive1(i)._result, 0))
                         End If
                     Next
                 End While
