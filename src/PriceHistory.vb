@@ -420,7 +420,8 @@ Friend NotInheritable Class PriceHistory
         ' The first record of the file is a header. Length / recLength - 2 is the file record
         ' index of the second-to-last bar. Example: five bars plus the header make 168 bytes, 168
         ' / 28 = 6, recNum = 4, and offsets 112 and 140 read the last two bars into Bars(0) and
-        ' Bars(1). Two bars are all BuildChangeText needs.
+        ' Bars(1). Two bars are all BuildChangeText needs, so BarsLoaded stays False and the
+        ' methods that need the whole history load it again.
         recNum = CInt(stockData.Length / recLength - 2)
         If (recNum >= 0) Then
             Bars = New Sample(1) {}
@@ -471,7 +472,7 @@ Friend NotInheritable Class PriceHistory
                 End If
                 recordsNum += 1
             Next
-            BarsLoaded = True
+            BarsLoaded = False
         Else
             BarsLoaded = False
         End If
@@ -541,6 +542,8 @@ Friend NotInheritable Class PriceHistory
         If Not BarsLoaded Then
             LoadAllBars()
         End If
+        ' A data file that holds only its header leaves Bars Nothing: there is nothing to sort.
+        If Bars Is Nothing Then Return
         Dim i As Integer
         Dim comparer As EntryDateComparer
         Dim sorted() As Sample = Bars
@@ -935,8 +938,8 @@ Friend NotInheritable Class PriceHistory
     Friend Sub Save(ByVal overwrite As Boolean, ByVal targetPath As String)
         Dim masterOffset, entryOffset As Integer
         Dim writable As Boolean
-        ' The index position is looked up before the period checks. The standard-index path
-        ' rejects a negative result.
+        ' The index position is looked up before the period checks. The standard-index and the
+        ' extended-index paths both reject a negative result.
         Dim index As Integer = FindIndex()
         writable = True
         If targetPath = String.Empty Then
@@ -1008,6 +1011,9 @@ Friend NotInheritable Class PriceHistory
                     Throw New Exception(StringResources.LookupString(1014495262) & Name, ex)
                 End Try
             Else
+                ' As on the standard path, a security the index does not hold is refused: index -1
+                ' would put the date into the header block.
+                If index < 0 Then Throw New Exception(StringResources.LookupString(1014495262) & Name)
                 Dim layout As New RecordLayout()
                 Dim dateOffset As Integer = (index + 1) * layout.RecordSize + layout.ModifiedOffset + 1
                 If Not BarsLoaded Then
@@ -1092,6 +1098,7 @@ Friend NotInheritable Class PriceHistory
                     Throw New Exception(StringResources.LookupString(1014495262) & Name, ex)
                 End Try
             Else
+                If index < 0 Then Throw New Exception(StringResources.LookupString(1014495262) & Name)
                 Dim layout As New RecordLayout()
                 Dim dateOffset As Integer = (index + 1) * layout.RecordSize + layout.ModifiedOffset + 1
                 If Not BarsLoaded Then
@@ -1133,7 +1140,7 @@ Friend NotInheritable Class PriceHistory
         Dim total As Integer
         If isExtended Then
             Dim layout As New RecordLayout()
-            Dim byRecords() As Byte = BinaryFileCodec.LoadFileBytes(Dir() & StringResources.LookupString(1014497045))
+            Dim byRecords() As Byte = BinaryFileCodec.LoadFileBytes(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744) & StringResources.LookupString(1014497045))
             ' The first RecordSize block is the header, so the number of entries is length /
             ' RecordSize - 1.
             total = CInt(byRecords.Length / layout.RecordSize - 1)
@@ -1153,8 +1160,11 @@ Friend NotInheritable Class PriceHistory
             If File.Exists(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014497012)) Then
                 File.Delete(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014497012))
             End If
+            ' The header is written back as it was read, so the next id at Slot05 is kept; only
+            ' the counts below change.
             Dim header() As Byte = New Byte(149) {}
-            BinaryFileCodec.WriteBinaryFile(header, Dir(), StringResources.LookupString(1014497045), 1, False)
+            Array.Copy(byRecords, header, header.Length)
+            BinaryFileCodec.WriteBinaryFile(header, Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497045), 1, False)
             For i As Integer = 0 To kept.Length - 1
                 BinaryFileCodec.WriteBinaryFile(BinaryFileCodec.BuildMediumRecord(kept(i)), Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497045), 0, True)
             Next

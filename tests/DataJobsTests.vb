@@ -283,4 +283,97 @@ Public Class DataJobsTests
                            Assert.Equal(StringResources.LookupString(1014467135), form.ItemList.Items(form.ItemList.Items.Count - 1))
                        End Sub, 1)
     End Sub
+
+    ''' <summary>
+    ''' Opens the main window (a PriceHistory reads its settings) and runs body on a new folder and
+    ''' its data file, which holds count bars, one a day back from today, behind its 28-byte header,
+    ''' written through the program's codec; removes the folder and all made beside it.
+    ''' </summary>
+    Private Shared Sub WithDataFile(count As Integer, body As Action(Of String, String))
+        Dim folder As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Try
+            RunSta(Sub()
+                       Open()
+                       Directory.CreateDirectory(folder & Sep)
+                       Directory.CreateDirectory(folder)
+                       Dim bars As Sample() = Enumerable.Range(0, count).Select(Function(k) New Sample(Date.Today.AddDays(-k), 1, 2, 3, 4, 5, 6)).ToArray()
+                       File.WriteAllBytes(Path.Combine(folder, "x"), New Byte(27) {}.Concat(BinaryFileCodec.BuildTableBytes(bars, 7, New ByteFlags(127))).ToArray())
+                       body(folder, Path.Combine(folder, "x"))
+                   End Sub)
+        Finally
+            For Each made As String In Directory.GetFileSystemEntries(Path.GetTempPath(), Path.GetFileName(folder) & "*")
+                If File.Exists(made) Then File.Delete(made) Else Directory.Delete(made, True)
+            Next
+        End Try
+    End Sub
+
+    ''' <summary>A security of the seven-value period (the code the program gives a new one) on file.</summary>
+    Private Shared Function Security(data As String) As PriceHistory
+        Return New PriceHistory(data, New BinaryRecord With {.Width = 28, .Height = 7, .Marker = StringResources.LookupString(1014497151)}, New TrackRecord With {.Attributes = New ByteFlags(127)})
+    End Function
+
+    ''' <summary>
+    ''' An extended index as the program writes it: the header with the count at Slot01 and Slot03
+    ''' and the next id at Slot05, then one entry per name, with ids 1, 2, ...
+    ''' </summary>
+    Private Shared Function ExtendedIndex(ParamArray names As String()) As Byte()
+        Dim layout As New RecordLayout(), header As Byte() = New Byte(149) {}
+        header(layout.Slot01) = CByte(names.Length)
+        header(layout.Slot03) = CByte(names.Length)
+        header(layout.Slot05) = CByte(names.Length + 1)
+        Return header.Concat(names.SelectMany(Function(name, k) BinaryFileCodec.BuildMediumRecord(New SettingsRecord With {
+            .RecordId = CShort(k + 1), .Author = name, .Body = name, .Title = "D", .CreatedOn = Date.Today, .ModifiedOn = Date.Today}))).ToArray()
+    End Function
+
+    ' SortBars after LoadBars, which reads only the last two bars for the change text, sorts the
+    ' whole history.
+    <Fact>
+    Public Sub SortBarsAfterTheChangeTextTakesEveryBar()
+        WithDataFile(3, Sub(folder, data)
+                            Dim history As PriceHistory = Security(data)
+                            history.LoadBars()
+                            history.SortBars(False)
+                            Assert.Equal({Date.Today.AddDays(-2), Date.Today.AddDays(-1), Date.Today}, history.Bars.Select(Function(bar) bar.Timestamp))
+                        End Sub)
+    End Sub
+
+    ' SortBars on a security whose data file holds only its header leaves it without bars.
+    <Fact>
+    Public Sub SortBarsOfASecurityWithoutBarsLeavesItEmpty()
+        WithDataFile(0, Sub(folder, data)
+                            Dim history As PriceHistory = Security(data)
+                            history.SortBars(True)
+                            Assert.Null(history.Bars)
+                        End Sub)
+    End Sub
+
+    ' Save of an extended security that its index (FindIndex reads it beside the folder) does not
+    ' hold is refused, and the index it would date is left as it was.
+    <Fact>
+    Public Sub SaveOfAnExtendedSecurityMissingFromItsIndexLeavesTheHeader()
+        WithDataFile(0, Sub(folder, data)
+                            File.WriteAllBytes(folder & StringResources.LookupString(1014497012), ExtendedIndex("B"))
+                            File.WriteAllBytes(Path.Combine(folder, StringResources.LookupString(1014497045)), ExtendedIndex("B"))
+                            File.WriteAllBytes(Path.Combine(folder, "sto.dbc"), {})
+                            File.WriteAllBytes(Path.Combine(folder, "tpl.dbc"), {})
+                            Dim history As New PriceHistory(data, New SettingsRecord With {.PartLength = 28, .PartKind = 7, .Author = "A", .Title = StringResources.LookupString(1014497151)})
+                            Assert.Throws(Of Exception)(Sub() history.Save(True, String.Empty))
+                            Assert.Equal(ExtendedIndex("B"), File.ReadAllBytes(Path.Combine(folder, StringResources.LookupString(1014497045))))
+                        End Sub)
+    End Sub
+
+    ' Removing an extended security rebuilds the index read beside its folder into the folder
+    ' the separator names: the other entry is kept and counted, and the next id stays.
+    <Fact>
+    Public Sub RebuildOfTheExtendedIndexKeepsTheOtherEntriesAndTheNextId()
+        WithDataFile(0, Sub(folder, data)
+                            File.WriteAllBytes(folder & Sep & StringResources.LookupString(1014497045), ExtendedIndex("A", "B"))
+                            Dim history As New PriceHistory(data, New SettingsRecord With {.RecordId = 1, .PartLength = 28, .Author = "A", .Title = "D"})
+                            history.Rebuild()
+                            Dim layout As New RecordLayout(), kept As New SettingsRecord()
+                            Dim written As Byte() = File.ReadAllBytes(Path.Combine(folder & Sep, StringResources.LookupString(1014497045)))
+                            kept.ReadRecord(written, 0)
+                            Assert.Equal({300, 2, 1, 1, 3}, {written.Length, kept.RecordId, written(layout.Slot01), written(layout.Slot03), written(layout.Slot05)})
+                        End Sub)
+    End Sub
 End Class
