@@ -421,9 +421,10 @@ Friend NotInheritable Class PriceHistory
         ' index of the second-to-last bar. Example: five bars plus the header make 168 bytes, 168
         ' / 28 = 6, recNum = 4, and offsets 112 and 140 read the last two bars into Bars(0) and
         ' Bars(1). Two bars are all BuildChangeText needs, so BarsLoaded stays False and the
-        ' methods that need the whole history load it again.
+        ' methods that need the whole history load it again. With fewer than two bars recNum 0
+        ' would be the header record, so nothing is read.
         recNum = CInt(stockData.Length / recLength - 2)
-        If (recNum >= 0) Then
+        If (recNum >= 1) Then
             Bars = New Sample(1) {}
             ' The buffer has min(ColumnCount, 8) slots, and every column up to ColumnCount is read
             ' into it, so ColumnCount must not exceed 8.

@@ -337,6 +337,17 @@ Public Class DataJobsTests
                         End Sub)
     End Sub
 
+    ' The change text of a security with one bar is the fallback text: LoadBars reads no header
+    ' record as the bar before it.
+    <Fact>
+    Public Sub ChangeTextOfASecurityWithOneBarIsTheFallback()
+        WithDataFile(1, Sub(folder, data)
+                            Dim history As PriceHistory = Security(data)
+                            history.LoadBars()
+                            Assert.Equal(StringResources.LookupString(1014487036), history.BuildChangeText())
+                        End Sub)
+    End Sub
+
     ' SortBars on a security whose data file holds only its header leaves it without bars.
     <Fact>
     Public Sub SortBarsOfASecurityWithoutBarsLeavesItEmpty()
