@@ -263,9 +263,10 @@ Partial Friend NotInheritable Class MainForm
                     ' runs.
                     My.Application.DoEvents()
                 End If
-                ' Exit For leaves only the inner loop. The outer loop moves on to the next root.
+                ' Exit For leaves the inner loop; the same test after it leaves the outer loop.
                 If CancelRequested = True Then RefreshTimer.Enabled = False : Exit For
             Next
+            If CancelRequested = True Then Exit For
         Next
 
         SplitButton01.Enabled = True

@@ -165,6 +165,17 @@ Public Class DataJobsTests
                        End Sub, 2)
     End Sub
 
+    ' Export all stopped at the first folder's security writes nothing of the next folder.
+    <Fact>
+    Public Sub ExportAllStoppedWritesNoLaterFolder()
+        WithFolders(2, Sub(form, folders)
+                           AddHandler form.ItemList.SelectedIndexChanged, Sub() If CStr(form.ItemList.Text).StartsWith("S11") Then form.ToolButtonSix.PerformClick()
+                           form.ToolButtonSeven.PerformClick()
+                           Assert.True(form.CancelRequested)
+                           Assert.False(File.Exists(folders(1) & StringResources.LookupString(1014467560) & "S21" & StringResources.LookupString(1014467575)))
+                       End Sub, 1)
+    End Sub
+
     ' New folder: the type is asked, the folder made and its node added; the job stops in
     ' ConversionJob's constructor, which adds the separator a second time (ConversionJob.vb:59).
     <Fact>
