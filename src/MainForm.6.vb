@@ -54,13 +54,15 @@ Partial Friend NotInheritable Class MainForm
 
             _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Save(True, String.Empty)
             ShowNodeHistory(_cacheStore.GetItemAt(idxTab).FindItemByName(e.Text), e)
-            ' Controls and the cursor are restored only on this path. Any exception is rethrown
-            ' wrapped, leaving the controls disabled and the cursor at AppStarting.
+            ' Controls and the cursor are restored here and, before an exception is rethrown
+            ' wrapped, in the Catch, so a failed refresh leaves the form free to close.
             EnableControls()
 
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
+            EnableControls()
+            Me.Cursor = Cursors.Default
             Throw New Exception(StringResources.LookupString(1014465615), ex)
         End Try
 

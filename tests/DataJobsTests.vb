@@ -271,7 +271,8 @@ Public Class DataJobsTests
 
     ' The jobs of one security (show, zoom, export one, update selected) all read the
     ' folder node's Tag; its fields split on 1014484171 put the flag where the index is read
-    ' (MainForm.5.vb:41, MainForm.7.vb:157, MainForm.5.vb:284, MainForm.6.vb:22).
+    ' (MainForm.5.vb:41, MainForm.7.vb:157, MainForm.5.vb:284, MainForm.6.vb:22). Update selected
+    ' gives the controls and the cursor back when it stops, so a close then passes.
     <Fact>
     Public Sub SecurityJobsStopAtTheFolderTag()
         WithFolders(1, Sub(form, folders)
@@ -292,6 +293,10 @@ Public Class DataJobsTests
                                Assert.Contains(StringResources.LookupString(1014465615), answers.Seen.Single())
                            End Using
                            Assert.Equal(StringResources.LookupString(1014467135), form.ItemList.Items(form.ItemList.Items.Count - 1))
+                           Assert.True(form.SplitButton01.Enabled And form.ToolButtonOne.Enabled)
+                           Assert.Equal(Cursors.Default, form.Cursor)
+                           form.Close()
+                           Assert.True(form.IsDisposed)
                        End Sub, 1)
     End Sub
 End Class
