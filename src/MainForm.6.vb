@@ -323,10 +323,10 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-        ' IsLocked is set just before Application.Restart. The tree and cache are dropped here,
-        ' and the summary below is replaced by fixed text, so _cacheStore is never read after
-        ' being cleared.
-        If IsLocked Then
+        ' IsLocked is set just before Application.Restart. The tree and cache are dropped here
+        ' only when the close goes ahead (the test below), and the summary below is replaced by
+        ' fixed text, so _cacheStore is never read after being cleared.
+        If IsLocked And Not ToolButtonSix.Enabled And SplitButton01.Enabled Then
             'Clear the tree view
             NavigationTree.Nodes.Clear()
 

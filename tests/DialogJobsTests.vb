@@ -66,6 +66,26 @@ Public Class DialogJobsTests
                End Sub)
     End Sub
 
+    ' Job 6: a restart asked while a run is busy: the close that Application.Restart makes (here
+    ' it throws first, so the test closes) is cancelled, and the cache stays for the clock.
+    <Fact>
+    Public Sub RestartWhileBusyKeepsTheCache()
+        RunSta(Sub()
+                   File.Delete(New AppSettings().FilePath)
+                   Dim form As MainForm = Open()
+                   form.ToolButtonSix.Enabled = True
+                   Dim notify As Action(Of Form) = Sub(d)
+                                                       CType(d, OptionsDialog).NotificationCheckBox.Checked = True
+                                                       Press(DialogResult.OK)(d)
+                                                   End Sub
+                   Assert.Throws(Of NotSupportedException)(Sub() Seen(Sub() form.MenuItemNineteen.PerformClick(), notify, Press(DialogResult.Yes)))
+                   Seen(Sub() form.Close(), Press(DialogResult.No))
+                   Assert.False(form.IsDisposed)
+                   Assert.NotNull(Field(form, "_cacheStore").GetValue(form))
+                   File.Delete(form.Config.FilePath)
+               End Sub)
+    End Sub
+
     ' Job 9: on a first run the welcome comes on Shown; its new-portfolio button writes the chosen
     ' server to FooterText and the file named by Title, and the main form then clicks ToolButtonOne
     ' (its new-folder dialog is answered Cancel). LogItem opens it again: closing it by its Close
