@@ -71,13 +71,12 @@ Public Class DialogJobsTests
     <Fact>
     Public Sub RestartWhileBusyKeepsTheCache()
         RunSta(Sub()
-                   File.Delete(New AppSettings().FilePath)
-                   Dim form As MainForm = Open()
-                   form.ToolButtonSix.Enabled = True
                    Dim notify As Action(Of Form) = Sub(d)
-                                                       CType(d, OptionsDialog).NotificationCheckBox.Checked = True
+                                                       CType(d, OptionsDialog).NotificationCheckBox.Checked = Not CType(d, OptionsDialog).NotificationCheckBox.Checked
                                                        Press(DialogResult.OK)(d)
                                                    End Sub
+                   Dim form As MainForm = Open()
+                   form.ToolButtonSix.Enabled = True
                    Assert.Throws(Of NotSupportedException)(Sub() Seen(Sub() form.MenuItemNineteen.PerformClick(), notify, Press(DialogResult.Yes)))
                    Seen(Sub() form.Close(), Press(DialogResult.No))
                    Assert.False(form.IsDisposed)
