@@ -499,8 +499,9 @@ Partial Friend NotInheritable Class MainForm
         Next
 
         s = New Series
-        ChartView.Series.Add(StringResources.LookupString(1014466178))
-        ' Index 2 is the newly added series only when exactly two series already exist.
+        ' The random series is added on the first click only, as index 2 after the two series of
+        ' SetupCharts; a later click gives it new values.
+        If ChartView.Series.Count = 2 Then ChartView.Series.Add(StringResources.LookupString(1014466178))
         ChartView.Series(2).Name = StringResources.LookupString(1014466190)
         ChartView.Series(2).ChartType = SeriesChartType.Line
         ChartView.Series(2).Points.DataBindY(b)

@@ -126,8 +126,8 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 4: ten values from 1 to 30 in a new line series; a second click adds an empty series
-    ' under the first name and binds its values to index 2 again.
+    ' Job 4: ten values from 1 to 30 in a new line series; a second click gives that series new
+    ' values and adds none.
     <Fact>
     Public Sub RandomSeries()
         Run(Sub(form)
@@ -140,8 +140,8 @@ Public Class ViewJobsTests
             Assert.Equal(10, added.Points.Count)
             Assert.All(Enumerable.Range(0, 10), Sub(i) Assert.InRange(added.Points(i).YValues(0), 1, 30))
             form.Button01.PerformClick()
-            Assert.Equal(Id(1014466178), chart.Series(3).Name)
-            Assert.Equal(0, chart.Series(3).Points.Count)
+            Assert.Equal(3, chart.Series.Count)
+            Assert.Same(added, chart.Series(2))
             Assert.Equal(10, added.Points.Count)
         End Sub)
     End Sub

@@ -61,6 +61,11 @@ Public Class SeriesCollection
         List.Add(s)
         Return s
     End Function
+    Public ReadOnly Property Count As Integer
+        Get
+            Return List.Items.Count
+        End Get
+    End Property
     Default Public ReadOnly Property Item(name As String) As Series
         Get
             Return List.Find(name)
