@@ -458,7 +458,8 @@ L0:
             End If
         Catch ex As Exception
             MessageBox.Show(StringResources.LookupString(1014467453) & ex.ToString)
-            ' Leaving here skips Abbruch, including the cursor reset.
+            ' Leaving here skips Abbruch, so the cursor is reset here.
+            Me.Cursor = Cursors.Default
             Exit Sub
         End Try
 Abbruch:
