@@ -132,6 +132,7 @@ Partial Friend Class MainForm
     Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyTwo.Click, HelpTopicItem.Click
         Dim about As New AboutForm
         about.ShowDialog()
+        about.Dispose()
     End Sub
 
     Private Sub OnVersionInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label03.Click
@@ -165,6 +166,7 @@ Partial Friend Class MainForm
             If welcome._closeRequested Then
                 ToolButtonOne.PerformClick()
             End If
+            welcome.Dispose()
         End If
     End Sub
 
@@ -174,6 +176,7 @@ Partial Friend Class MainForm
         If welcome._closeRequested Then
             ToolButtonOne.PerformClick()
         End If
+        welcome.Dispose()
     End Sub
 
     Private Sub OnDataServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviewItem.Click
