@@ -554,7 +554,10 @@ Partial Friend NotInheritable Class MainForm
         Dim sf As New StringFormat
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
-        g.DrawString(tp.Text, f, br, r, New StringFormat(sf))
+        g.DrawString(tp.Text, f, br, r, sf)
+        f.Dispose()
+        br.Dispose()
+        sf.Dispose()
 
     End Sub
     Private Sub PaintGradient(ByVal startColor As Color, ByVal endcolor As Color, ByVal gradientMode As Drawing2D.LinearGradientMode)
@@ -566,6 +569,7 @@ Partial Friend NotInheritable Class MainForm
         linearGraphic = SubTabPage.CreateGraphics()
         linearGraphic.FillRectangle(linearBrush, New RectangleF(0, 0, Me.Width, Me.Height))
         linearGraphic.Dispose()
+        linearBrush.Dispose()
 
     End Sub
     Private Sub HandlePaintEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SubTabPage.Paint
@@ -574,13 +578,15 @@ Partial Friend NotInheritable Class MainForm
     Private Sub PaintHeaderBar(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles HeaderLabel.Paint
         Dim x As Integer = 0
         Dim y As Integer = 0
-        Dim w As Integer = e.ClipRectangle.Width
-        ' The extra 18 pixels push the gradient past the clip, which shifts the gradient colors.
+        Dim w As Integer = CType(sender, Control).Width
+        ' The gradient spans the whole control, whatever part of it is repainted. The extra 18
+        ' pixels push it past the bottom, which shifts the gradient colors.
         ' The text is centred using the form's font height but drawn with the control's font.
-        Dim rect As New Rectangle(x, y, w, e.ClipRectangle.Height + 18)
+        Dim rect As New Rectangle(x, y, w, CType(sender, Control).Height + 18)
 
         Dim g As Graphics = e.Graphics
-        g.FillRectangle(New Drawing.Drawing2D.LinearGradientBrush(rect, Color.Black, Color.Gray, Drawing.Drawing2D.LinearGradientMode.Vertical), rect)
+        Dim gb As New Drawing.Drawing2D.LinearGradientBrush(rect, Color.Black, Color.Gray, Drawing.Drawing2D.LinearGradientMode.Vertical)
+        g.FillRectangle(gb, rect)
 
         Dim c As Control = CType(sender, Control)
         Dim sb As New SolidBrush(c.ForeColor)
@@ -589,7 +595,9 @@ Partial Friend NotInheritable Class MainForm
         Dim rf As RectangleF
         rf = New RectangleF(0, (c.Height / 2) - (Me.Font.Height / 2), c.Width, c.Height)
         g.DrawString(c.Text, c.Font, sb, rf, sf)
-        e.Dispose()
+        gb.Dispose()
+        sb.Dispose()
+        sf.Dispose()
 
     End Sub
 

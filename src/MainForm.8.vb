@@ -307,13 +307,15 @@ Partial Friend Class MainForm
         Dim g As Graphics
         Dim LabelPosition As RectangleF
         Dim stringFormat As StringFormat
+        Dim gradientBrush As LinearGradientBrush
 
-        ' The gradient is sized from the clip rectangle and anchored at the origin, with 18 extra
+        ' The gradient spans the whole label, whatever part of it is repainted, with 18 extra
         ' pixels of height.
-        rect = New Rectangle(0, 0, e.ClipRectangle.Width, e.ClipRectangle.Height + 18)
+        rect = New Rectangle(0, 0, CType(sender, Control).Width, CType(sender, Control).Height + 18)
 
         g = e.Graphics
-        g.FillRectangle(New LinearGradientBrush(rect, Color.Black, Color.Gray, LinearGradientMode.Vertical), rect)
+        gradientBrush = New LinearGradientBrush(rect, Color.Black, Color.Gray, LinearGradientMode.Vertical)
+        g.FillRectangle(gradientBrush, rect)
 
         label = CType(sender, Control)
         tBrush = New SolidBrush(label.ForeColor)
@@ -327,7 +329,9 @@ Partial Friend Class MainForm
         LabelPosition = New RectangleF(0, label.Height / 2 - Font.Height / 2, label.Width, label.Height)
         g.DrawString(label.Text, label.Font, tBrush, LabelPosition, stringFormat)
 
-        e.Dispose() 'cleanup gui resources
+        gradientBrush.Dispose() 'cleanup gui resources
+        tBrush.Dispose()
+        stringFormat.Dispose()
 
     End Sub
 
