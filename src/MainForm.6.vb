@@ -54,13 +54,15 @@ Partial Friend NotInheritable Class MainForm
 
             _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Save(True, String.Empty)
             ShowNodeHistory(_cacheStore.GetItemAt(idxTab).FindItemByName(e.Text), e)
-            ' Controls and the cursor are restored only on this path. Any exception is rethrown
-            ' wrapped, leaving the controls disabled and the cursor at AppStarting.
+            ' Controls and the cursor are restored here and, before an exception is rethrown
+            ' wrapped, in the Catch, so a failed refresh leaves the form free to close.
             EnableControls()
 
             Me.Cursor = Cursors.Default
 
         Catch ex As Exception
+            EnableControls()
+            Me.Cursor = Cursors.Default
             Throw New Exception(StringResources.LookupString(1014465615), ex)
         End Try
 
@@ -321,10 +323,10 @@ Partial Friend NotInheritable Class MainForm
     End Sub
 
     Private Sub OnFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
-        ' IsLocked is set just before Application.Restart. The tree and cache are dropped here,
-        ' and the summary below is replaced by fixed text, so _cacheStore is never read after
-        ' being cleared.
-        If IsLocked Then
+        ' IsLocked is set just before Application.Restart. The tree and cache are dropped here
+        ' only when the close goes ahead (the test below), and the summary below is replaced by
+        ' fixed text, so _cacheStore is never read after being cleared.
+        If IsLocked And Not ToolButtonSix.Enabled And SplitButton01.Enabled Then
             'Clear the tree view
             NavigationTree.Nodes.Clear()
 
@@ -497,8 +499,9 @@ Partial Friend NotInheritable Class MainForm
         Next
 
         s = New Series
-        ChartView.Series.Add(StringResources.LookupString(1014466178))
-        ' Index 2 is the newly added series only when exactly two series already exist.
+        ' The random series is added on the first click only, as index 2 after the two series of
+        ' SetupCharts; a later click gives it new values.
+        If ChartView.Series.Count = 2 Then ChartView.Series.Add(StringResources.LookupString(1014466178))
         ChartView.Series(2).Name = StringResources.LookupString(1014466190)
         ChartView.Series(2).ChartType = SeriesChartType.Line
         ChartView.Series(2).Points.DataBindY(b)
@@ -551,7 +554,10 @@ Partial Friend NotInheritable Class MainForm
         Dim sf As New StringFormat
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
-        g.DrawString(tp.Text, f, br, r, New StringFormat(sf))
+        g.DrawString(tp.Text, f, br, r, sf)
+        f.Dispose()
+        br.Dispose()
+        sf.Dispose()
 
     End Sub
     Private Sub PaintGradient(ByVal startColor As Color, ByVal endcolor As Color, ByVal gradientMode As Drawing2D.LinearGradientMode)
@@ -563,6 +569,7 @@ Partial Friend NotInheritable Class MainForm
         linearGraphic = SubTabPage.CreateGraphics()
         linearGraphic.FillRectangle(linearBrush, New RectangleF(0, 0, Me.Width, Me.Height))
         linearGraphic.Dispose()
+        linearBrush.Dispose()
 
     End Sub
     Private Sub HandlePaintEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SubTabPage.Paint
@@ -571,13 +578,15 @@ Partial Friend NotInheritable Class MainForm
     Private Sub PaintHeaderBar(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles HeaderLabel.Paint
         Dim x As Integer = 0
         Dim y As Integer = 0
-        Dim w As Integer = e.ClipRectangle.Width
-        ' The extra 18 pixels push the gradient past the clip, which shifts the gradient colors.
+        Dim w As Integer = CType(sender, Control).Width
+        ' The gradient spans the whole control, whatever part of it is repainted. The extra 18
+        ' pixels push it past the bottom, which shifts the gradient colors.
         ' The text is centred using the form's font height but drawn with the control's font.
-        Dim rect As New Rectangle(x, y, w, e.ClipRectangle.Height + 18)
+        Dim rect As New Rectangle(x, y, w, CType(sender, Control).Height + 18)
 
         Dim g As Graphics = e.Graphics
-        g.FillRectangle(New Drawing.Drawing2D.LinearGradientBrush(rect, Color.Black, Color.Gray, Drawing.Drawing2D.LinearGradientMode.Vertical), rect)
+        Dim gb As New Drawing.Drawing2D.LinearGradientBrush(rect, Color.Black, Color.Gray, Drawing.Drawing2D.LinearGradientMode.Vertical)
+        g.FillRectangle(gb, rect)
 
         Dim c As Control = CType(sender, Control)
         Dim sb As New SolidBrush(c.ForeColor)
@@ -586,7 +595,9 @@ Partial Friend NotInheritable Class MainForm
         Dim rf As RectangleF
         rf = New RectangleF(0, (c.Height / 2) - (Me.Font.Height / 2), c.Width, c.Height)
         g.DrawString(c.Text, c.Font, sb, rf, sf)
-        e.Dispose()
+        gb.Dispose()
+        sb.Dispose()
+        sf.Dispose()
 
     End Sub
 

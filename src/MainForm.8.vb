@@ -132,6 +132,7 @@ Partial Friend Class MainForm
     Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyTwo.Click, HelpTopicItem.Click
         Dim about As New AboutForm
         about.ShowDialog()
+        about.Dispose()
     End Sub
 
     Private Sub OnVersionInfoClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Label03.Click
@@ -165,6 +166,7 @@ Partial Friend Class MainForm
             If welcome._closeRequested Then
                 ToolButtonOne.PerformClick()
             End If
+            welcome.Dispose()
         End If
     End Sub
 
@@ -174,6 +176,7 @@ Partial Friend Class MainForm
         If welcome._closeRequested Then
             ToolButtonOne.PerformClick()
         End If
+        welcome.Dispose()
     End Sub
 
     Private Sub OnDataServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviewItem.Click
@@ -304,13 +307,15 @@ Partial Friend Class MainForm
         Dim g As Graphics
         Dim LabelPosition As RectangleF
         Dim stringFormat As StringFormat
+        Dim gradientBrush As LinearGradientBrush
 
-        ' The gradient is sized from the clip rectangle and anchored at the origin, with 18 extra
+        ' The gradient spans the whole label, whatever part of it is repainted, with 18 extra
         ' pixels of height.
-        rect = New Rectangle(0, 0, e.ClipRectangle.Width, e.ClipRectangle.Height + 18)
+        rect = New Rectangle(0, 0, CType(sender, Control).Width, CType(sender, Control).Height + 18)
 
         g = e.Graphics
-        g.FillRectangle(New LinearGradientBrush(rect, Color.Black, Color.Gray, LinearGradientMode.Vertical), rect)
+        gradientBrush = New LinearGradientBrush(rect, Color.Black, Color.Gray, LinearGradientMode.Vertical)
+        g.FillRectangle(gradientBrush, rect)
 
         label = CType(sender, Control)
         tBrush = New SolidBrush(label.ForeColor)
@@ -324,7 +329,9 @@ Partial Friend Class MainForm
         LabelPosition = New RectangleF(0, label.Height / 2 - Font.Height / 2, label.Width, label.Height)
         g.DrawString(label.Text, label.Font, tBrush, LabelPosition, stringFormat)
 
-        e.Dispose() 'cleanup gui resources
+        gradientBrush.Dispose() 'cleanup gui resources
+        tBrush.Dispose()
+        stringFormat.Dispose()
 
     End Sub
 
