@@ -227,9 +227,10 @@ End Function
 
 Friend Function CreateNewFile(ByRef nombre As String, ByRef extension As String) As Boolean
   ' The path is nombre & extension with no separator added. CreateNew throws IOException when the
-  ' file already exists, so an existing file is never overwritten.
+  ' file already exists, so an existing file is never overwritten; True means the file was made.
   Dim archivo As FileStream = New FileStream(nombre & extension, FileMode.CreateNew)
   archivo.Close()
+  Return True
 End Function
 
 
@@ -318,7 +319,7 @@ Friend Function ClearReadOnlyFlags(ByRef Directorio As String) As Boolean
   Dim blnRespuesta As Boolean
   If Directorio.Chars(Directorio.Length - 1) <> "\" Then Directorio = Directorio & "\"
   ' Only a file whose attributes are exactly ReadOnly is reset, and Archive replaces all of them.
-  ' A missing file makes GetAttributes throw.
+  ' True only when both files were reset. A missing file makes GetAttributes throw.
   If File.GetAttributes(Directorio & "sto.dbc") = FileAttributes.ReadOnly Then
     File.SetAttributes(Directorio & "sto.dbc", FileAttributes.Archive)
     blnRespuesta = True
@@ -326,7 +327,6 @@ Friend Function ClearReadOnlyFlags(ByRef Directorio As String) As Boolean
   End If
   If File.GetAttributes(Directorio & "tpl.dbc") = FileAttributes.ReadOnly Then
     File.SetAttributes(Directorio & "tpl.dbc", FileAttributes.Archive)
-    blnRespuesta = True
   Else : blnRespuesta = False
   End If
   Return blnRespuesta

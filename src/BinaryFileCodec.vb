@@ -318,6 +318,8 @@ Friend Function EncodeMbfSingle(ByRef DosDate As Single) As Byte()
   Dim bBytes(0 To 3) As Byte 'es más cómodo así
   Dim temporary As Single = DosDate
   Dim entero_temporal As Integer
+  ' Zero is four zero bytes, as the reader takes it; the exponent step below would make it nonzero.
+  If temporary = 0 Then Return bBytes
 
   'pasar a 1 entero de 4
   Dim bits_fecha As Int32 = System.BitConverter.ToInt32(BitConverter.GetBytes(temporary), 0)

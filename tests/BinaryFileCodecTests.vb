@@ -1,3 +1,5 @@
+Imports System.IO
+
 Public Class BinaryFileCodecTests
 
     ' The readers skip one record-length header, so each built record is put behind one.
@@ -79,5 +81,16 @@ Public Class BinaryFileCodecTests
         Assert.Equal("D", read.Title)
         Assert.Equal(written.CreatedOn, read.CreatedOn)
         Assert.Equal(written.ModifiedOn, read.ModifiedOn)
+    End Sub
+
+    <Fact>
+    Public Sub CreateNewFileReportsTheFileItMade()
+        Dim name As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Try
+            Assert.True(BinaryFileCodec.CreateNewFile(name, ".dat"))
+            Assert.True(File.Exists(name & ".dat"))
+        Finally
+            File.Delete(name & ".dat")
+        End Try
     End Sub
 End Class
