@@ -62,8 +62,8 @@ Public Class SD_SecurityList
                 End If
             Next
 
-            ' An Integer cannot hold Nothing, so a miss returns 0, the same as the first index.
-            Return Nothing
+            ' A miss returns -1, which no security has.
+            Return -1
         End Get
     End Property
 
