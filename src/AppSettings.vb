@@ -238,8 +238,7 @@ Friend NotInheritable Class AppSettings
     End Sub
 
     ''' <summary>
-    ''' Append keeps each entry whole; KeyValueFile.Update would match a key inside a longer key
-    ''' or a value already written.
+    ''' Appends one whole entry; WriteLog has emptied the file first.
     ''' </summary>
     Private Sub WriteText(ByVal file As KeyValueFile, ByVal key As String, ByVal value As String)
         file.Append(key & StringResources.LookupString(1014483741) & value & StringResources.LookupString(1014484171))

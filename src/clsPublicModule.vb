@@ -108,9 +108,9 @@ Friend NotInheritable Class KeyValueFile
         If Me.contents Is Nothing Then
             strFind = -1
         Else
-            ' This matches strName anywhere in the text, including inside a value or a longer key,
-            ' and the first hit wins.
-            strFind = Me.contents.IndexOf(strName)
+            ' strName is matched with the separator after it, as GetValue reads it, so a value or a
+            ' longer key that only starts with strName is passed over; the first hit wins.
+            strFind = Me.contents.IndexOf(strName + StringResources.LookupString(1014483741))
         End If
         Dim startNum As Integer
         If strFind < 0 Then '새로 생성
@@ -119,7 +119,7 @@ Friend NotInheritable Class KeyValueFile
         Else
             ' The +1 skips one character after the first separator that follows the name; e.g.
             ' name at 10 with the separator 4 later gives 15.
-            startNum = Me.contents.IndexOf(strName) + Me.contents.Substring(Me.contents.IndexOf(strName)).IndexOf(StringResources.LookupString(1014483741)) + 1
+            startNum = strFind + Me.contents.Substring(strFind).IndexOf(StringResources.LookupString(1014483741)) + 1
             ' This removes the old value up to the terminator and keeps the terminator, so an
             ' entry without one makes Remove throw.
             Me.contents = Me.contents.Remove(startNum, Me.contents.Substring(startNum).IndexOf(StringResources.LookupString(1014484171)))
@@ -207,12 +207,13 @@ Friend NotInheritable Class KeyValueFile
         If Me.isInit = 0 Then
             Throw New Exception(StringResources.LookupString(1014483749))
         End If
-        If Me.contents.IndexOf(StrName) < 0 Then
+        If Me.contents.IndexOf(StrName + StringResources.LookupString(1014483741)) < 0 Then
             Throw New Exception(StringResources.LookupString(1014483775))
         End If
-        Dim chStart As Integer = Me.contents.IndexOf(StrName)
+        Dim chStart As Integer = Me.contents.IndexOf(StrName + StringResources.LookupString(1014483741))
         Dim chEnd As Integer = Me.contents.Substring(chStart).IndexOf(StringResources.LookupString(1014484171))
-        ' The +1 also deletes the terminator, starting from the first occurrence of the name.
+        ' The +1 also deletes the terminator, starting from the first occurrence of the name with
+        ' its separator.
         Me.contents = Me.contents.Remove(chStart, chEnd + 1)
         Return 1
     End Function
