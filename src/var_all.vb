@@ -136,7 +136,8 @@ Friend NotInheritable Class RijndaelCipher
         Dim crypStream2 As New CryptoStream(memStream2, decryptor, _
                                                 CryptoStreamMode.Read)
         crypStream2.Read(plainBytes2, 0, plainBytes2.Length)
-        Return System.Text.Encoding.GetEncoding(StringResources.LookupString(1014483908)).GetString(plainBytes2)
+        ' The zero padding of the last block is cut off, so the text comes back as it was given.
+        Return System.Text.Encoding.GetEncoding(StringResources.LookupString(1014483908)).GetString(plainBytes2).TrimEnd(Chr(0))
     End Function
 
 End Class
@@ -211,10 +212,12 @@ Friend NotInheritable Class AccountRecord
         Note = sNote
         Owner = sOwner
         Detail = sDetail
-        If Total <= 0 Then
-            Total = 1
+        ' A total of zero or less is divided as 1, and Total keeps its own value.
+        Dim divisor As Decimal = Total
+        If divisor <= 0 Then
+            divisor = 1
         End If
-        PercentPaid = (Total - Paid) / Total * 100
+        PercentPaid = Paid / divisor * 100
     End Sub
 
     Friend Sub New(ByVal sCode As String, ByVal sName As String, ByVal sStartDate As String, ByVal sFloor As String, ByVal sCeiling As String, _
