@@ -42,6 +42,8 @@ Friend NotInheritable Class RecordIo
                 Next
             End With
         Catch
+            ' A write error reaches the caller, as in ImportXml.
+            Throw
         Finally
             ' The writer is closed before its stream so buffered lines are flushed.
             If Not (sw Is Nothing) Then
@@ -105,7 +107,7 @@ Friend NotInheritable Class RecordIo
                 items(lineCount - 1) = New Sample(tmpitems(0), tmpitems(1), tmpitems(2), tmpitems(3), tmpitems(4), tmpitems(6), tmpitems(5))
             Next
             ' The first row's timestamp becomes the collection's start. With no rows, items(0)
-            ' throws and the Catch leaves the job unchanged.
+            ' throws, the job is left unchanged and the error reaches the caller.
             Dim newItem As New PriceHistory(TgtFolder, Symbol, Key, items(0).Timestamp, newFileKey)
             newItem.Bars = items
             newItem.BarsLoaded = True
@@ -115,7 +117,7 @@ Friend NotInheritable Class RecordIo
             tgt._itemCount += 1
 
         Catch ex As Exception
-
+            Throw
         Finally
             If Not (sr Is Nothing) Then sr.Close()
             If Not (s Is Nothing) Then s.Close()
@@ -203,11 +205,11 @@ Friend NotInheritable Class RecordIo
                 nRoot.AppendChild(xmlItem)
             Next
 
-            ' Nothing is saved if an earlier step throws, and errors are not passed to the caller.
+            ' Nothing is saved if an earlier step throws, and errors are passed to the caller.
             xmlD.Save(FileName)
 
         Catch
-
+            Throw
         Finally
             If Not inCollAlr Then
                 tgtCollection.ClearBars()
@@ -251,9 +253,9 @@ Friend NotInheritable Class RecordIo
         Dim xmlAllData As XmlNodeList = xmlD.SelectNodes("Reports/Data")
         Dim items(xmlAllData.Count - 1) As Sample
         For Each dataNode As XmlNode In xmlAllData
-            ' The yyyyMMdd text is rebuilt as dd/MM/yyyy and handed to CDate, which reads it in
-            ' the current culture's date order.
-            Dim datStr As Date = CDate(dataNode.Attributes("Date").Value.Substring(6, 2) & "/" & dataNode.Attributes("Date").Value.Substring(4, 2) & "/" & dataNode.Attributes("Date").Value.Substring(0, 4))
+            ' The yyyyMMdd text is read in that fixed order, whatever the current culture's date
+            ' order.
+            Dim datStr As Date = Date.ParseExact(dataNode.Attributes("Date").Value, "yyyyMMdd", Globalization.CultureInfo.InvariantCulture)
             items(iA) = New Sample(datStr, dataNode.Attributes("Volume").Value, dataNode.Attributes("Open").Value, dataNode.Attributes("Low").Value, dataNode.Attributes("ID").Value, dataNode.Attributes("High").Value, dataNode.Attributes("AdjClose").Value)
             iA += 1
         Next
