@@ -24,13 +24,15 @@ Friend NotInheritable Class HistoryDownloader
             Dim rBuf As String
             ' Dates are written in the app culture's short date format, whatever the thread's
             ' culture.
+            Dim endText As String = de.ToString("d", My.Forms.MainForm.FixedCulture)
+            Dim startText As String = ds.ToString("d", My.Forms.MainForm.FixedCulture)
             http =
                 System.Net.WebRequest.Create(StringResources.LookupString(1014484410) & e &
                                              StringResources.LookupString(1014484346) &
-                                             GetSecondDatePart(de.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014485520) & GetFirstDatePart(de.ToString("d", My.Forms.MainForm.FixedCulture)) &
-                                             StringResources.LookupString(1014485520) & GetThirdDatePart(de.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014484246) &
-                                             GetSecondDatePart(ds.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014485520) & GetFirstDatePart(ds.ToString("d", My.Forms.MainForm.FixedCulture)) &
-                                             StringResources.LookupString(1014485520) & GetThirdDatePart(ds.ToString("d", My.Forms.MainForm.FixedCulture)) & StringResources.LookupString(1014484264))
+                                             GetSecondDatePart(endText) & StringResources.LookupString(1014485520) & GetFirstDatePart(endText) &
+                                             StringResources.LookupString(1014485520) & GetThirdDatePart(endText) & StringResources.LookupString(1014484246) &
+                                             GetSecondDatePart(startText) & StringResources.LookupString(1014485520) & GetFirstDatePart(startText) &
+                                             StringResources.LookupString(1014485520) & GetThirdDatePart(startText) & StringResources.LookupString(1014484264))
             httpres = http.GetResponse()
 
             StrmRd = New System.IO.StreamReader(httpres.GetResponseStream())

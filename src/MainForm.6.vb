@@ -578,17 +578,17 @@ Partial Friend NotInheritable Class MainForm
     Private Sub PaintHeaderBar(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles HeaderLabel.Paint
         Dim x As Integer = 0
         Dim y As Integer = 0
-        Dim w As Integer = CType(sender, Control).Width
+        Dim c As Control = CType(sender, Control)
+        Dim w As Integer = c.Width
         ' The gradient spans the whole control, whatever part of it is repainted. The extra 18
         ' pixels push it past the bottom, which shifts the gradient colors.
         ' The text is centred using the form's font height but drawn with the control's font.
-        Dim rect As New Rectangle(x, y, w, CType(sender, Control).Height + 18)
+        Dim rect As New Rectangle(x, y, w, c.Height + 18)
 
         Dim g As Graphics = e.Graphics
         Dim gb As New Drawing.Drawing2D.LinearGradientBrush(rect, Color.Black, Color.Gray, Drawing.Drawing2D.LinearGradientMode.Vertical)
         g.FillRectangle(gb, rect)
 
-        Dim c As Control = CType(sender, Control)
         Dim sb As New SolidBrush(c.ForeColor)
         Dim sf As New StringFormat
         sf.Alignment = StringAlignment.Near

@@ -311,13 +311,13 @@ Partial Friend Class MainForm
 
         ' The gradient spans the whole label, whatever part of it is repainted, with 18 extra
         ' pixels of height.
-        rect = New Rectangle(0, 0, CType(sender, Control).Width, CType(sender, Control).Height + 18)
+        label = CType(sender, Control)
+        rect = New Rectangle(0, 0, label.Width, label.Height + 18)
 
         g = e.Graphics
         gradientBrush = New LinearGradientBrush(rect, Color.Black, Color.Gray, LinearGradientMode.Vertical)
         g.FillRectangle(gradientBrush, rect)
 
-        label = CType(sender, Control)
         tBrush = New SolidBrush(label.ForeColor)
         stringFormat = New StringFormat
 
