@@ -32,7 +32,14 @@ Friend Module MainWindow
         worker.SetApartmentState(ApartmentState.STA)
         Directory.SetCurrentDirectory(AppDomain.CurrentDomain.BaseDirectory)
         worker.Start()
-        worker.Join()
+        ' A test left waiting (a dialog nobody answers) fails, naming the open forms, instead of
+        ' holding up the whole run.
+        If Not worker.Join(TimeSpan.FromMinutes(2)) Then
+            Dim open As String = String.Join(", ", Application.OpenForms.Cast(Of Form)().Select(Function(f) f.GetType().Name & " " & f.Text & "|" & MessageOf(f)).ToArray())
+            worker.Abort()
+            worker.Join(TimeSpan.FromSeconds(10))
+            Throw New TimeoutException("The test did not end; open forms: " & open)
+        End If
         If failure IsNot Nothing Then failure.Throw()
     End Sub
 
