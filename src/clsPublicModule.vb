@@ -207,10 +207,10 @@ Friend NotInheritable Class KeyValueFile
         If Me.isInit = 0 Then
             Throw New Exception(StringResources.LookupString(1014483749))
         End If
-        If Me.contents.IndexOf(StrName + StringResources.LookupString(1014483741)) < 0 Then
+        Dim chStart As Integer = Me.contents.IndexOf(StrName + StringResources.LookupString(1014483741))
+        If chStart < 0 Then
             Throw New Exception(StringResources.LookupString(1014483775))
         End If
-        Dim chStart As Integer = Me.contents.IndexOf(StrName + StringResources.LookupString(1014483741))
         Dim chEnd As Integer = Me.contents.Substring(chStart).IndexOf(StringResources.LookupString(1014484171))
         ' The +1 also deletes the terminator, starting from the first occurrence of the name with
         ' its separator.
