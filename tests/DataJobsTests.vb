@@ -45,10 +45,15 @@ Public Class DataJobsTests
                    End Sub)
         Finally
             File.Delete(index)
-            For Each made As String In folders.SelectMany(Function(f) Directory.GetFileSystemEntries(Path.GetTempPath(), Path.GetFileName(f) & "*"))
-                If File.Exists(made) Then File.Delete(made) Else Directory.Delete(made, True)
-            Next
+            folders.ForEach(AddressOf DeleteMadeBeside)
         End Try
+    End Sub
+
+    ''' <summary>Removes the folder and every file and folder made beside it under its name.</summary>
+    Private Shared Sub DeleteMadeBeside(folder As String)
+        For Each made As String In Directory.GetFileSystemEntries(Path.GetTempPath(), Path.GetFileName(folder) & "*")
+            If File.Exists(made) Then File.Delete(made) Else Directory.Delete(made, True)
+        Next
     End Sub
 
     ''' <summary>Types text into the dialog's text box and presses its OK button.</summary>
@@ -317,9 +322,7 @@ Public Class DataJobsTests
                        body(folder, Path.Combine(folder, "x"))
                    End Sub)
         Finally
-            For Each made As String In Directory.GetFileSystemEntries(Path.GetTempPath(), Path.GetFileName(folder) & "*")
-                If File.Exists(made) Then File.Delete(made) Else Directory.Delete(made, True)
-            Next
+            DeleteMadeBeside(folder)
         End Try
     End Sub
 

@@ -33,12 +33,13 @@ Public Class RecordIoTests
 
     <Fact>
     Public Sub ImportOfAShortRowThrows()
-        Dim source As String = Path.GetTempFileName()
+        Dim source As String = Path.GetTempFileName(), target As ConversionJob = TargetJob()
         Try
             File.WriteAllText(source, "Date,Open,High,Low,Close,Adj_Close,Volume" & vbLf & CStr(Date.Today) & ",1,2" & vbLf)
-            Assert.ThrowsAny(Of IndexOutOfRangeException)(Sub() records.ImportDelimited("S", "K", source, TargetJob(), ","c))
+            Assert.ThrowsAny(Of IndexOutOfRangeException)(Sub() records.ImportDelimited("S", "K", source, target, ","c))
         Finally
             File.Delete(source)
+            Directory.Delete(target.GetFolderPath(), True)
         End Try
     End Sub
 
@@ -49,16 +50,17 @@ Public Class RecordIoTests
     Public Sub ImportXmlReadsTheDateUnderMonthFirstCulture()
         RunSta(Sub()
                    My.Forms.MainForm.Config = New AppSettings()
-                   Dim source As String = Path.GetTempFileName()
+                   Dim source As String = Path.GetTempFileName(), target As ConversionJob = TargetJob()
                    Try
                        File.WriteAllText(source, "<Reports><CollectionTable><Filekey>K</Filekey><Condition>S</Condition></CollectionTable>" &
                                                  "<Data ID=""1"" Date=""20150324"" Open=""1"" High=""1"" Low=""1"" Volume=""1"" AdjClose=""1"" /></Reports>")
                        Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-US")
                        Using answers As New Answers()
-                           Assert.Equal("GetNextFileNumber", Record.Exception(Sub() records.ImportXml(source, TargetJob())).TargetSite.Name)
+                           Assert.Equal("GetNextFileNumber", Record.Exception(Sub() records.ImportXml(source, target)).TargetSite.Name)
                        End Using
                    Finally
                        File.Delete(source)
+                       Directory.Delete(target.GetFolderPath(), True)
                    End Try
                End Sub)
     End Sub
