@@ -373,10 +373,11 @@ End Function
 ''' <returns>Un array de bytes con la información (byte())</returns>
 Friend Function BuildTableBytes(ByVal Componentes() As Sample, ByVal Perimetro As Int16, ByVal PCs As ByteFlags) As Byte()
   ' Each sample gets a slot of Perimetro * 4 bytes, and an empty Componentes gives an empty array.
-  ' Fields go in a fixed order: timestamp, A if HasBit7, B if HasBit5, C if HasBit4, D if HasBit3,
-  ' E, G, then F if HasBit6. Reordering the blocks changes that layout. Perimetro must be at least
+  ' Fields go in a fixed order: timestamp, BarTime if HasTime, OpenPrice if HasOpen, HighPrice if
+  ' HasHigh, LowPrice if HasLow, ClosePrice, Volume, then Amount if HasAmount. Reordering the
+  ' blocks changes that layout. Perimetro must be at least
   ' 3 plus the number of those flags that are set, or a sample spills into the next slot or past
-  ' the end; with only HasBit7 and HasBit6 set, that is 5.
+  ' the end; with only HasTime and HasAmount set, that is 5.
   Dim b(0 To (Componentes.Length * Perimetro * 4) - 1) As Byte
   Dim bAux As Integer = 0 'debe seguir su curso.
   Dim indice As Integer = 0
@@ -388,47 +389,47 @@ Friend Function BuildTableBytes(ByVal Componentes() As Sample, ByVal Perimetro A
     ' bAux is the byte offset inside the current slot; it is reset to 0 after each sample.
     bAux = bAux + 4
     'Punto Y
-    If PCs.HasBit7 Then
-      os = EncodeMbfSingle(Componentes(indice).ValueA)
+    If PCs.HasTime Then
+      os = EncodeMbfSingle(Componentes(indice).BarTime)
       Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
       bAux = bAux + 4
     End If
     'Punto Z
-    If PCs.HasBit5 Then
-      os = EncodeMbfSingle(Componentes(indice).ValueB)
+    If PCs.HasOpen Then
+      os = EncodeMbfSingle(Componentes(indice).OpenPrice)
       Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
       bAux = bAux + 4
     End If
     'Punto T
-    If PCs.HasBit4 Then
-      os = EncodeMbfSingle(Componentes(indice).ValueC)
+    If PCs.HasHigh Then
+      os = EncodeMbfSingle(Componentes(indice).HighPrice)
       Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
       bAux = bAux + 4
     End If
     'Punto Angulo
-    If PCs.HasBit3 Then
-      os = EncodeMbfSingle(Componentes(indice).ValueD)
+    If PCs.HasLow Then
+      os = EncodeMbfSingle(Componentes(indice).LowPrice)
       Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
       bAux = bAux + 4
     End If
     'Punto Ancho
-    os = EncodeMbfSingle(Componentes(indice).ValueE)
+    os = EncodeMbfSingle(Componentes(indice).ClosePrice)
     Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
     bAux = bAux + 4
     'Punto Longitud
-    os = EncodeMbfSingle(Componentes(indice).ValueG)
+    os = EncodeMbfSingle(Componentes(indice).Volume)
     Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
     bAux = bAux + 4
-    If PCs.HasBit6 Then
+    If PCs.HasAmount Then
       ' EncodeMbfSingle turns 0 into bytes 00 00 00 02, not four zeros. Writing zeros directly
       ' lets ReadMbfSingle read the value back as 0.
-      If Componentes(indice).ValueF = 0 Then
+      If Componentes(indice).Amount = 0 Then
         Dim bb(0 To 3) As Byte
         'Se requiere hacer uso del formato NULL []( )
         bb(0) = &H0 : bb(1) = &H0 : bb(2) = &H0 : bb(3) = &H0
         Array.Copy(bb, 0, b, indice * Perimetro * 4 + bAux, 4)
       Else
-        os = EncodeMbfSingle(Componentes(indice).ValueF)
+        os = EncodeMbfSingle(Componentes(indice).Amount)
         Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
       End If
 

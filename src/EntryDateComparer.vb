@@ -18,7 +18,7 @@ Friend NotInheritable Class EntryDateComparer
 
         If mvSortBy = StringResources.LookupString(1014497004) Then
             If DateTime.Compare(sp.Timestamp, sp1.Timestamp) = 0 Then
-                Return Decimal.Compare(CDec(sp.ValueA), CDec(sp1.ValueA))
+                Return Decimal.Compare(CDec(sp.BarTime), CDec(sp1.BarTime))
             Else
                 Return DateTime.Compare(sp.Timestamp, sp1.Timestamp)
             End If

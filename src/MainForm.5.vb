@@ -59,37 +59,37 @@ Partial Friend NotInheritable Class MainForm
                     ' Rows(idx) matches the row just added because the grid was cleared above.
                     DataGrid.Rows(idx).Cells(0).Value = history.GetBar(idx).Timestamp
                     DataGrid.Columns(1).Visible = False
-                    If history.Format.HasBit5 = True Then
-                        DataGrid.Rows(idx).Cells(2).Value = history.GetBar(idx).ValueB
+                    If history.Format.HasOpen = True Then
+                        DataGrid.Rows(idx).Cells(2).Value = history.GetBar(idx).OpenPrice
                         DataGrid.Columns(2).Visible = True
                     Else
                         DataGrid.Columns(2).Visible = False
                     End If
-                    If history.Format.HasBit4 = True Then
-                        DataGrid.Rows(idx).Cells(3).Value = history.GetBar(idx).ValueC
+                    If history.Format.HasHigh = True Then
+                        DataGrid.Rows(idx).Cells(3).Value = history.GetBar(idx).HighPrice
                         DataGrid.Columns(3).Visible = True
                     Else
                         DataGrid.Columns(3).Visible = False
                     End If
-                    If history.Format.HasBit3 = True Then
-                        DataGrid.Rows(idx).Cells(4).Value = history.GetBar(idx).ValueD
+                    If history.Format.HasLow = True Then
+                        DataGrid.Rows(idx).Cells(4).Value = history.GetBar(idx).LowPrice
                         DataGrid.Columns(4).Visible = True
                     Else
                         DataGrid.Columns(4).Visible = False
                     End If
-                    DataGrid.Rows(idx).Cells(5).Value = history.GetBar(idx).ValueE
-                    If history.Format.HasBit6 = True Then
-                        DataGrid.Rows(idx).Cells(6).Value = history.GetBar(idx).ValueF
+                    DataGrid.Rows(idx).Cells(5).Value = history.GetBar(idx).ClosePrice
+                    If history.Format.HasAmount = True Then
+                        DataGrid.Rows(idx).Cells(6).Value = history.GetBar(idx).Amount
                         DataGrid.Columns(6).Visible = True
                     Else
                         DataGrid.Columns(6).Visible = False
                     End If
-                    DataGrid.Rows(idx).Cells(7).Value = Convert.ToInt64(history.GetBar(idx).ValueG)
+                    DataGrid.Rows(idx).Cells(7).Value = Convert.ToInt64(history.GetBar(idx).Volume)
                     If idx > 0 Then
                         ' This is the change relative to the previous close. For example, 100
                         ' followed by 105 gives 0.05. The first row has no previous close and gets
                         ' 0.
-                        change = (history.GetBar(idx).ValueE - history.GetBar(idx - 1).ValueE) / history.GetBar(idx - 1).ValueE
+                        change = (history.GetBar(idx).ClosePrice - history.GetBar(idx - 1).ClosePrice) / history.GetBar(idx - 1).ClosePrice
                     Else
                         change = 0
                     End If
@@ -97,17 +97,17 @@ Partial Friend NotInheritable Class MainForm
                 Else ' kursdiagramm vorbereiten
                     ' The point is added with only the high value. The series must allow at least
                     ' four Y values per point, in the order high, low, open, close.
-                    ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(idx).Timestamp, New Object() {history.GetBar(idx).ValueC})
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(idx).Timestamp, New Object() {history.GetBar(idx).HighPrice})
                     ' Points(idx) is the point just added only if the series held no points before
                     ' this loop.
-                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(1) = history.GetBar(idx).ValueD
-                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(2) = history.GetBar(idx).ValueB
-                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(3) = history.GetBar(idx).ValueE
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(1) = history.GetBar(idx).LowPrice
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(2) = history.GetBar(idx).OpenPrice
+                    ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).YValues(3) = history.GetBar(idx).ClosePrice
                     ChartView.Series(StringResources.LookupString(1014489148)).Points(idx)(StringResources.LookupString(1014466820)) = StringResources.LookupString(1014466839)
                     ChartView.Series(StringResources.LookupString(1014489148)).Points(idx)(StringResources.LookupString(1014466851)) = StringResources.LookupString(1014466872)
                     ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).Color = Color.DarkSlateGray
                     ChartView.Series(StringResources.LookupString(1014489148)).Points(idx).BorderColor = Color.Black
-                    ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(idx).Timestamp, New Object() {history.GetBar(idx).ValueG})
+                    ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(idx).Timestamp, New Object() {history.GetBar(idx).Volume})
                 End If
             Next
             ' ToOADate counts days as a Double with the time as a fraction. CInt rounds to the
@@ -163,8 +163,8 @@ Partial Friend NotInheritable Class MainForm
         If history.EstimateRecords() > 0 Then
             ' idx - 1 is the last bar in both grid and chart mode, because the loop above always
             ' runs to the end.
-            FooterLabel.Text = history.GetBar(idx - 1).ValueF.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014466775) & history.GetBar(idx - 1).ValueG.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014495500)
-            Label54.Text = history.GetBar(idx - 1).ValueB.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ValueC.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ValueD.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ValueE.ToString(StringResources.LookupString(1014497059))
+            FooterLabel.Text = history.GetBar(idx - 1).Amount.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014466775) & history.GetBar(idx - 1).Volume.ToString(StringResources.LookupString(1014466763)) & StringResources.LookupString(1014495500)
+            Label54.Text = history.GetBar(idx - 1).OpenPrice.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).HighPrice.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).LowPrice.ToString(StringResources.LookupString(1014497059)) & StringResources.LookupString(1014466785) & history.GetBar(idx - 1).ClosePrice.ToString(StringResources.LookupString(1014497059))
         Else
             FooterLabel.Text = String.Empty
             Label54.Text = String.Empty
@@ -312,7 +312,7 @@ Partial Friend NotInheritable Class MainForm
         Dim monthText As String
         Dim volume As Long
         For idx = 0 To history.EstimateRecords() - 1
-            volume = Convert.ToInt64(history.GetBar(idx).ValueG)
+            volume = Convert.ToInt64(history.GetBar(idx).Volume)
             ' Months and days below 10 get the prefix string; values of 10 and up are written as
             ' they are.
             If Convert.ToInt16(history.GetBar(idx).Timestamp.Month) < 10 Then
@@ -326,10 +326,10 @@ Partial Friend NotInheritable Class MainForm
                 dayText = CStr(history.GetBar(idx).Timestamp.Day)
             End If
             dataFile.Append(Convert.ToString(history.GetBar(idx).Timestamp.Year) & monthText & dayText & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).ValueB), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).ValueC), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).ValueD), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
-                            Replace(Convert.ToString(history.GetBar(idx).ValueE), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).OpenPrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).HighPrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).LowPrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
+                            Replace(Convert.ToString(history.GetBar(idx).ClosePrice), StringResources.LookupString(1014484171), StringResources.LookupString(1014481636)) & StringResources.LookupString(1014484171) &
                             CStr(volume) & StringResources.LookupString(1014484588))
         Next
         dataFile.Save()

@@ -174,17 +174,17 @@ Partial Friend NotInheritable Class MainForm
                     For j As Integer = 0 To history.EstimateRecords - 1 - offset
                         ' Points(j) below addresses the point just added, so the series must be
                         ' empty when this loop starts.
-                        ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(j + offset).Timestamp, history.GetBar(j + offset).ValueC)
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(j + offset).Timestamp, history.GetBar(j + offset).HighPrice)
                         ' Y values are stored as High, Low, Open, Close. The point is created with
                         ' High as value 0, and the rest are filled in by index.
-                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(1) = history.GetBar(j + offset).ValueD
-                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(2) = history.GetBar(j + offset).ValueB
-                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(3) = history.GetBar(j + offset).ValueE
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(1) = history.GetBar(j + offset).LowPrice
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(2) = history.GetBar(j + offset).OpenPrice
+                        ChartView.Series(StringResources.LookupString(1014489148)).Points(j).YValues(3) = history.GetBar(j + offset).ClosePrice
                         ChartView.Series(StringResources.LookupString(1014489148)).Points(j)(StringResources.LookupString(1014466820)) = StringResources.LookupString(1014466839)
                         ChartView.Series(StringResources.LookupString(1014489148)).Points(j)(StringResources.LookupString(1014466851)) = StringResources.LookupString(1014466872)
                         ChartView.Series(StringResources.LookupString(1014489148)).Points(j).Color = Color.DarkSlateGray
                         ChartView.Series(StringResources.LookupString(1014489148)).Points(j).BorderColor = Color.Black
-                        ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(j + offset).Timestamp, history.GetBar(j + offset).ValueG)
+                        ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(j + offset).Timestamp, history.GetBar(j + offset).Volume)
                     Next
 
                 End If
@@ -237,11 +237,11 @@ Partial Friend NotInheritable Class MainForm
                         ' The test is strictly later than fromDay, so a bar dated on fromDate
                         ' itself is not drawn.
                         If history.GetBar(barIndex).Timestamp.ToOADate > fromDay Then
-                            ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(barIndex).Timestamp, history.GetBar(barIndex).ValueC)
-                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(1) = history.GetBar(barIndex).ValueD
-                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(2) = history.GetBar(barIndex).ValueB
-                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(3) = history.GetBar(barIndex).ValueE
-                            ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(barIndex).Timestamp, history.GetBar(barIndex).ValueG)
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points.AddXY(history.GetBar(barIndex).Timestamp, history.GetBar(barIndex).HighPrice)
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(1) = history.GetBar(barIndex).LowPrice
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(2) = history.GetBar(barIndex).OpenPrice
+                            ChartView.Series(StringResources.LookupString(1014489148)).Points(pointIndex).YValues(3) = history.GetBar(barIndex).ClosePrice
+                            ChartView.Series(StringResources.LookupString(1014483352)).Points.AddXY(history.GetBar(barIndex).Timestamp, history.GetBar(barIndex).Volume)
                             pointIndex += 1
                         End If
                     Next

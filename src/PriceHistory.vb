@@ -368,7 +368,7 @@ Friend NotInheritable Class PriceHistory
     End Function
     ''' <summary>
     ''' At least two bars are needed; otherwise the fallback text is returned. The change compares
-    ''' ValueE of the last two bars. Example: 10 to 10.5 gives 0.5 and 5 percent of the previous
+    ''' ClosePrice of the last two bars. Example: 10 to 10.5 gives 0.5 and 5 percent of the previous
     ''' value. Any exception raised while building the text also yields the fallback text.
     ''' </summary>
     Friend Function BuildChangeText() As String
@@ -377,24 +377,24 @@ Friend NotInheritable Class PriceHistory
         If Bars IsNot Nothing Then
             If Bars.Length > 1 Then
                 Try
-                    change = Bars(Bars.Length - 1).ValueE - Bars(Bars.Length - 2).ValueE
+                    change = Bars(Bars.Length - 1).ClosePrice - Bars(Bars.Length - 2).ClosePrice
                     Dim text As String = String.Empty
                     If change > 0 Then
-                        text = Bars(Bars.Length - 1).ValueE.ToString(StringResources.LookupString(1014497059)) _
+                        text = Bars(Bars.Length - 1).ClosePrice.ToString(StringResources.LookupString(1014497059)) _
                             & StringResources.LookupString(1014497072) _
                             & change.ToString(StringResources.LookupString(1014497083)) _
                             & StringResources.LookupString(1014496966) _
-                            & (change / Bars(Bars.Length - 2).ValueE * 100).ToString(StringResources.LookupString(1014497083)) _
+                            & (change / Bars(Bars.Length - 2).ClosePrice * 100).ToString(StringResources.LookupString(1014497083)) _
                             & StringResources.LookupString(1014496976)
                     ElseIf change < 0 Then
-                        text = Bars(Bars.Length - 1).ValueE.ToString(StringResources.LookupString(1014497059)) _
+                        text = Bars(Bars.Length - 1).ClosePrice.ToString(StringResources.LookupString(1014497059)) _
                             & StringResources.LookupString(1014496985) _
                             & change.ToString(StringResources.LookupString(1014497083)) _
                             & StringResources.LookupString(1014496995) _
-                            & (change / Bars(Bars.Length - 2).ValueE * 100).ToString(StringResources.LookupString(1014497083)) _
+                            & (change / Bars(Bars.Length - 2).ClosePrice * 100).ToString(StringResources.LookupString(1014497083)) _
                             & StringResources.LookupString(1014496976)
                     Else
-                        text = Bars(Bars.Length - 1).ValueE.ToString(StringResources.LookupString(1014497059)) _
+                        text = Bars(Bars.Length - 1).ClosePrice.ToString(StringResources.LookupString(1014497059)) _
                             & StringResources.LookupString(1014496985) _
                             & change.ToString(StringResources.LookupString(1014497083)) _
                             & StringResources.LookupString(1014496995) _
@@ -444,13 +444,13 @@ Friend NotInheritable Class PriceHistory
                     ' clear bit 6 gives 0 for its argument. With bits 5 and 6 both clear, the
                     ' first value is 0 and the columns shift down by one. Any other bit
                     ' combination leaves that slot Nothing.
-                    If Format.HasBit4 And Format.HasBit3 And Format.HasBit6 And Format.HasBit5 Then
+                    If Format.HasHigh And Format.HasLow And Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), recPrices(6), recPrices(5))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), 0, recPrices(5))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Not Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Not Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             0, recPrices(1), recPrices(2), recPrices(3), 0, recPrices(4))
                     End If
@@ -460,13 +460,13 @@ Friend NotInheritable Class PriceHistory
                     If Kind = 0 Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), 0, 0, 0, recPrices(1), 0, recPrices(2))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Format.HasBit6 And Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), recPrices(5), recPrices(7), recPrices(6))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), recPrices(5), 0, recPrices(6))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Not Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Not Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), 0, recPrices(2), recPrices(3), recPrices(4), 0, recPrices(5))
                     End If
@@ -498,13 +498,13 @@ Friend NotInheritable Class PriceHistory
                     recPrices(i) = 0
                 Next
                 If Period = StringResources.LookupString(1014497151) Then
-                    If Format.HasBit4 And Format.HasBit3 And Format.HasBit6 And Format.HasBit5 Then
+                    If Format.HasHigh And Format.HasLow And Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), recPrices(6), recPrices(5))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), 0, recPrices(5))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Not Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Not Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             0, recPrices(1), recPrices(2), recPrices(3), 0, recPrices(4))
                     End If
@@ -512,13 +512,13 @@ Friend NotInheritable Class PriceHistory
                     If Kind = 0 Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), 0, 0, 0, recPrices(1), 0, recPrices(2))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Format.HasBit6 And Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), recPrices(5), recPrices(7), recPrices(6))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), recPrices(2), recPrices(3), recPrices(4), recPrices(5), 0, recPrices(6))
-                    ElseIf Format.HasBit4 And Format.HasBit3 And Not Format.HasBit6 And Not Format.HasBit5 Then
+                    ElseIf Format.HasHigh And Format.HasLow And Not Format.HasAmount And Not Format.HasOpen Then
                         Bars(recordsNum) = New Sample(BinaryFileCodec.DateFromPackedFloat(recPrices(0)),
                             recPrices(1), 0, recPrices(2), recPrices(3), recPrices(4), 0, recPrices(5))
                     End If
@@ -537,7 +537,7 @@ Friend NotInheritable Class PriceHistory
     ''' <summary>
     ''' The dedupe pass compares each bar only with the last one kept, so equal entries must sit
     ''' next to each other after the sort. In the eight-value period, bars with the same Timestamp
-    ''' are kept when their ValueA differs.
+    ''' are kept when their BarTime differs.
     ''' </summary>
     Friend Sub SortBars(ByRef removeDuplicates As Boolean)
         If Not BarsLoaded Then
@@ -559,7 +559,7 @@ Friend NotInheritable Class PriceHistory
                     If sorted(i).Timestamp <> Bars(Bars.Length - 1).Timestamp Then
                         ReDim Preserve Bars(Bars.Length)
                         Bars(Bars.Length - 1) = sorted(i)
-                    ElseIf sorted(i).ValueA <> Bars(Bars.Length - 1).ValueA Then
+                    ElseIf sorted(i).BarTime <> Bars(Bars.Length - 1).BarTime Then
                         ReDim Preserve Bars(Bars.Length)
                         Bars(Bars.Length - 1) = sorted(i)
                     End If
@@ -622,7 +622,7 @@ Friend NotInheritable Class PriceHistory
         End If
         Return result
     End Function
-    Friend Function AppendBar(ByVal dateText As String, ByVal valueE As Single, ByVal valueC As Single, ByVal valueD As Single, ByVal valueB As Single, ByVal valueF As Single, ByVal valueG As Single) As Object
+    Friend Function AppendBar(ByVal dateText As String, ByVal closePrice As Single, ByVal highPrice As Single, ByVal lowPrice As Single, ByVal openPrice As Single, ByVal amount As Single, ByVal volume As Single) As Object
         Dim count As Integer
         Dim newBars() As Sample
         Dim extra As Integer
@@ -632,9 +632,9 @@ Friend NotInheritable Class PriceHistory
             ' dateText must be split by "/" in month/day/year order. The third part is the year,
             ' and a non-numeric part throws FormatException.
             barDate = New Date(Convert.ToInt16(dateText.Split("/"c)(2)), Convert.ToInt16(dateText.Split("/"c)(0)), Convert.ToInt16(dateText.Split("/"c)(1)))
-            ' The parameter order differs from Sample's: valueB comes fifth in the list of
+            ' The parameter order differs from Sample's: openPrice comes fifth in the list of
             ' parameters but second in Sample.
-            newBars(0) = New Sample(barDate, valueB, valueC, valueD, valueE, valueF, valueG)
+            newBars(0) = New Sample(barDate, openPrice, highPrice, lowPrice, closePrice, amount, volume)
             If Not BarsLoaded Then
                 LoadAllBars()
             End If
@@ -650,7 +650,7 @@ Friend NotInheritable Class PriceHistory
                     addedCount = newBars.Length
                     ReDim Preserve Bars(newBars.Length - 1)
                     For i As Integer = newBars.Length - 1 To 0 Step -1
-                        Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).ValueB, newBars(i).ValueC, newBars(i).ValueD, newBars(i).ValueE, newBars(i).ValueF, newBars(i).ValueG)
+                        Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).OpenPrice, newBars(i).HighPrice, newBars(i).LowPrice, newBars(i).ClosePrice, newBars(i).Amount, newBars(i).Volume)
                         count += 1
                     Next
                     LastDate = Bars(Bars.Length - 1).Timestamp
@@ -659,7 +659,7 @@ Friend NotInheritable Class PriceHistory
                 addedCount = newBars.Length
                 ReDim Preserve Bars(Bars.Length + newBars.Length - 1 + extra)
                 For i As Integer = newBars.Length - 1 To 0 Step -1
-                    Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).ValueB, newBars(i).ValueC, newBars(i).ValueD, newBars(i).ValueE, newBars(i).ValueF, newBars(i).ValueG)
+                    Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).OpenPrice, newBars(i).HighPrice, newBars(i).LowPrice, newBars(i).ClosePrice, newBars(i).Amount, newBars(i).Volume)
                     count += 1
                 Next
                 LastDate = Bars(Bars.Length - 1).Timestamp
@@ -668,17 +668,17 @@ Friend NotInheritable Class PriceHistory
             Return 0
         End If
         ' Only the seven-value period takes this call. The other period has to use
-        ' AppendBarWithVolume.
+        ' AppendBarWithTime.
         Throw New Exception(StringResources.LookupString(1014496913) & Name & StringResources.LookupString(1014496932))
     End Function
-    Friend Function AppendBarWithVolume(ByVal dateText As String, ByVal valueA As Single, ByVal valueE As Single, ByVal valueC As Single, ByVal valueD As Single, ByVal valueB As Single, ByVal valueF As Single, ByVal valueG As Single) As Object
+    Friend Function AppendBarWithTime(ByVal dateText As String, ByVal barTime As Single, ByVal closePrice As Single, ByVal highPrice As Single, ByVal lowPrice As Single, ByVal openPrice As Single, ByVal amount As Single, ByVal volume As Single) As Object
         If Period = StringResources.LookupString(1014497004) Then
             Dim count As Integer
             Dim newBars() As Sample
             Dim barDate As Date
             newBars = New Sample(0) {}
             barDate = New Date(Convert.ToInt16(dateText.Split("/"c)(2)), Convert.ToInt16(dateText.Split("/"c)(0)), Convert.ToInt16(dateText.Split("/"c)(1)))
-            newBars(0) = New Sample(barDate, valueA, valueB, valueC, valueD, valueE, valueF, valueG)
+            newBars(0) = New Sample(barDate, barTime, openPrice, highPrice, lowPrice, closePrice, amount, volume)
             If Not BarsLoaded Then
                 LoadAllBars()
             End If
@@ -692,7 +692,7 @@ Friend NotInheritable Class PriceHistory
                 If Bars Is Nothing Then
                     ReDim Preserve Bars(newBars.Length - 1)
                     For i As Integer = newBars.Length - 1 To 0 Step -1
-                        Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).ValueA, newBars(i).ValueB, newBars(i).ValueC, newBars(i).ValueD, newBars(i).ValueE, newBars(i).ValueF, newBars(i).ValueG)
+                        Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).BarTime, newBars(i).OpenPrice, newBars(i).HighPrice, newBars(i).LowPrice, newBars(i).ClosePrice, newBars(i).Amount, newBars(i).Volume)
                         count += 1
                     Next
                     LastDate = Bars(Bars.Length - 1).Timestamp
@@ -700,7 +700,7 @@ Friend NotInheritable Class PriceHistory
                 End If
                 ReDim Preserve Bars(Bars.Length + newBars.Length - 1)
                 For i As Integer = newBars.Length - 1 To 0 Step -1
-                    Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).ValueA, newBars(i).ValueB, newBars(i).ValueC, newBars(i).ValueD, newBars(i).ValueE, newBars(i).ValueF, newBars(i).ValueG)
+                    Bars(count) = New Sample(newBars(i).Timestamp, newBars(i).BarTime, newBars(i).OpenPrice, newBars(i).HighPrice, newBars(i).LowPrice, newBars(i).ClosePrice, newBars(i).Amount, newBars(i).Volume)
                     count += 1
                 Next
                 LastDate = Bars(Bars.Length - 1).Timestamp
@@ -850,7 +850,7 @@ Friend NotInheritable Class PriceHistory
                             addedCount = newBars.Length
                             ReDim Preserve Bars(newBars.Length - 1 + shift)
                             For i As Integer = newBars.Length - 1 To 0 Step -1
-                                Bars(count + shift) = New Sample(newBars(i).Timestamp, newBars(i).ValueB, newBars(i).ValueC, newBars(i).ValueD, newBars(i).ValueE, newBars(i).ValueF, newBars(i).ValueG)
+                                Bars(count + shift) = New Sample(newBars(i).Timestamp, newBars(i).OpenPrice, newBars(i).HighPrice, newBars(i).LowPrice, newBars(i).ClosePrice, newBars(i).Amount, newBars(i).Volume)
                                 count += 1
                             Next
                             LastDate = Bars(Bars.Length - 1).Timestamp
@@ -893,14 +893,14 @@ Friend NotInheritable Class PriceHistory
                             ' ascending order: newBars(0) lands in the last slot.
                             Bars = New Sample(newBars.Length - 1) {}
                             For i As Integer = 0 To newBars.Length - 1
-                                Bars(newBars.Length - 1 - i) = New Sample(newBars(i).Timestamp, newBars(i).ValueB, newBars(i).ValueC, newBars(i).ValueD, newBars(i).ValueE, newBars(i).ValueF, newBars(i).ValueG)
+                                Bars(newBars.Length - 1 - i) = New Sample(newBars(i).Timestamp, newBars(i).OpenPrice, newBars(i).HighPrice, newBars(i).LowPrice, newBars(i).ClosePrice, newBars(i).Amount, newBars(i).Volume)
                             Next
                             addedCount = newBars.Length
                         Else
                             addedCount = newBars.Length
                             ReDim Preserve Bars(Bars.Length + newBars.Length - 1 + shift)
                             For i As Integer = newBars.Length - 1 To 0 Step -1
-                                Bars(count + shift) = New Sample(newBars(i).Timestamp, newBars(i).ValueB, newBars(i).ValueC, newBars(i).ValueD, newBars(i).ValueE, newBars(i).ValueF, newBars(i).ValueG)
+                                Bars(count + shift) = New Sample(newBars(i).Timestamp, newBars(i).OpenPrice, newBars(i).HighPrice, newBars(i).LowPrice, newBars(i).ClosePrice, newBars(i).Amount, newBars(i).Volume)
                                 count += 1
                             Next
                         End If

@@ -35,10 +35,10 @@ Friend NotInheritable Class RecordIo
                 .WriteLine("Date" & sepChr & "Open" & sepChr & "High" & sepChr & "Low" & sepChr & "Close" & sepChr & "Adj_Close" & sepChr & "Volume")
 
                 For i As Integer = 0 To tgtCollection.Bars.Length - 1
-                    ' Adj_Close comes from ValueG and Volume from ValueF. ImportDelimited passes
+                    ' The Adj_Close column takes Volume and the Volume column Amount. ImportDelimited passes
                     ' columns 6 and 5 to Sample in that order, so both places must change
                     ' together.
-                    sw.WriteLine(tgtCollection.Bars(i).Timestamp & sepChr & tgtCollection.Bars(i).ValueB & sepChr & tgtCollection.Bars(i).ValueC & sepChr & tgtCollection.Bars(i).ValueD & sepChr & tgtCollection.Bars(i).ValueE & sepChr & tgtCollection.Bars(i).ValueG & sepChr & tgtCollection.Bars(i).ValueF)
+                    sw.WriteLine(tgtCollection.Bars(i).Timestamp & sepChr & tgtCollection.Bars(i).OpenPrice & sepChr & tgtCollection.Bars(i).HighPrice & sepChr & tgtCollection.Bars(i).LowPrice & sepChr & tgtCollection.Bars(i).ClosePrice & sepChr & tgtCollection.Bars(i).Volume & sepChr & tgtCollection.Bars(i).Amount)
                 Next
             End With
         Catch
@@ -183,16 +183,16 @@ Friend NotInheritable Class RecordIo
 
                 ' Each attribute must keep its field. ImportXml rebuilds Sample from Volume, Open,
                 ' Low, ID, High and AdjClose, the same order in which ImportDelimited passes
-                ' ValueB through ValueG.
-                xmlItemAttr_Id.Value = tgtCollection.Bars(item).ValueE
+                ' OpenPrice through Volume.
+                xmlItemAttr_Id.Value = tgtCollection.Bars(item).ClosePrice
                 ' The date is written as yyyyMMdd, with month and day zero-padded. ImportXml reads
                 ' it back by those fixed positions.
                 xmlItemAttr_Datum.Value = tgtCollection.Bars(item).Timestamp.Year & tgtCollection.Bars(item).Timestamp.Month.ToString.PadLeft(2, "0"c) & tgtCollection.Bars(item).Timestamp.Day.ToString.PadLeft(2, "0"c)
-                xmlItemAttr_Open.Value = tgtCollection.Bars(item).ValueC
-                xmlItemAttr_High.Value = tgtCollection.Bars(item).ValueF
-                xmlItemAttr_Low.Value = tgtCollection.Bars(item).ValueD
-                xmlItemAttr_Volume.Value = tgtCollection.Bars(item).ValueB
-                xmlItemAttr_AdjClose.Value = tgtCollection.Bars(item).ValueG
+                xmlItemAttr_Open.Value = tgtCollection.Bars(item).HighPrice
+                xmlItemAttr_High.Value = tgtCollection.Bars(item).Amount
+                xmlItemAttr_Low.Value = tgtCollection.Bars(item).LowPrice
+                xmlItemAttr_Volume.Value = tgtCollection.Bars(item).OpenPrice
+                xmlItemAttr_AdjClose.Value = tgtCollection.Bars(item).Volume
 
                 xmlItem.Attributes.Append(xmlItemAttr_Id)
                 xmlItem.Attributes.Append(xmlItemAttr_Datum)

@@ -1,75 +1,75 @@
 Friend NotInheritable Class Sample
     Public Timestamp As Date
-    Public ValueA As Single
-    Public ValueB As Single
-    Public ValueC As Single
-    Public ValueD As Single
-    Public ValueE As Single
-    Public ValueF As Single
-    Public ValueG As Single
+    Public BarTime As Single
+    Public OpenPrice As Single
+    Public HighPrice As Single
+    Public LowPrice As Single
+    Public ClosePrice As Single
+    Public Amount As Single
+    Public Volume As Single
 
     ''' <summary>
-    ''' The first four values, if below 0.0001 (including zero and negatives), are raised to 0.0001;
+    ''' The four prices, if below 0.0001 (including zero and negatives), are raised to 0.0001;
     ''' NaN passes through. Because the parameters are ByRef, the caller's variables change too.
-    ''' Values go to ValueB through ValueG, and ValueA stays 0.
+    ''' Values go to OpenPrice through Volume, and BarTime stays 0.
     ''' </summary>
-    Public Sub New(ByRef time As Date, ByRef first As Single, ByRef second As Single, ByRef third As Single, ByRef fourth As Single, ByRef fifth As Single, ByRef sixth As Single)
-        If first < 0.0001 Then first = 0.0001F
-        If second < 0.0001 Then second = 0.0001F
-        If third < 0.0001 Then third = 0.0001F
-        If fourth < 0.0001 Then fourth = 0.0001F
+    Public Sub New(ByRef time As Date, ByRef openPrice As Single, ByRef highPrice As Single, ByRef lowPrice As Single, ByRef closePrice As Single, ByRef amount As Single, ByRef volume As Single)
+        If openPrice < 0.0001 Then openPrice = 0.0001F
+        If highPrice < 0.0001 Then highPrice = 0.0001F
+        If lowPrice < 0.0001 Then lowPrice = 0.0001F
+        If closePrice < 0.0001 Then closePrice = 0.0001F
         Me.Timestamp = time
-        Me.ValueB = first
-        Me.ValueC = second
-        Me.ValueD = third
-        Me.ValueE = fourth
-        Me.ValueF = fifth
-        Me.ValueG = sixth
+        Me.OpenPrice = openPrice
+        Me.HighPrice = highPrice
+        Me.LowPrice = lowPrice
+        Me.ClosePrice = closePrice
+        Me.Amount = amount
+        Me.Volume = volume
     End Sub
 
     ''' <summary>
     ''' Stores all seven values as given, with no clamping.
     ''' </summary>
-    Public Sub New(ByRef time As Date, ByRef first As Single, ByRef second As Single, ByRef third As Single, ByRef fourth As Single, ByRef fifth As Single, ByRef sixth As Single, ByRef seventh As Single)
+    Public Sub New(ByRef time As Date, ByRef barTime As Single, ByRef openPrice As Single, ByRef highPrice As Single, ByRef lowPrice As Single, ByRef closePrice As Single, ByRef amount As Single, ByRef volume As Single)
         Me.Timestamp = time
-        Me.ValueA = first
-        Me.ValueB = second
-        Me.ValueC = third
-        Me.ValueD = fourth
-        Me.ValueE = fifth
-        Me.ValueF = sixth
-        Me.ValueG = seventh
+        Me.BarTime = barTime
+        Me.OpenPrice = openPrice
+        Me.HighPrice = highPrice
+        Me.LowPrice = lowPrice
+        Me.ClosePrice = closePrice
+        Me.Amount = amount
+        Me.Volume = volume
     End Sub
 
     Public Function GetTimestamp() As Date
         Return Me.Timestamp
     End Function
 
-    Public Function GetValueAText() As String
-        Return CStr(Me.ValueA)
+    Public Function GetBarTimeText() As String
+        Return CStr(Me.BarTime)
     End Function
 
-    Public Function GetValueBText() As String
-        Return CStr(Me.ValueB)
+    Public Function GetOpenPriceText() As String
+        Return CStr(Me.OpenPrice)
     End Function
 
-    Public Function GetValueCText() As String
-        Return CStr(Me.ValueC)
+    Public Function GetHighPriceText() As String
+        Return CStr(Me.HighPrice)
     End Function
 
-    Public Function GetValueDText() As String
-        Return CStr(Me.ValueD)
+    Public Function GetLowPriceText() As String
+        Return CStr(Me.LowPrice)
     End Function
 
-    Public Function GetValueEText() As String
-        Return CStr(Me.ValueE)
+    Public Function GetClosePriceText() As String
+        Return CStr(Me.ClosePrice)
     End Function
 
-    Public Function GetValueFText() As String
-        Return CStr(Me.ValueF)
+    Public Function GetAmountText() As String
+        Return CStr(Me.Amount)
     End Function
 
-    Public Function GetValueGText() As String
-        Return CStr(Me.ValueG)
+    Public Function GetVolumeText() As String
+        Return CStr(Me.Volume)
     End Function
 End Class

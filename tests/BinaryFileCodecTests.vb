@@ -65,8 +65,8 @@ Public Class BinaryFileCodecTests
         Assert.Equal(written.StartDate, read.StartDate)
         Assert.Equal(written.EndDate, read.EndDate)
         Assert.Equal(written.ModifiedDate, read.ModifiedDate)
-        Assert.False(read.Attributes.HasBit7)
-        Assert.True(read.Attributes.HasBit6 And read.Attributes.HasBit3)
+        Assert.False(read.Attributes.HasTime)
+        Assert.True(read.Attributes.HasAmount And read.Attributes.HasLow)
     End Sub
 
     <Fact>
