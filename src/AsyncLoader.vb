@@ -7,7 +7,7 @@ Friend NotInheritable Class AsyncLoader
 	Private _state As Integer = -1
 	Public Worker As Threading.Thread
 	Private _history As PriceHistory
-	Private _kind As Placeholder.ChartKind
+	Private _kind As ChartKind
 	Friend _result As Integer = -1 '请求返回值
 	Private _firstOption As Boolean = False
 	Private _secondOption As Boolean = False
@@ -15,7 +15,7 @@ Friend NotInheritable Class AsyncLoader
 
 #Region "Constructors"
 
-	Public Sub New(ByRef history As PriceHistory, kind As Placeholder.ChartKind, firstOption As Boolean, secondOption As Boolean)
+	Public Sub New(ByRef history As PriceHistory, kind As ChartKind, firstOption As Boolean, secondOption As Boolean)
 		_history = history
 		_kind = kind
 		_firstOption = firstOption

@@ -31,7 +31,7 @@ Friend NotInheritable Class ConversionJob
     Private _folderPath As String    'ten duong dan cua tap du lieu
     Friend _itemCount As Integer = 0    'tong so luong du lieu (ma)
     Friend _items As New List(Of PriceHistory)  'chua tat ca item
-    Private _mode As Placeholder.ChartKind = Placeholder.ChartKind.Best
+    Private _mode As ChartKind = ChartKind.Best
     Private _forceUpdate As Boolean = False
     Private _paused As Boolean = False
     Private _completedCount As Integer = 0
@@ -138,11 +138,11 @@ Friend NotInheritable Class ConversionJob
         Me._paused = value
     End Sub
 
-    Public Function GetMode(ByVal unused As Object) As Placeholder.ChartKind
+    Public Function GetMode(ByVal unused As Object) As ChartKind
         Return Me._mode
     End Function
 
-    Public Sub SetMode(ByVal unused As Object, ByVal value As Placeholder.ChartKind)
+    Public Sub SetMode(ByVal unused As Object, ByVal value As ChartKind)
         ' Loaders read _mode each time one is launched, so a change mid-run would mix modes. It is
         ' refused while a background run is active.
         If Me._isRunning Then Throw New Exception(StringResources.LookupString(1014493060))
@@ -581,7 +581,7 @@ Friend NotInheritable Class ConversionJob
                     ' Best mode refreshes every item. Other modes skip items that IsCurrent
                     ' reports as up to date, unless the form's ForceUpdate is set. Refresh itself
                     ' receives this object's own _forceUpdate, which is a separate flag.
-                    If Me._mode = Placeholder.ChartKind.Best OrElse Not Me.GetItem(i).IsCurrent() OrElse My.Forms.MainForm.Config.ForceUpdate Then
+                    If Me._mode = ChartKind.Best OrElse Not Me.GetItem(i).IsCurrent() OrElse My.Forms.MainForm.Config.ForceUpdate Then
                         processed = CInt(Me.GetItem(i).Refresh(Me._mode, Me._forceUpdate, Me._paused))
                         My.Forms.MainForm.AppendLog(Me.GetItem(i).Name + StringResources.LookupString(1014492795) + Me.GetItem(i).Symbol + StringResources.LookupString(1014492677) + CStr(processed) + StringResources.LookupString(1014495500))
                         Me.GetItem(i).Save(True, String.Empty)

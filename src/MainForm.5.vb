@@ -424,7 +424,7 @@ L0:
                 FileHelper.CreateIndex(folderPath, My.Forms.NewFolderForm.TypeComboBox.Text, My.Forms.NewFolderForm.OptionCheckBox.Checked)
                 If My.Forms.NewFolderForm.TypeComboBox.Text = StringResources.LookupString(1014485036) Then
                     ' GetCount() - 1 is the job added just above.
-                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(0, Placeholder.ChartKind.Stock)
+                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(0, ChartKind.Stock)
                     If My.Forms.NewFolderForm.OptionCheckBox.Checked Then
                         newNode.ImageIndex = CInt(Icons.StandardActive)
                         newNode.SelectedImageIndex = CInt(Icons.StandardActive)
@@ -434,13 +434,13 @@ L0:
                     End If
 
                 ElseIf My.Forms.NewFolderForm.TypeComboBox.Text = StringResources.LookupString(1014468323) Then
-                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(1, Placeholder.ChartKind.Index)
+                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(1, ChartKind.Index)
                 ElseIf My.Forms.NewFolderForm.TypeComboBox.Text = StringResources.LookupString(1014468337) Then
-                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(2, Placeholder.ChartKind.Fund)
+                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(2, ChartKind.Fund)
                 ElseIf My.Forms.NewFolderForm.TypeComboBox.Text = StringResources.LookupString(1014467436) Then
-                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(3, Placeholder.ChartKind.Currency)
+                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(3, ChartKind.Currency)
                 ElseIf My.Forms.NewFolderForm.TypeComboBox.Text = Config.CustomTypeName Then
-                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(4, Placeholder.ChartKind.Custom)
+                    _cacheStore.GetItemAt(_cacheStore.GetCount() - 1).SetMode(4, ChartKind.Custom)
                     If My.Forms.NewFolderForm.OptionCheckBox.Checked Then
                         newNode.ImageIndex = CInt(Icons.CustomActive)
                         newNode.SelectedImageIndex = CInt(Icons.CustomActive)
@@ -527,16 +527,16 @@ Abbruch:
         _cacheStore.Add(job)
         Select Case typeName
             Case StringResources.LookupString(1014485036)
-                job.SetMode(0, Placeholder.ChartKind.Stock)
+                job.SetMode(0, ChartKind.Stock)
                 newNode.ImageIndex = If(flag, CInt(Icons.StandardActive), CInt(Icons.StandardInactive))
             Case StringResources.LookupString(1014468323)
-                job.SetMode(1, Placeholder.ChartKind.Index)
+                job.SetMode(1, ChartKind.Index)
             Case StringResources.LookupString(1014468337)
-                job.SetMode(2, Placeholder.ChartKind.Fund)
+                job.SetMode(2, ChartKind.Fund)
             Case StringResources.LookupString(1014467436)
-                job.SetMode(3, Placeholder.ChartKind.Currency)
+                job.SetMode(3, ChartKind.Currency)
             Case Config.CustomTypeName
-                job.SetMode(4, Placeholder.ChartKind.Custom)
+                job.SetMode(4, ChartKind.Custom)
                 newNode.ImageIndex = If(flag, CInt(Icons.CustomActive), CInt(Icons.CustomInactive))
         End Select
         newNode.SelectedImageIndex = newNode.ImageIndex

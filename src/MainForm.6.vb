@@ -29,20 +29,20 @@ Partial Friend NotInheritable Class MainForm
             ' none match, scanResult stays 0 and is still logged and saved.
             If InStr(e.Parent.Tag, StringResources.LookupString(1014485036), CompareMethod.Binary) > 1 Then
                 _cacheStore.GetItemAt(idxTab).SetPaused(My.Forms.OptionsDialog.OptionCheckBox.Checked)
-                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Trend, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(ChartKind.Trend, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             ElseIf InStr(e.Parent.Tag, StringResources.LookupString(1014468323), CompareMethod.Binary) > 1 Then
-                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.MoneyFlow, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(ChartKind.MoneyFlow, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             ElseIf InStr(e.Parent.Tag, StringResources.LookupString(1014468337), CompareMethod.Binary) > 1 Then
                 ' Only this kind ignores the option checkbox, skips SetPaused and sorts the bars
                 ' after refreshing.
-                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Macd, active, False)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(ChartKind.Macd, active, False)
                 _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).SortBars(True)
             ElseIf InStr(e.Parent.Tag, StringResources.LookupString(1014467436), CompareMethod.Binary) > 1 Then
                 _cacheStore.GetItemAt(idxTab).SetPaused(My.Forms.OptionsDialog.OptionCheckBox.Checked)
-                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Volume, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(ChartKind.Volume, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             ElseIf InStr(e.Parent.Tag, Config.CurrentKey, CompareMethod.Binary) > 1 Then
                 _cacheStore.GetItemAt(idxTab).SetPaused(My.Forms.OptionsDialog.OptionCheckBox.Checked)
-                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(Placeholder.ChartKind.Price, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
+                scanResult = _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Refresh(ChartKind.Price, active, My.Forms.OptionsDialog.OptionCheckBox.Checked)
             End If
 
             Display.Items.Sort()

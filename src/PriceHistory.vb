@@ -28,7 +28,7 @@ Friend NotInheritable Class PriceHistory
     ''' -1 means the index position has not been found yet.
     ''' </summary>
     Private listPosition As Integer = -1
-    Friend Frequency As Placeholder.ChartKind = Placeholder.ChartKind.Fetcher
+    Friend Frequency As ChartKind = ChartKind.Fetcher
     Private byProperties As Boolean = False
     Private addedCount As Long = 0
     Friend OpenScale As Single
@@ -712,7 +712,7 @@ Friend NotInheritable Class PriceHistory
         Throw New Exception(StringResources.LookupString(1014496913) & Name & StringResources.LookupString(1014496873))
     End Function
 
-    Friend Function Refresh(ByVal sourceKind As Placeholder.ChartKind, ByVal adjusted As Boolean, ByVal fromLast As Boolean) As Long
+    Friend Function Refresh(ByVal sourceKind As ChartKind, ByVal adjusted As Boolean, ByVal fromLast As Boolean) As Long
         ' Parsing and formatting during the download use the application culture. The Finally
         ' block sets the thread to the user's culture (Config.Culture), not to the culture that was
         ' active before the call.
@@ -757,7 +757,7 @@ Friend NotInheritable Class PriceHistory
                     End If
                     newBars = Nothing
                     Select Case sourceKind
-                        Case Placeholder.ChartKind.Downloader
+                        Case ChartKind.Downloader
                             Dim downloader As New QuoteDownloader()
                             ' When fromLast is set and startDate is the day before today, nothing
                             ' is downloaded while the session clock reads under 20 hours.
@@ -793,9 +793,9 @@ Friend NotInheritable Class PriceHistory
                         ' A Visual Basic Case never falls through. Manual and Imported therefore
                         ' download nothing, newBars stays Nothing, and the result comes from the
                         ' trailing startDate check.
-                        Case Placeholder.ChartKind.Manual
-                        Case Placeholder.ChartKind.Imported
-                        Case Placeholder.ChartKind.Fetcher
+                        Case ChartKind.Manual
+                        Case ChartKind.Imported
+                        Case ChartKind.Fetcher
                             Dim fetcher As New QuoteFetcher()
                             If fromLast AndAlso startDate.AddDays(1) = Date.Today AndAlso My.Forms.MainForm._license.TimeOfDay.TotalHours < 20 Then
                                 newBars = Nothing
