@@ -2,7 +2,7 @@ Imports System.IO
 
 ''' <summary>
 ''' File, folder and tree-node helpers that the forms call. The data directory and the separator
-''' are the ones OnNewItemClick uses (ids 1014467512 and 1014484744). A data directory keeps an
+''' are the ones OnCreatePortfolioClick uses (ids 1014467512 and 1014484744). A data directory keeps an
 ''' index file that lists every data folder entered with its type name and flag, one line each,
 ''' the three fields separated by tabs; LoadData rebuilds the tree from it.
 ''' </summary>

@@ -226,7 +226,7 @@ Partial Friend NotInheritable Class MainForm
             Throw New Exception(StringResources.LookupString(1014466795), ex)
         End Try
     End Sub
-    Private Sub OnRefreshClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemEight.Click, ToolButtonSeven.Click, MenuItem16.Click
+    Private Sub OnExportAllClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemEight.Click, ToolButtonSeven.Click, MenuItem16.Click
         CancelRequested = False
         ToolButtonSix.Enabled = True
         SplitButton01.Enabled = False
@@ -247,7 +247,7 @@ Partial Friend NotInheritable Class MainForm
             childNodes = rootNodes(rootIdx).Nodes
             For childIdx = 0 To childNodes.Count - 1
                 ' Children whose Tag contains the marker, or equals the other value, are skipped.
-                ' OnSaveNodeClick uses the same test.
+                ' OnExportSelectedClick uses the same test.
                 If InStr(childNodes(childIdx).Tag, StringResources.LookupString(1014468372)) = 0 And childNodes(childIdx).Tag <> StringResources.LookupString(1014468383) Then
                     node = childNodes(childIdx)
                     history = _cacheStore.GetItemAt(rootIdx).GetItem(childIdx)
@@ -273,7 +273,7 @@ Partial Friend NotInheritable Class MainForm
         ToolButtonSix.Enabled = False
         EnableControls() ' Tasks beendet
     End Sub
-    Private Sub OnSaveNodeClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNine.Click, MenuItem15.Click ' Einzelne Datei aktualisieren
+    Private Sub OnExportSelectedClick(ByVal sender As Object, ByVal e As EventArgs) Handles MenuItemNine.Click, MenuItem15.Click ' Einzelne Datei aktualisieren
         If InStr(NavigationTree.SelectedNode.Tag, StringResources.LookupString(1014468372)) = 0 And NavigationTree.SelectedNode.Tag <> StringResources.LookupString(1014468383) Then
             Dim entryName As String
             Dim history As PriceHistory
@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class MainForm
 L0:
         Return False
     End Function
-    Private Sub OnNewItemClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonOne.Click, MenuItem14.Click, MenuItemTwelve.Click, OpenItem.Click
+    Private Sub OnCreatePortfolioClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonOne.Click, MenuItem14.Click, MenuItemTwelve.Click, OpenItem.Click
         ' file neu anlegen (verzeichnis)
         Dim folderPath As String = String.Empty
         Dim prefix As String
@@ -476,7 +476,7 @@ Abbruch:
             Me.Cursor = Cursors.Default
         End If
     End Sub
-    Private Sub OnLoadCompleted(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonTwo.Click, MenuItemFour.Click, MenuItemThirteen.Click, PrintItem.Click
+    Private Sub OnAddPortfolioClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonTwo.Click, MenuItemFour.Click, MenuItemThirteen.Click, PrintItem.Click
         Dim unused As Boolean = False
         AddFolder()
 
@@ -509,7 +509,7 @@ Abbruch:
     End Sub
 
     ''' <summary>
-    ''' Builds a folder node and its job the way OnNewItemClick does, then adds one child node per
+    ''' Builds a folder node and its job the way OnCreatePortfolioClick does, then adds one child node per
     ''' history the job loaded from the folder's files.
     ''' </summary>
     Private Function AddFolderNode(ByVal folderPath As String, ByVal typeName As String, ByVal flag As Boolean) As TreeNode
@@ -519,7 +519,7 @@ Abbruch:
         Else
             newNode.Text = folderPath
         End If
-        ' As in OnNewItemClick, the index field is GetCount() taken before the Add below.
+        ' As in OnCreatePortfolioClick, the index field is GetCount() taken before the Add below.
         newNode.Tag = StringResources.LookupString(1014468410) & typeName & StringResources.LookupString(1014484171) & _cacheStore.GetCount() & StringResources.LookupString(1014484171) & flag
         newNode.ToolTipText = MessageText.TypeCaption() & typeName & StringResources.LookupString(1014484596) & MessageText.ChartCaption() & FileHelper.FormatFlagText(flag) & StringResources.LookupString(1014484596) & MessageText.PathCaption() & folderPath
         ' ConversionJob can load the item files only when both of them exist.
@@ -540,7 +540,7 @@ Abbruch:
                 newNode.ImageIndex = If(flag, CInt(Icons.CustomActive), CInt(Icons.CustomInactive))
         End Select
         newNode.SelectedImageIndex = newNode.ImageIndex
-        ' Child i is item i of the job: OnRefreshClick and ConversionJob.Run pair them by position.
+        ' Child i is item i of the job: OnExportAllClick and ConversionJob.Run pair them by position.
         For i As Integer = 0 To job.GetItemCount() - 1
             Dim child As New TreeNode(job.GetItem(i).Name)
             ShowNodeHistory(job.GetItem(i), child)
@@ -552,7 +552,7 @@ Abbruch:
 
     ''' <summary>
     ''' Returns the view token when the selected tree node is a security, that is a child of a folder
-    ''' node whose Tag carries neither of the markers that OnRefreshClick and LoadNodeByIndex skip.
+    ''' node whose Tag carries neither of the markers that OnExportAllClick and LoadNodeByIndex skip.
     ''' Any other selection, or none, gives an empty string.
     ''' </summary>
     Friend Function GetViewMode() As String

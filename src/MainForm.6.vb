@@ -79,7 +79,7 @@ Partial Friend NotInheritable Class MainForm
             RefreshNodeView(node)
         End If
     End Sub
-    Private Sub RefreshButtonClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolButtonSix.Click
+    Private Sub OnStopClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolButtonSix.Click
 
         ToolButtonSix.Enabled = False
         AppendLog(StringResources.LookupString(1014465645))
@@ -228,7 +228,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub OnMenuDropDownClosed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs) Handles ContextMenu.Closed
+    Private Sub OnTreeContextMenuClosed(ByVal sender As Object, ByVal e As ToolStripDropDownClosedEventArgs) Handles ContextMenu.Closed
         ' The item is addressed by position, so reordering the context menu changes which item
         ' this re-enables.
         ContextMenu.Items(7).Enabled = True
@@ -455,7 +455,7 @@ Partial Friend NotInheritable Class MainForm
         End If
 
     End Sub
-    Private Sub CopyItemsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button02.Click
+    Private Sub OnCopyLogClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button02.Click
 
         'Copy all the Step information to ClipBoard
         If ItemList.Items.Count > 0 Then
@@ -477,7 +477,7 @@ Partial Friend NotInheritable Class MainForm
         End If
 
     End Sub
-    Private Sub ClearItemsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button03.Click
+    Private Sub OnClearLogClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button03.Click
 
         'Clean all the status items
         ItemList.Items.Clear()
@@ -572,7 +572,7 @@ Partial Friend NotInheritable Class MainForm
         linearBrush.Dispose()
 
     End Sub
-    Private Sub HandlePaintEvent(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SubTabPage.Paint
+    Private Sub OnSecurityInfoTabPaint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles SubTabPage.Paint
 
     End Sub
     Private Sub PaintHeaderBar(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles HeaderLabel.Paint

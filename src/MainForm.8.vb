@@ -155,7 +155,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnLaunchClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
+    Private Sub MainForm_Shown(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Shown
         ' The splash is hidden first so it does not stay up behind the modal welcome dialog.
         My.Forms.SplashForm.Hide()
         If HasChanges Then
@@ -170,7 +170,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnConfirmClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogItem.Click
+    Private Sub OnShowWelcomeClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogItem.Click
         Dim welcome As New WelcomeForm
         welcome.ShowDialog()
         If welcome._closeRequested Then
@@ -260,7 +260,7 @@ Partial Friend Class MainForm
         Return True
     End Function
 
-    Private Sub OnHelpClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitButton02.ButtonClick, MenuItem13.Click, ToolsItem.Click
+    Private Sub OnHelpCenterClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitButton02.ButtonClick, MenuItem13.Click, ToolsItem.Click
         Try
             Process.Start(StringResources.LookupString(1014487244))
         Catch ex As Exception
@@ -273,7 +273,7 @@ Partial Friend Class MainForm
         PageBrowser.Navigate(path & StringResources.LookupString(1014485711) & Config.ServerAddress & StringResources.LookupString(1014465196) & cipher.Encrypt(Config.UserKey) & StringResources.LookupString(1014465208) & name & StringResources.LookupString(1014465095) & QIDS)
     End Sub
 
-    Private Sub OnRefreshClick2(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NavigationTree.AfterSelect, MainTabs.SelectedIndexChanged
+    Private Sub OnSelectionOrTabChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NavigationTree.AfterSelect, MainTabs.SelectedIndexChanged
         ' AndAlso binds tighter than OrElse, so this runs on tab 0 always, or on tab 1 only when
         ' the grid is empty.
         If MainTabs.SelectedIndex = 0 OrElse MainTabs.SelectedIndex = 1 AndAlso DataGrid.RowCount = 0 Then
@@ -299,7 +299,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnDrawHeaderPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles DetailLabel.Paint, InfoLabel.Paint
+    Private Sub OnAxisLabelPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles DetailLabel.Paint, InfoLabel.Paint
 
         Dim rect As Rectangle
         Dim label As System.Windows.Forms.Control
@@ -338,7 +338,7 @@ Partial Friend Class MainForm
     ''' <summary>
     ''' Undoes the full-page browser layout set in OnBrowserNavigated.
     ''' </summary>
-    Private Sub OnShowBrowserView(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button04.Click
+    Private Sub OnCloseAdClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button04.Click
         MainTabs.Visible = True
         PageBrowser.Visible = False
         Button04.Visible = False
@@ -367,7 +367,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnLoadDeferred(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolTextBox.Enter
+    Private Sub OnSearchBoxEnter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolTextBox.Enter
         ' Queued with BeginInvoke so SelectAll runs after the current event has been handled,
         ' rather than inside it.
         Me.BeginInvoke(New Action(Sub() ToolTextBox.SelectAll()))
@@ -424,7 +424,7 @@ Partial Friend Class MainForm
         End Try
     End Sub
 
-    Private Sub OnHomeClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button05.Click
+    Private Sub OnCloseBasicChartAdClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button05.Click
         WebBrowser03.Navigate(StringResources.LookupString(1014480201))
         Panel01.Visible = False
     End Sub

@@ -1,7 +1,7 @@
 Friend Class NewFolderForm
 
     ''' <summary>
-    ''' The folder kinds are the ones OnNewItemClick compares, the custom kind named by Config. The
+    ''' The folder kinds are the ones OnCreatePortfolioClick compares, the custom kind named by Config. The
     ''' list is filled once, so the kind chosen last stays selected.
     ''' </summary>
     Private Sub NewFolderForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles MyBase.Load

@@ -4,7 +4,7 @@ Public Class DataFolderTests
 
     Private Shared ReadOnly Separator As String = StringResources.LookupString(1014484744)
 
-    ' OnNewItemClick makes a folder and has CreateIndex give it its files; AddFolderNode then
+    ' OnCreatePortfolioClick makes a folder and has CreateIndex give it its files; AddFolderNode then
     ' loads it with ConversionJob, and LoadData finds it again through the folder index. The
     ' folder is where ConversionJob's constructor looks once it has added the separator.
     <Fact>

@@ -64,7 +64,7 @@ Friend Module MainWindow
 
     ''' <summary>
     ''' The main form as MainForm_Load leaves it when the licence check passes. Unless firstRun,
-    ''' the file named by Title holds the data-server choice, so the welcome dialog (OnLaunchClick,
+    ''' the file named by Title holds the data-server choice, so the welcome dialog (MainForm_Shown,
     ''' on Shown) does not come, and the form is shown; a first run leaves Show to the test.
     ''' StartBoxes keeps what the start's message boxes said.
     ''' </summary>
