@@ -41,7 +41,7 @@ Friend NotInheritable Class DisclaimerForm
         lblReadCarefully.Font = New Font(Me.Font, FontStyle.Bold)
         btnDisclaimerCancel.Text = MessageText.Trans_001()
 
-        If My.Forms.MainForm.CheckItem.Text = "TWSE" Then
+        If My.Forms.MainForm.dataServerHeaderItem.Text = "TWSE" Then
             lblServerNameDisclaimer.Text = MessageText.Trans_032()
             lblDisclaimer_title.Text = MessageText.Trans_033()
             cbAgreeDisclaimer.Text = MessageText.Trans_013() + MessageText.Trans_033() + "."
@@ -67,7 +67,7 @@ Friend NotInheritable Class DisclaimerForm
                 Me.Close()
             End Try
 
-        ElseIf My.Forms.MainForm.CheckItem.Text = dummy.SecondMarketName Then
+        ElseIf My.Forms.MainForm.dataServerHeaderItem.Text = dummy.SecondMarketName Then
             lblServerNameDisclaimer.Text = MessageText.Trans_027()
             lblDisclaimer_title.Text = MessageText.Trans_031()
             cbAgreeDisclaimer.Text = MessageText.Trans_013() + MessageText.Trans_031() + "."
@@ -110,9 +110,9 @@ Friend NotInheritable Class DisclaimerForm
     ''' nothing is stored but the result is still OK.
     ''' </summary>
     Private Sub btnDisclaimerOK_Click(sender As Object, e As EventArgs) Handles btnDisclaimerOK.Click
-        If My.Forms.MainForm.CheckItem.Text = "TWSE" Then
+        If My.Forms.MainForm.dataServerHeaderItem.Text = "TWSE" Then
             dummy.DisclaimerClickedDateTime = Now.ToString("yyyy-MM-dd HH:mm:ss")
-        ElseIf My.Forms.MainForm.CheckItem.Text = dummy.SecondMarketName Then
+        ElseIf My.Forms.MainForm.dataServerHeaderItem.Text = dummy.SecondMarketName Then
             dummy.SecondDisclaimerClickedDateTime = DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss")
         End If
         Me.DialogResult = Windows.Forms.DialogResult.OK

@@ -96,15 +96,11 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents MenuItem15 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuItem16 As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents Button04 As System.Windows.Forms.Button
-    Friend WithEvents PageBrowser As System.Windows.Forms.WebBrowser
     Friend WithEvents Label55 As System.Windows.Forms.Label
-    Friend WithEvents DetailLabel As System.Windows.Forms.Label
-    Friend WithEvents InfoLabel As System.Windows.Forms.Label
     Friend WithEvents Panel01 As System.Windows.Forms.Panel
     Friend WithEvents Label56 As System.Windows.Forms.Label
     Friend WithEvents Button06 As System.Windows.Forms.Button
     Friend WithEvents WebBrowser03 As System.Windows.Forms.WebBrowser
-    Friend WithEvents ContentPanel As System.Windows.Forms.Panel
     Friend WithEvents GridColumn01 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents GridColumn02 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents GridColumn03 As System.Windows.Forms.DataGridViewTextBoxColumn
@@ -134,12 +130,9 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents FooterColumn18 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents FooterColumn19 As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents FooterColumn20 As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents SettingsTabs As System.Windows.Forms.TabControl
-    Friend WithEvents SettingsTab As System.Windows.Forms.TabPage
     Friend WithEvents NameColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents ValueColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents TypeColumn As System.Windows.Forms.DataGridViewTextBoxColumn
-    Friend WithEvents DateColumn As System.Windows.Forms.DataGridViewTextBoxColumn
     Friend WithEvents TabPage06 As System.Windows.Forms.TabPage
     Friend WithEvents WebBrowser02 As System.Windows.Forms.WebBrowser
     Friend WithEvents ToolButtonSeven As System.Windows.Forms.ToolStripButton
@@ -151,43 +144,13 @@ Partial Friend NotInheritable Class MainForm
     Friend WithEvents HomeLabel As System.Windows.Forms.ToolStripLabel
     Friend WithEvents PictureBox05 As System.Windows.Forms.PictureBox
     Friend WithEvents MainMenu As System.Windows.Forms.MenuStrip
-    Friend WithEvents FileMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents EditMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents OpenItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents SaveItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ExitItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents AboutItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CopyItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PasteItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CutItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents UndoItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents FindItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ReplaceItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents CheckItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PreviewItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents PrintSetupItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ViewMenu As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RefreshItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents SelectAllItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OptionsItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ZoomItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ToolsItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents RecentItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents LanguageItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents ThemeItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents WindowItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents LogItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents TabItem As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents HelpTopicItem As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents StatusBar As System.Windows.Forms.StatusStrip
     Friend WithEvents StatusText As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ProgressStatus As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents SizeStatus As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents PositionStatus As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ModeStatus As System.Windows.Forms.ToolStripStatusLabel
-    Friend WithEvents EncodingStatus As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents ClockStatus As System.Windows.Forms.ToolStripStatusLabel
     Friend WithEvents IconImages As System.Windows.Forms.ImageList
 End Class

@@ -115,11 +115,11 @@ Partial Friend NotInheritable Class MainForm
         Me.SubTabs = New System.Windows.Forms.TabControl()
         Me.SubTabPage = New System.Windows.Forms.TabPage()
         Me.Button04 = New System.Windows.Forms.Button()
-        Me.PageBrowser = New System.Windows.Forms.WebBrowser()
+        Me.adWebBrowser = New System.Windows.Forms.WebBrowser()
         Me.Label55 = New System.Windows.Forms.Label()
         Me.PictureBox01 = New System.Windows.Forms.PictureBox()
-        Me.DetailLabel = New System.Windows.Forms.Label()
-        Me.InfoLabel = New System.Windows.Forms.Label()
+        Me.yAxisLabel = New System.Windows.Forms.Label()
+        Me.xAxisLabel = New System.Windows.Forms.Label()
         Me.Label54 = New System.Windows.Forms.Label()
         Me.Label53 = New System.Windows.Forms.Label()
         Me.MainTabs = New System.Windows.Forms.TabControl()
@@ -128,7 +128,7 @@ Partial Friend NotInheritable Class MainForm
         Me.Label56 = New System.Windows.Forms.Label()
         Me.Button06 = New System.Windows.Forms.Button()
         Me.WebBrowser03 = New System.Windows.Forms.WebBrowser()
-        Me.ContentPanel = New System.Windows.Forms.Panel()
+        Me.showMarkersPanel = New System.Windows.Forms.Panel()
         Me.Label50 = New System.Windows.Forms.Label()
         Me.Label52 = New System.Windows.Forms.Label()
         Me.CheckBox01 = New System.Windows.Forms.CheckBox()
@@ -183,13 +183,13 @@ Partial Friend NotInheritable Class MainForm
         Me.HeaderLabel = New System.Windows.Forms.Label()
         Me.StatusLabel = New System.Windows.Forms.Label()
         Me.TabPage05 = New System.Windows.Forms.TabPage()
-        Me.SettingsTabs = New System.Windows.Forms.TabControl()
-        Me.SettingsTab = New System.Windows.Forms.TabPage()
+        Me.tabControlFour = New System.Windows.Forms.TabControl()
+        Me.newsAndInfoTabPage = New System.Windows.Forms.TabPage()
         Me.DataGridView01 = New System.Windows.Forms.DataGridView()
         Me.NameColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.ValueColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.TypeColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
-        Me.DateColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
+        Me.newsSymbolColumn = New System.Windows.Forms.DataGridViewTextBoxColumn()
         Me.TabPage06 = New System.Windows.Forms.TabPage()
         Me.WebBrowser02 = New System.Windows.Forms.WebBrowser()
         Me.MainToolStrip = New System.Windows.Forms.ToolStrip()
@@ -248,50 +248,50 @@ Partial Friend NotInheritable Class MainForm
         Me.ItemList = New System.Windows.Forms.ListBox()
         Me.IconList = New System.Windows.Forms.ImageList(Me._components)
         Me.MainMenu = New System.Windows.Forms.MenuStrip()
-        Me.FileMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.EditMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.OpenItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.fileHeaderItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.portfolioArrowItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.newPortfolioItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorOne = New System.Windows.Forms.ToolStripSeparator()
-        Me.PrintItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.SaveItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ExitItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.HelpItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.AboutItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.addPortfolioTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.deletePortfolioTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.securityArrowItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.addSecurityTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.deleteSecurityTopItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorTwo = New System.Windows.Forms.ToolStripSeparator()
-        Me.CopyItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PasteItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.CutItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.UndoItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.exitTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.updateHeaderItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.updateAllTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.updateSelectedTopItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorThree = New System.Windows.Forms.ToolStripSeparator()
-        Me.FindItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ReplaceItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.CheckItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PreviewItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.PrintSetupItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ViewMenu = New System.Windows.Forms.ToolStripMenuItem()
-        Me.RefreshItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.reloadAllTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.reloadSelectedSecurityTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.dataServerHeaderItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.eodServerItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.yahooEodItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.optionsHeaderItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.optionsTopItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorFour = New System.Windows.Forms.ToolStripSeparator()
         Me.SelectAllItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OptionsItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ZoomItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolsItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.RecentItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.helpHeaderItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.helpCenterTopItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.contactUsItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorFive = New System.Windows.Forms.ToolStripSeparator()
-        Me.LanguageItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ThemeItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.privacyPolicyItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.termsOfServiceItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorSix = New System.Windows.Forms.ToolStripSeparator()
-        Me.WindowItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.LogItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.TabItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.appWebsiteItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.showWelcomeItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.userAccountItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.MenuSeparatorSeven = New System.Windows.Forms.ToolStripSeparator()
-        Me.HelpTopicItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.aboutAppItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.StatusBar = New System.Windows.Forms.StatusStrip()
         Me.StatusText = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ProgressStatus = New System.Windows.Forms.ToolStripStatusLabel()
         Me.SizeStatus = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.PositionStatus = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.statusXAxisLabel = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ModeStatus = New System.Windows.Forms.ToolStripStatusLabel()
-        Me.EncodingStatus = New System.Windows.Forms.ToolStripStatusLabel()
+        Me.statusYAxisLabel = New System.Windows.Forms.ToolStripStatusLabel()
         Me.ClockStatus = New System.Windows.Forms.ToolStripStatusLabel()
         Me.IconImages = New System.Windows.Forms.ImageList(Me._components)
         Me.ContextMenu.SuspendLayout()
@@ -319,7 +319,7 @@ Partial Friend NotInheritable Class MainForm
         Me.MainTabs.SuspendLayout()
         Me.SecondTab.SuspendLayout()
         Me.Panel01.SuspendLayout()
-        Me.ContentPanel.SuspendLayout()
+        Me.showMarkersPanel.SuspendLayout()
         CType(Me.PictureBox04, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.PictureBox03, System.ComponentModel.ISupportInitialize).BeginInit()
         CType(Me.ChartView, System.ComponentModel.ISupportInitialize).BeginInit()
@@ -328,8 +328,8 @@ Partial Friend NotInheritable Class MainForm
         Me.FooterTab.SuspendLayout()
         CType(Me.FooterGrid, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabPage05.SuspendLayout()
-        Me.SettingsTabs.SuspendLayout()
-        Me.SettingsTab.SuspendLayout()
+        Me.tabControlFour.SuspendLayout()
+        Me.newsAndInfoTabPage.SuspendLayout()
         CType(Me.DataGridView01, System.ComponentModel.ISupportInitialize).BeginInit()
         Me.TabPage06.SuspendLayout()
         Me.MainToolStrip.SuspendLayout()
@@ -882,11 +882,11 @@ Partial Friend NotInheritable Class MainForm
         '
         Me.SubTabPage.BackColor = System.Drawing.Color.FromArgb(CType(CType(46, Byte), Integer), CType(CType(52, Byte), Integer), CType(CType(54, Byte), Integer))
         Me.SubTabPage.Controls.Add(Me.Button04)
-        Me.SubTabPage.Controls.Add(Me.PageBrowser)
+        Me.SubTabPage.Controls.Add(Me.adWebBrowser)
         Me.SubTabPage.Controls.Add(Me.Label55)
         Me.SubTabPage.Controls.Add(Me.PictureBox01)
-        Me.SubTabPage.Controls.Add(Me.DetailLabel)
-        Me.SubTabPage.Controls.Add(Me.InfoLabel)
+        Me.SubTabPage.Controls.Add(Me.yAxisLabel)
+        Me.SubTabPage.Controls.Add(Me.xAxisLabel)
         Me.SubTabPage.Controls.Add(Me.Label54)
         Me.SubTabPage.Controls.Add(Me.Label53)
         Me.SubTabPage.Controls.Add(Me.MainTabs)
@@ -902,13 +902,13 @@ Partial Friend NotInheritable Class MainForm
         Me.Button04.Name = StringResources.LookupString(1014490653)
         Me.Button04.UseVisualStyleBackColor = True
         '
-        'PageBrowser
+        'adWebBrowser
         '
-        resources.ApplyResources(Me.PageBrowser, StringResources.LookupString(1014490673))
-        Me.PageBrowser.MinimumSize = New System.Drawing.Size(20, 20)
-        Me.PageBrowser.Name = StringResources.LookupString(1014490673)
-        Me.PageBrowser.ScriptErrorsSuppressed = True
-        Me.PageBrowser.ScrollBarsEnabled = False
+        resources.ApplyResources(Me.adWebBrowser, StringResources.LookupString(1014490673))
+        Me.adWebBrowser.MinimumSize = New System.Drawing.Size(20, 20)
+        Me.adWebBrowser.Name = StringResources.LookupString(1014490673)
+        Me.adWebBrowser.ScriptErrorsSuppressed = True
+        Me.adWebBrowser.ScrollBarsEnabled = False
         '
         'Label55
         '
@@ -925,17 +925,17 @@ Partial Friend NotInheritable Class MainForm
         Me.PictureBox01.Name = StringResources.LookupString(1014489557)
         Me.PictureBox01.TabStop = False
         '
-        'DetailLabel
+        'yAxisLabel
         '
-        resources.ApplyResources(Me.DetailLabel, StringResources.LookupString(1014489576))
-        Me.DetailLabel.ForeColor = System.Drawing.Color.Silver
-        Me.DetailLabel.Name = StringResources.LookupString(1014489576)
+        resources.ApplyResources(Me.yAxisLabel, StringResources.LookupString(1014489576))
+        Me.yAxisLabel.ForeColor = System.Drawing.Color.Silver
+        Me.yAxisLabel.Name = StringResources.LookupString(1014489576)
         '
-        'InfoLabel
+        'xAxisLabel
         '
-        resources.ApplyResources(Me.InfoLabel, StringResources.LookupString(1014489591))
-        Me.InfoLabel.ForeColor = System.Drawing.Color.Silver
-        Me.InfoLabel.Name = StringResources.LookupString(1014489591)
+        resources.ApplyResources(Me.xAxisLabel, StringResources.LookupString(1014489591))
+        Me.xAxisLabel.ForeColor = System.Drawing.Color.Silver
+        Me.xAxisLabel.Name = StringResources.LookupString(1014489591)
         '
         'Label54
         '
@@ -968,7 +968,7 @@ Partial Friend NotInheritable Class MainForm
         '
         Me.SecondTab.BackColor = System.Drawing.Color.FromArgb(CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer), CType(CType(242, Byte), Integer))
         Me.SecondTab.Controls.Add(Me.Panel01)
-        Me.SecondTab.Controls.Add(Me.ContentPanel)
+        Me.SecondTab.Controls.Add(Me.showMarkersPanel)
         Me.SecondTab.Controls.Add(Me.Label51)
         Me.SecondTab.Controls.Add(Me.Label04)
         Me.SecondTab.Controls.Add(Me.ActionButtonEight)
@@ -1012,15 +1012,15 @@ Partial Friend NotInheritable Class MainForm
         Me.WebBrowser03.MinimumSize = New System.Drawing.Size(20, 20)
         Me.WebBrowser03.Name = StringResources.LookupString(1014489377)
         '
-        'ContentPanel
+        'showMarkersPanel
         '
-        resources.ApplyResources(Me.ContentPanel, StringResources.LookupString(1014489397))
-        Me.ContentPanel.Controls.Add(Me.Label50)
-        Me.ContentPanel.Controls.Add(Me.Label52)
-        Me.ContentPanel.Controls.Add(Me.CheckBox01)
-        Me.ContentPanel.Controls.Add(Me.PictureBox04)
-        Me.ContentPanel.Controls.Add(Me.PictureBox03)
-        Me.ContentPanel.Name = StringResources.LookupString(1014489397)
+        resources.ApplyResources(Me.showMarkersPanel, StringResources.LookupString(1014489397))
+        Me.showMarkersPanel.Controls.Add(Me.Label50)
+        Me.showMarkersPanel.Controls.Add(Me.Label52)
+        Me.showMarkersPanel.Controls.Add(Me.CheckBox01)
+        Me.showMarkersPanel.Controls.Add(Me.PictureBox04)
+        Me.showMarkersPanel.Controls.Add(Me.PictureBox03)
+        Me.showMarkersPanel.Name = StringResources.LookupString(1014489397)
         '
         'Label50
         '
@@ -1531,23 +1531,23 @@ Partial Friend NotInheritable Class MainForm
         'TabPage05
         '
         Me.TabPage05.BackColor = System.Drawing.Color.FromArgb(CType(CType(46, Byte), Integer), CType(CType(52, Byte), Integer), CType(CType(54, Byte), Integer))
-        Me.TabPage05.Controls.Add(Me.SettingsTabs)
+        Me.TabPage05.Controls.Add(Me.tabControlFour)
         resources.ApplyResources(Me.TabPage05, StringResources.LookupString(1014471822))
         Me.TabPage05.Name = StringResources.LookupString(1014471822)
         '
-        'SettingsTabs
+        'tabControlFour
         '
-        resources.ApplyResources(Me.SettingsTabs, StringResources.LookupString(1014471845))
-        Me.SettingsTabs.Controls.Add(Me.SettingsTab)
-        Me.SettingsTabs.Name = StringResources.LookupString(1014471845)
-        Me.SettingsTabs.SelectedIndex = 0
+        resources.ApplyResources(Me.tabControlFour, StringResources.LookupString(1014471845))
+        Me.tabControlFour.Controls.Add(Me.newsAndInfoTabPage)
+        Me.tabControlFour.Name = StringResources.LookupString(1014471845)
+        Me.tabControlFour.SelectedIndex = 0
         '
-        'SettingsTab
+        'newsAndInfoTabPage
         '
-        Me.SettingsTab.Controls.Add(Me.DataGridView01)
-        resources.ApplyResources(Me.SettingsTab, StringResources.LookupString(1014471863))
-        Me.SettingsTab.Name = StringResources.LookupString(1014471863)
-        Me.SettingsTab.UseVisualStyleBackColor = True
+        Me.newsAndInfoTabPage.Controls.Add(Me.DataGridView01)
+        resources.ApplyResources(Me.newsAndInfoTabPage, StringResources.LookupString(1014471863))
+        Me.newsAndInfoTabPage.Name = StringResources.LookupString(1014471863)
+        Me.newsAndInfoTabPage.UseVisualStyleBackColor = True
         '
         'DataGridView01
         '
@@ -1556,7 +1556,7 @@ Partial Friend NotInheritable Class MainForm
         Me.DataGridView01.AllowUserToResizeRows = False
         Me.DataGridView01.ClipboardCopyMode = System.Windows.Forms.DataGridViewClipboardCopyMode.Disable
         Me.DataGridView01.ColumnHeadersHeightSizeMode = System.Windows.Forms.DataGridViewColumnHeadersHeightSizeMode.AutoSize
-        Me.DataGridView01.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.NameColumn, Me.ValueColumn, Me.TypeColumn, Me.DateColumn})
+        Me.DataGridView01.Columns.AddRange(New System.Windows.Forms.DataGridViewColumn() {Me.NameColumn, Me.ValueColumn, Me.TypeColumn, Me.newsSymbolColumn})
         resources.ApplyResources(Me.DataGridView01, StringResources.LookupString(1014471755))
         Me.DataGridView01.Name = StringResources.LookupString(1014471755)
         Me.DataGridView01.ReadOnly = True
@@ -1584,11 +1584,11 @@ Partial Friend NotInheritable Class MainForm
         Me.TypeColumn.Name = StringResources.LookupString(1014471694)
         Me.TypeColumn.ReadOnly = True
         '
-        'DateColumn
+        'newsSymbolColumn
         '
-        resources.ApplyResources(Me.DateColumn, StringResources.LookupString(1014471709))
-        Me.DateColumn.Name = StringResources.LookupString(1014471709)
-        Me.DateColumn.ReadOnly = True
+        resources.ApplyResources(Me.newsSymbolColumn, StringResources.LookupString(1014471709))
+        Me.newsSymbolColumn.Name = StringResources.LookupString(1014471709)
+        Me.newsSymbolColumn.ReadOnly = True
         '
         'TabPage06
         '
@@ -1924,124 +1924,124 @@ Partial Friend NotInheritable Class MainForm
         '
         resources.ApplyResources(Me.MainMenu, StringResources.LookupString(1014471219))
         Me.MainMenu.GripStyle = System.Windows.Forms.ToolStripGripStyle.Visible
-        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileMenu, Me.PasteItem, Me.CheckItem, Me.ViewMenu, Me.ZoomItem})
+        Me.MainMenu.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.fileHeaderItem, Me.updateHeaderItem, Me.dataServerHeaderItem, Me.optionsHeaderItem, Me.helpHeaderItem})
         Me.MainMenu.Name = StringResources.LookupString(1014471219)
         '
-        'FileMenu
+        'fileHeaderItem
         '
-        Me.FileMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.EditMenu, Me.ExitItem, Me.MenuSeparatorTwo, Me.CopyItem})
-        Me.FileMenu.Name = StringResources.LookupString(1014470081)
-        resources.ApplyResources(Me.FileMenu, StringResources.LookupString(1014470081))
+        Me.fileHeaderItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.portfolioArrowItem, Me.securityArrowItem, Me.MenuSeparatorTwo, Me.exitTopItem})
+        Me.fileHeaderItem.Name = StringResources.LookupString(1014470081)
+        resources.ApplyResources(Me.fileHeaderItem, StringResources.LookupString(1014470081))
         '
-        'EditMenu
+        'portfolioArrowItem
         '
-        Me.EditMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpenItem, Me.MenuSeparatorOne, Me.PrintItem, Me.SaveItem})
-        Me.EditMenu.Name = StringResources.LookupString(1014470107)
-        resources.ApplyResources(Me.EditMenu, StringResources.LookupString(1014470107))
+        Me.portfolioArrowItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.newPortfolioItem, Me.MenuSeparatorOne, Me.addPortfolioTopItem, Me.deletePortfolioTopItem})
+        Me.portfolioArrowItem.Name = StringResources.LookupString(1014470107)
+        resources.ApplyResources(Me.portfolioArrowItem, StringResources.LookupString(1014470107))
         '
-        'OpenItem
+        'newPortfolioItem
         '
-        Me.OpenItem.Name = StringResources.LookupString(1014470137)
-        resources.ApplyResources(Me.OpenItem, StringResources.LookupString(1014470137))
+        Me.newPortfolioItem.Name = StringResources.LookupString(1014470137)
+        resources.ApplyResources(Me.newPortfolioItem, StringResources.LookupString(1014470137))
         '
         'MenuSeparatorOne
         '
         Me.MenuSeparatorOne.Name = StringResources.LookupString(1014470037)
         resources.ApplyResources(Me.MenuSeparatorOne, StringResources.LookupString(1014470037))
         '
-        'PrintItem
+        'addPortfolioTopItem
         '
-        Me.PrintItem.Name = StringResources.LookupString(1014470064)
-        resources.ApplyResources(Me.PrintItem, StringResources.LookupString(1014470064))
+        Me.addPortfolioTopItem.Name = StringResources.LookupString(1014470064)
+        resources.ApplyResources(Me.addPortfolioTopItem, StringResources.LookupString(1014470064))
         '
-        'SaveItem
+        'deletePortfolioTopItem
         '
-        Me.SaveItem.Name = StringResources.LookupString(1014469968)
-        resources.ApplyResources(Me.SaveItem, StringResources.LookupString(1014469968))
+        Me.deletePortfolioTopItem.Name = StringResources.LookupString(1014469968)
+        resources.ApplyResources(Me.deletePortfolioTopItem, StringResources.LookupString(1014469968))
         '
-        'ExitItem
+        'securityArrowItem
         '
-        Me.ExitItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.HelpItem, Me.AboutItem})
-        Me.ExitItem.Name = StringResources.LookupString(1014470003)
-        resources.ApplyResources(Me.ExitItem, StringResources.LookupString(1014470003))
+        Me.securityArrowItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.addSecurityTopItem, Me.deleteSecurityTopItem})
+        Me.securityArrowItem.Name = StringResources.LookupString(1014470003)
+        resources.ApplyResources(Me.securityArrowItem, StringResources.LookupString(1014470003))
         '
-        'HelpItem
+        'addSecurityTopItem
         '
-        Me.HelpItem.Name = StringResources.LookupString(1014469904)
-        resources.ApplyResources(Me.HelpItem, StringResources.LookupString(1014469904))
+        Me.addSecurityTopItem.Name = StringResources.LookupString(1014469904)
+        resources.ApplyResources(Me.addSecurityTopItem, StringResources.LookupString(1014469904))
         '
-        'AboutItem
+        'deleteSecurityTopItem
         '
-        Me.AboutItem.Name = StringResources.LookupString(1014469935)
-        resources.ApplyResources(Me.AboutItem, StringResources.LookupString(1014469935))
+        Me.deleteSecurityTopItem.Name = StringResources.LookupString(1014469935)
+        resources.ApplyResources(Me.deleteSecurityTopItem, StringResources.LookupString(1014469935))
         '
         'MenuSeparatorTwo
         '
         Me.MenuSeparatorTwo.Name = StringResources.LookupString(1014469833)
         resources.ApplyResources(Me.MenuSeparatorTwo, StringResources.LookupString(1014469833))
         '
-        'CopyItem
+        'exitTopItem
         '
-        Me.CopyItem.Name = StringResources.LookupString(1014469860)
-        resources.ApplyResources(Me.CopyItem, StringResources.LookupString(1014469860))
+        Me.exitTopItem.Name = StringResources.LookupString(1014469860)
+        resources.ApplyResources(Me.exitTopItem, StringResources.LookupString(1014469860))
         '
-        'PasteItem
+        'updateHeaderItem
         '
-        Me.PasteItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CutItem, Me.UndoItem, Me.MenuSeparatorThree, Me.FindItem, Me.ReplaceItem})
-        Me.PasteItem.Name = StringResources.LookupString(1014469884)
-        resources.ApplyResources(Me.PasteItem, StringResources.LookupString(1014469884))
+        Me.updateHeaderItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.updateAllTopItem, Me.updateSelectedTopItem, Me.MenuSeparatorThree, Me.reloadAllTopItem, Me.reloadSelectedSecurityTopItem})
+        Me.updateHeaderItem.Name = StringResources.LookupString(1014469884)
+        resources.ApplyResources(Me.updateHeaderItem, StringResources.LookupString(1014469884))
         '
-        'CutItem
+        'updateAllTopItem
         '
-        Me.CutItem.Name = StringResources.LookupString(1014469784)
-        resources.ApplyResources(Me.CutItem, StringResources.LookupString(1014469784))
+        Me.updateAllTopItem.Name = StringResources.LookupString(1014469784)
+        resources.ApplyResources(Me.updateAllTopItem, StringResources.LookupString(1014469784))
         '
-        'UndoItem
+        'updateSelectedTopItem
         '
-        Me.UndoItem.Name = StringResources.LookupString(1014469813)
-        resources.ApplyResources(Me.UndoItem, StringResources.LookupString(1014469813))
+        Me.updateSelectedTopItem.Name = StringResources.LookupString(1014469813)
+        resources.ApplyResources(Me.updateSelectedTopItem, StringResources.LookupString(1014469813))
         '
         'MenuSeparatorThree
         '
         Me.MenuSeparatorThree.Name = StringResources.LookupString(1014469719)
         resources.ApplyResources(Me.MenuSeparatorThree, StringResources.LookupString(1014469719))
         '
-        'FindItem
+        'reloadAllTopItem
         '
-        Me.FindItem.Name = StringResources.LookupString(1014469746)
-        resources.ApplyResources(Me.FindItem, StringResources.LookupString(1014469746))
+        Me.reloadAllTopItem.Name = StringResources.LookupString(1014469746)
+        resources.ApplyResources(Me.reloadAllTopItem, StringResources.LookupString(1014469746))
         '
-        'ReplaceItem
+        'reloadSelectedSecurityTopItem
         '
-        Me.ReplaceItem.Name = StringResources.LookupString(1014469647)
-        resources.ApplyResources(Me.ReplaceItem, StringResources.LookupString(1014469647))
+        Me.reloadSelectedSecurityTopItem.Name = StringResources.LookupString(1014469647)
+        resources.ApplyResources(Me.reloadSelectedSecurityTopItem, StringResources.LookupString(1014469647))
         '
-        'CheckItem
+        'dataServerHeaderItem
         '
-        Me.CheckItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.PreviewItem, Me.PrintSetupItem})
-        Me.CheckItem.Name = StringResources.LookupString(1014469689)
-        resources.ApplyResources(Me.CheckItem, StringResources.LookupString(1014469689))
+        Me.dataServerHeaderItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.eodServerItem, Me.yahooEodItem})
+        Me.dataServerHeaderItem.Name = StringResources.LookupString(1014469689)
+        resources.ApplyResources(Me.dataServerHeaderItem, StringResources.LookupString(1014469689))
         '
-        'PreviewItem
+        'eodServerItem
         '
-        Me.PreviewItem.Name = StringResources.LookupString(1014470617)
-        resources.ApplyResources(Me.PreviewItem, StringResources.LookupString(1014470617))
+        Me.eodServerItem.Name = StringResources.LookupString(1014470617)
+        resources.ApplyResources(Me.eodServerItem, StringResources.LookupString(1014470617))
         '
-        'PrintSetupItem
+        'yahooEodItem
         '
-        Me.PrintSetupItem.Name = StringResources.LookupString(1014470528)
-        resources.ApplyResources(Me.PrintSetupItem, StringResources.LookupString(1014470528))
+        Me.yahooEodItem.Name = StringResources.LookupString(1014470528)
+        resources.ApplyResources(Me.yahooEodItem, StringResources.LookupString(1014470528))
         '
-        'ViewMenu
+        'optionsHeaderItem
         '
-        Me.ViewMenu.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.RefreshItem, Me.MenuSeparatorFour, Me.SelectAllItem, Me.OptionsItem})
-        Me.ViewMenu.Name = StringResources.LookupString(1014470556)
-        resources.ApplyResources(Me.ViewMenu, StringResources.LookupString(1014470556))
+        Me.optionsHeaderItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.optionsTopItem, Me.MenuSeparatorFour, Me.SelectAllItem, Me.OptionsItem})
+        Me.optionsHeaderItem.Name = StringResources.LookupString(1014470556)
+        resources.ApplyResources(Me.optionsHeaderItem, StringResources.LookupString(1014470556))
         '
-        'RefreshItem
+        'optionsTopItem
         '
-        Me.RefreshItem.Name = StringResources.LookupString(1014470585)
-        resources.ApplyResources(Me.RefreshItem, StringResources.LookupString(1014470585))
+        Me.optionsTopItem.Name = StringResources.LookupString(1014470585)
+        resources.ApplyResources(Me.optionsTopItem, StringResources.LookupString(1014470585))
         '
         'MenuSeparatorFour
         '
@@ -2058,71 +2058,71 @@ Partial Friend NotInheritable Class MainForm
         Me.OptionsItem.Name = StringResources.LookupString(1014470411)
         resources.ApplyResources(Me.OptionsItem, StringResources.LookupString(1014470411))
         '
-        'ZoomItem
+        'helpHeaderItem
         '
-        Me.ZoomItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ToolsItem, Me.RecentItem, Me.MenuSeparatorFive, Me.LanguageItem, Me.ThemeItem, Me.MenuSeparatorSix, Me.WindowItem, Me.LogItem, Me.TabItem, Me.MenuSeparatorSeven, Me.HelpTopicItem})
-        Me.ZoomItem.Name = StringResources.LookupString(1014470442)
-        resources.ApplyResources(Me.ZoomItem, StringResources.LookupString(1014470442))
+        Me.helpHeaderItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.helpCenterTopItem, Me.contactUsItem, Me.MenuSeparatorFive, Me.privacyPolicyItem, Me.termsOfServiceItem, Me.MenuSeparatorSix, Me.appWebsiteItem, Me.showWelcomeItem, Me.userAccountItem, Me.MenuSeparatorSeven, Me.aboutAppItem})
+        Me.helpHeaderItem.Name = StringResources.LookupString(1014470442)
+        resources.ApplyResources(Me.helpHeaderItem, StringResources.LookupString(1014470442))
         '
-        'ToolsItem
+        'helpCenterTopItem
         '
-        Me.ToolsItem.Name = StringResources.LookupString(1014470340)
-        resources.ApplyResources(Me.ToolsItem, StringResources.LookupString(1014470340))
+        Me.helpCenterTopItem.Name = StringResources.LookupString(1014470340)
+        resources.ApplyResources(Me.helpCenterTopItem, StringResources.LookupString(1014470340))
         '
-        'RecentItem
+        'contactUsItem
         '
-        Me.RecentItem.Name = StringResources.LookupString(1014470370)
-        resources.ApplyResources(Me.RecentItem, StringResources.LookupString(1014470370))
+        Me.contactUsItem.Name = StringResources.LookupString(1014470370)
+        resources.ApplyResources(Me.contactUsItem, StringResources.LookupString(1014470370))
         '
         'MenuSeparatorFive
         '
         Me.MenuSeparatorFive.Name = StringResources.LookupString(1014470399)
         resources.ApplyResources(Me.MenuSeparatorFive, StringResources.LookupString(1014470399))
         '
-        'LanguageItem
+        'privacyPolicyItem
         '
-        Me.LanguageItem.Name = StringResources.LookupString(1014470298)
-        resources.ApplyResources(Me.LanguageItem, StringResources.LookupString(1014470298))
+        Me.privacyPolicyItem.Name = StringResources.LookupString(1014470298)
+        resources.ApplyResources(Me.privacyPolicyItem, StringResources.LookupString(1014470298))
         '
-        'ThemeItem
+        'termsOfServiceItem
         '
-        Me.ThemeItem.Name = StringResources.LookupString(1014470331)
-        resources.ApplyResources(Me.ThemeItem, StringResources.LookupString(1014470331))
+        Me.termsOfServiceItem.Name = StringResources.LookupString(1014470331)
+        resources.ApplyResources(Me.termsOfServiceItem, StringResources.LookupString(1014470331))
         '
         'MenuSeparatorSix
         '
         Me.MenuSeparatorSix.Name = StringResources.LookupString(1014470237)
         resources.ApplyResources(Me.MenuSeparatorSix, StringResources.LookupString(1014470237))
         '
-        'WindowItem
+        'appWebsiteItem
         '
-        Me.WindowItem.Name = StringResources.LookupString(1014470264)
-        resources.ApplyResources(Me.WindowItem, StringResources.LookupString(1014470264))
+        Me.appWebsiteItem.Name = StringResources.LookupString(1014470264)
+        resources.ApplyResources(Me.appWebsiteItem, StringResources.LookupString(1014470264))
         '
-        'LogItem
+        'showWelcomeItem
         '
-        Me.LogItem.Name = StringResources.LookupString(1014470166)
-        resources.ApplyResources(Me.LogItem, StringResources.LookupString(1014470166))
+        Me.showWelcomeItem.Name = StringResources.LookupString(1014470166)
+        resources.ApplyResources(Me.showWelcomeItem, StringResources.LookupString(1014470166))
         '
-        'TabItem
+        'userAccountItem
         '
-        Me.TabItem.Name = StringResources.LookupString(1014470197)
-        resources.ApplyResources(Me.TabItem, StringResources.LookupString(1014470197))
+        Me.userAccountItem.Name = StringResources.LookupString(1014470197)
+        resources.ApplyResources(Me.userAccountItem, StringResources.LookupString(1014470197))
         '
         'MenuSeparatorSeven
         '
         Me.MenuSeparatorSeven.Name = StringResources.LookupString(1014469076)
         resources.ApplyResources(Me.MenuSeparatorSeven, StringResources.LookupString(1014469076))
         '
-        'HelpTopicItem
+        'aboutAppItem
         '
-        Me.HelpTopicItem.Name = StringResources.LookupString(1014469103)
-        resources.ApplyResources(Me.HelpTopicItem, StringResources.LookupString(1014469103))
+        Me.aboutAppItem.Name = StringResources.LookupString(1014469103)
+        resources.ApplyResources(Me.aboutAppItem, StringResources.LookupString(1014469103))
         '
         'StatusBar
         '
         resources.ApplyResources(Me.StatusBar, StringResources.LookupString(1014469003))
-        Me.StatusBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusText, Me.ProgressStatus, Me.SizeStatus, Me.PositionStatus, Me.ModeStatus, Me.EncodingStatus, Me.ClockStatus})
+        Me.StatusBar.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.StatusText, Me.ProgressStatus, Me.SizeStatus, Me.statusXAxisLabel, Me.ModeStatus, Me.statusYAxisLabel, Me.ClockStatus})
         Me.StatusBar.Name = StringResources.LookupString(1014469003)
         '
         'StatusText
@@ -2147,11 +2147,11 @@ Partial Friend NotInheritable Class MainForm
         Me.SizeStatus.Name = StringResources.LookupString(1014468950)
         resources.ApplyResources(Me.SizeStatus, StringResources.LookupString(1014468950))
         '
-        'PositionStatus
+        'statusXAxisLabel
         '
-        Me.PositionStatus.BackColor = System.Drawing.SystemColors.Control
-        Me.PositionStatus.Name = StringResources.LookupString(1014468978)
-        resources.ApplyResources(Me.PositionStatus, StringResources.LookupString(1014468978))
+        Me.statusXAxisLabel.BackColor = System.Drawing.SystemColors.Control
+        Me.statusXAxisLabel.Name = StringResources.LookupString(1014468978)
+        resources.ApplyResources(Me.statusXAxisLabel, StringResources.LookupString(1014468978))
         '
         'ModeStatus
         '
@@ -2161,11 +2161,11 @@ Partial Friend NotInheritable Class MainForm
         Me.ModeStatus.Name = StringResources.LookupString(1014468871)
         resources.ApplyResources(Me.ModeStatus, StringResources.LookupString(1014468871))
         '
-        'EncodingStatus
+        'statusYAxisLabel
         '
-        Me.EncodingStatus.BackColor = System.Drawing.SystemColors.Control
-        Me.EncodingStatus.Name = StringResources.LookupString(1014468899)
-        resources.ApplyResources(Me.EncodingStatus, StringResources.LookupString(1014468899))
+        Me.statusYAxisLabel.BackColor = System.Drawing.SystemColors.Control
+        Me.statusYAxisLabel.Name = StringResources.LookupString(1014468899)
+        resources.ApplyResources(Me.statusYAxisLabel, StringResources.LookupString(1014468899))
         '
         'ClockStatus
         '
@@ -2239,8 +2239,8 @@ Partial Friend NotInheritable Class MainForm
         Me.SecondTab.PerformLayout()
         Me.Panel01.ResumeLayout(False)
         Me.Panel01.PerformLayout()
-        Me.ContentPanel.ResumeLayout(False)
-        Me.ContentPanel.PerformLayout()
+        Me.showMarkersPanel.ResumeLayout(False)
+        Me.showMarkersPanel.PerformLayout()
         CType(Me.PictureBox04, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.PictureBox03, System.ComponentModel.ISupportInitialize).EndInit()
         CType(Me.ChartView, System.ComponentModel.ISupportInitialize).EndInit()
@@ -2249,8 +2249,8 @@ Partial Friend NotInheritable Class MainForm
         Me.FooterTab.ResumeLayout(False)
         CType(Me.FooterGrid, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabPage05.ResumeLayout(False)
-        Me.SettingsTabs.ResumeLayout(False)
-        Me.SettingsTab.ResumeLayout(False)
+        Me.tabControlFour.ResumeLayout(False)
+        Me.newsAndInfoTabPage.ResumeLayout(False)
         CType(Me.DataGridView01, System.ComponentModel.ISupportInitialize).EndInit()
         Me.TabPage06.ResumeLayout(False)
         Me.MainToolStrip.ResumeLayout(False)

@@ -338,7 +338,7 @@ Partial Friend NotInheritable Class MainForm
 L0:
         Return False
     End Function
-    Private Sub OnCreatePortfolioClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonOne.Click, MenuItem14.Click, MenuItemTwelve.Click, OpenItem.Click
+    Private Sub OnCreatePortfolioClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonOne.Click, MenuItem14.Click, MenuItemTwelve.Click, newPortfolioItem.Click
         ' file neu anlegen (verzeichnis)
         Dim folderPath As String = String.Empty
         Dim prefix As String
@@ -476,7 +476,7 @@ Abbruch:
             Me.Cursor = Cursors.Default
         End If
     End Sub
-    Private Sub OnAddPortfolioClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonTwo.Click, MenuItemFour.Click, MenuItemThirteen.Click, PrintItem.Click
+    Private Sub OnAddPortfolioClick(ByVal sender As Object, ByVal e As EventArgs) Handles ToolButtonTwo.Click, MenuItemFour.Click, MenuItemThirteen.Click, addPortfolioTopItem.Click
         Dim unused As Boolean = False
         AddFolder()
 

@@ -145,7 +145,7 @@ Partial Friend NotInheritable Class MainForm
         EnableControls()
     End Sub
 
-    Private Sub OpenOptionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemNineteen.Click, RefreshItem.Click
+    Private Sub OpenOptionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemNineteen.Click, optionsTopItem.Click
 
         Dim tempNotificationBinary As Boolean
         ' The setting is captured before the dialog opens so that a change can be detected
@@ -205,7 +205,7 @@ Partial Friend NotInheritable Class MainForm
 
     End Sub
 
-    Private Sub ExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyOne.Click, CopyItem.Click
+    Private Sub ExitClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyOne.Click, exitTopItem.Click
         Me.Close()
     End Sub
 
@@ -284,12 +284,12 @@ Partial Friend NotInheritable Class MainForm
         ToolButtonSeven.Enabled = True
         Button02.Enabled = True
         Button03.Enabled = True
-        EditMenu.Enabled = True
-        ExitItem.Enabled = True
-        PasteItem.Enabled = True
-        CheckItem.Enabled = True
-        ViewMenu.Enabled = True
-        LogItem.Enabled = True
+        portfolioArrowItem.Enabled = True
+        securityArrowItem.Enabled = True
+        updateHeaderItem.Enabled = True
+        dataServerHeaderItem.Enabled = True
+        optionsHeaderItem.Enabled = True
+        showWelcomeItem.Enabled = True
         ContextMenu.Enabled = True
         My.Application.DoEvents()
     End Sub
@@ -312,12 +312,12 @@ Partial Friend NotInheritable Class MainForm
         MenuItemNine.Enabled = False
         Button02.Enabled = False
         Button03.Enabled = False
-        EditMenu.Enabled = False
-        ExitItem.Enabled = False
-        PasteItem.Enabled = False
-        CheckItem.Enabled = False
-        ViewMenu.Enabled = False
-        LogItem.Enabled = False
+        portfolioArrowItem.Enabled = False
+        securityArrowItem.Enabled = False
+        updateHeaderItem.Enabled = False
+        dataServerHeaderItem.Enabled = False
+        optionsHeaderItem.Enabled = False
+        showWelcomeItem.Enabled = False
         ContextMenu.Enabled = False
         My.Application.DoEvents()
     End Sub
@@ -636,14 +636,14 @@ Partial Friend NotInheritable Class MainForm
                 Me.Label51.Visible = True
             End If
 
-            Me.ContentPanel.Visible = True
+            Me.showMarkersPanel.Visible = True
 
         Else
             Me.ActionButtonOne.Enabled = True
             Me.ActionButtonSeven.Enabled = True
             Me.Label04.Visible = False
             Me.Label51.Visible = False
-            Me.ContentPanel.Visible = False
+            Me.showMarkersPanel.Visible = False
         End If
 
         ChartView.ChartAreas(StringResources.LookupString(1014489148)).AxisX.LabelStyle.Format = StringResources.LookupString(1014487600)

@@ -129,7 +129,7 @@ Partial Friend Class MainForm
         LoadNodeByIndex(node, 0)
     End Sub
 
-    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyTwo.Click, HelpTopicItem.Click
+    Private Sub OnAboutClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemTwentyTwo.Click, aboutAppItem.Click
         Dim about As New AboutForm
         about.ShowDialog()
         about.Dispose()
@@ -139,16 +139,16 @@ Partial Friend Class MainForm
         MessageBox.Show(MessageText.Version_Info_Text(), Config.ProductTitle, MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
 
-    Private Sub OnLinkClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LanguageItem.Click, ThemeItem.Click, TabItem.Click, PrintSetupItem.Click, WindowItem.Click, HomeLabel.Click
+    Private Sub OnLinkClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles privacyPolicyItem.Click, termsOfServiceItem.Click, userAccountItem.Click, yahooEodItem.Click, appWebsiteItem.Click, HomeLabel.Click
         ' Three menu items open the same help address, and any sender not listed opens the home
         ' address.
-        If sender Is LanguageItem Then
+        If sender Is privacyPolicyItem Then
             Process.Start(Config.HelpAddress)
-        ElseIf sender Is ThemeItem Then
+        ElseIf sender Is termsOfServiceItem Then
             Process.Start(Config.HelpAddress)
-        ElseIf sender Is TabItem Then
+        ElseIf sender Is userAccountItem Then
             Process.Start(Config.HelpAddress)
-        ElseIf sender Is PrintSetupItem Then
+        ElseIf sender Is yahooEodItem Then
             Process.Start(StringResources.LookupString(1014465491))
         Else
             Process.Start(Config.HomeAddress)
@@ -170,7 +170,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnShowWelcomeClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogItem.Click
+    Private Sub OnShowWelcomeClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles showWelcomeItem.Click
         Dim welcome As New WelcomeForm
         welcome.ShowDialog()
         If welcome._closeRequested Then
@@ -179,7 +179,7 @@ Partial Friend Class MainForm
         welcome.Dispose()
     End Sub
 
-    Private Sub OnDataServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PreviewItem.Click
+    Private Sub OnDataServerClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles eodServerItem.Click
         My.Forms.DataServerDialog.ShowDialog()
     End Sub
 
@@ -193,11 +193,11 @@ Partial Friend Class MainForm
         If e.AxisName = AxisName.X Then
             'Update date
             Dim myDate As Date = Date.FromOADate(NewPosition)
-            InfoLabel.Text = myDate.ToShortDateString
-            PositionStatus.Text = myDate.ToShortDateString
+            xAxisLabel.Text = myDate.ToShortDateString
+            statusXAxisLabel.Text = myDate.ToShortDateString
         Else
-            DetailLabel.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
-            EncodingStatus.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
+            yAxisLabel.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
+            statusYAxisLabel.Text = NewPosition.ToString(StringResources.LookupString(1014497059))
         End If
 
     End Sub
@@ -260,7 +260,7 @@ Partial Friend Class MainForm
         Return True
     End Function
 
-    Private Sub OnHelpCenterClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitButton02.ButtonClick, MenuItem13.Click, ToolsItem.Click
+    Private Sub OnHelpCenterClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles SplitButton02.ButtonClick, MenuItem13.Click, helpCenterTopItem.Click
         Try
             Process.Start(StringResources.LookupString(1014487244))
         Catch ex As Exception
@@ -270,7 +270,7 @@ Partial Friend Class MainForm
 
     Private Sub NavigateToHtml(ByVal path As String, ByVal name As String, ByVal QIDS As String)
         Dim cipher As New RijndaelCipher(16)
-        PageBrowser.Navigate(path & StringResources.LookupString(1014485711) & Config.ServerAddress & StringResources.LookupString(1014465196) & cipher.Encrypt(Config.UserKey) & StringResources.LookupString(1014465208) & name & StringResources.LookupString(1014465095) & QIDS)
+        adWebBrowser.Navigate(path & StringResources.LookupString(1014485711) & Config.ServerAddress & StringResources.LookupString(1014465196) & cipher.Encrypt(Config.UserKey) & StringResources.LookupString(1014465208) & name & StringResources.LookupString(1014465095) & QIDS)
     End Sub
 
     Private Sub OnSelectionOrTabChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NavigationTree.AfterSelect, MainTabs.SelectedIndexChanged
@@ -299,7 +299,7 @@ Partial Friend Class MainForm
         End If
     End Sub
 
-    Private Sub OnAxisLabelPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles DetailLabel.Paint, InfoLabel.Paint
+    Private Sub OnAxisLabelPaint(ByVal sender As System.Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles yAxisLabel.Paint, xAxisLabel.Paint
 
         Dim rect As Rectangle
         Dim label As System.Windows.Forms.Control
@@ -340,10 +340,10 @@ Partial Friend Class MainForm
     ''' </summary>
     Private Sub OnCloseAdClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button04.Click
         MainTabs.Visible = True
-        PageBrowser.Visible = False
+        adWebBrowser.Visible = False
         Button04.Visible = False
 
-        PageBrowser.ScrollBarsEnabled = False
+        adWebBrowser.ScrollBarsEnabled = False
         DetailSplitter.Panel2Collapsed = False
     End Sub
 
@@ -373,13 +373,13 @@ Partial Friend Class MainForm
         Me.BeginInvoke(New Action(Sub() ToolTextBox.SelectAll()))
     End Sub
 
-    Private Sub OnBrowserNavigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles PageBrowser.Navigated
+    Private Sub OnBrowserNavigated(ByVal sender As Object, ByVal e As System.Windows.Forms.WebBrowserNavigatedEventArgs) Handles adWebBrowser.Navigated
         ' URLs without the marker switch the window to a full-page browser layout.
         If e.Url.ToString.IndexOf(StringResources.LookupString(1014465125)) = -1 Then
             MainTabs.Visible = False
-            PageBrowser.Dock = DockStyle.Fill
+            adWebBrowser.Dock = DockStyle.Fill
             Button04.Visible = True
-            PageBrowser.ScrollBarsEnabled = True
+            adWebBrowser.ScrollBarsEnabled = True
             DetailSplitter.Panel2Collapsed = True
             ' PendingText must not be Nothing here, or IndexOf throws. The match is by substring,
             ' so a URL already contained in the text is not appended again.
@@ -416,7 +416,7 @@ Partial Friend Class MainForm
         dialog.Dispose()
     End Sub
 
-    Private Sub OnOpenSupportClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click, RecentItem.Click
+    Private Sub OnOpenSupportClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem12.Click, contactUsItem.Click
         Try
             Process.Start(StringResources.LookupString(1014480344) & Config.AccountName & StringResources.LookupString(1014494893) & Config.ProductCode)
         Catch ex As Exception

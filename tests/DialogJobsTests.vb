@@ -38,7 +38,7 @@ Public Class DialogJobsTests
                                                        Press(DialogResult.OK)(d)
                                                    End Sub
                    Assert.Single(Seen(Sub() form.MenuItemNineteen.PerformClick(), Press(DialogResult.OK)))
-                   Dim boxes = Seen(Sub() form.RefreshItem.PerformClick(), choose, Press(DialogResult.No))
+                   Dim boxes = Seen(Sub() form.optionsTopItem.PerformClick(), choose, Press(DialogResult.No))
                    Assert.EndsWith(MessageText.RestartNotice, boxes(1))
                    Assert.False(form.IsLocked)
                    Assert.Single(Seen(Sub() form.MenuItemNineteen.PerformClick(),
@@ -87,7 +87,7 @@ Public Class DialogJobsTests
 
     ' Job 9: on a first run the welcome comes on Shown; its new-portfolio button writes the chosen
     ' server to FooterText and the file named by Title, and the main form then clicks ToolButtonOne
-    ' (its new-folder dialog is answered Cancel). LogItem opens it again: closing it by its Close
+    ' (its new-folder dialog is answered Cancel). showWelcomeItem opens it again: closing it by its Close
     ' button writes the radio choice to the file only, and clicks nothing.
     <Fact>
     Public Sub WelcomeWritesTheServerChoice()
@@ -100,7 +100,7 @@ Public Class DialogJobsTests
                    Assert.StartsWith(MessageText.CommandOneText & "|", boxes(1))
                    Assert.Equal(StringResources.LookupString(1014485036), form.FooterText)
                    Assert.Equal(form.FooterText, File.ReadAllText(form.Title))
-                   boxes = Seen(Sub() form.LogItem.PerformClick(),
+                   boxes = Seen(Sub() form.showWelcomeItem.PerformClick(),
                                 Sub(d)
                                     CType(d, WelcomeForm).KtServerRadio.Checked = True
                                     CType(d, WelcomeForm).CloseButton.PerformClick()
@@ -126,7 +126,7 @@ Public Class DialogJobsTests
                                                        CType(d, DisclaimerForm).cbAgreeDisclaimer.Checked = True
                                                        CType(d, DisclaimerForm).btnDisclaimerOK.PerformClick()
                                                    End Sub
-                   Dim boxes = Seen(Sub() form.PreviewItem.PerformClick(),
+                   Dim boxes = Seen(Sub() form.eodServerItem.PerformClick(),
                                     Later(Sub(d)
                                               Dim s As DataServerDialog = CType(d, DataServerDialog)
                                               pages.Add(s.DailyUpdateTimeValue.Text)
@@ -144,7 +144,7 @@ Public Class DialogJobsTests
                    Assert.StartsWith(MessageText.ExchangeLabel & "|", boxes(3))
                    Assert.Equal("Financial Modeling Prep", File.ReadAllText(form.Title))
                    Assert.Equal("Financial Modeling Prep", form.FooterText)
-                   boxes = Seen(Sub() form.PreviewItem.PerformClick(),
+                   boxes = Seen(Sub() form.eodServerItem.PerformClick(),
                                 Later(Sub(d)
                                           Dim s As DataServerDialog = CType(d, DataServerDialog)
                                           pages.Add(s.DataServerCombo.Text & s.DisclaimerCheck.Checked)
@@ -171,7 +171,7 @@ Public Class DialogJobsTests
                    form.ToolButtonSix.Enabled = True
                    Assert.Contains(MessageText.CloseQuestion, Seen(Sub() form.MenuItemTwentyOne.PerformClick(), Press(DialogResult.No)).Single())
                    Assert.True(form.ToolButtonSix.Enabled)
-                   Seen(Sub() form.CopyItem.PerformClick(), Press(DialogResult.Yes))
+                   Seen(Sub() form.exitTopItem.PerformClick(), Press(DialogResult.Yes))
                    Assert.False(form.ToolButtonSix.Enabled)
                    Assert.True(form.CancelRequested)
                    Assert.False(form.IsDisposed)
