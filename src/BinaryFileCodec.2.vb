@@ -8,38 +8,38 @@ Partial Module BinaryFileCodec
 ''' <param name="objetivo">Conjunto de datos del plano a construir</param>
 ''' <returns>Array de Bytes (byte()) con contenido de secuencias a grabar</returns>
 ''' <remarks>Funcion usada para la creción de codigos y para la creación de carpeta</remarks>
-Friend Function BuildSourceRecord(ByRef objetivo As BinaryRecord) As Byte()
-  ' Builds the 53-byte record at the RecordLayout2 offsets; dates go in MBF form here.
+Friend Function BuildMasterRecord(ByRef objetivo As MasterRecord) As Byte()
+  ' Builds the 53-byte record at the MasterRecordLayout offsets; dates go in MBF form here.
   Dim bTabla(0 To 52) As Byte 'reservar espacio
   Dim lLen As Int16
-  Dim tpl As New RecordLayout2
+  Dim tpl As New MasterRecordLayout
   Dim bGrupo() As Byte
-  bTabla(tpl.KindOffset) = Convert.ToByte(objetivo.Kind) 'registro
+  bTabla(tpl.FileNumberOffset) = Convert.ToByte(objetivo.FileNumber) 'registro
   ' Title must be numeric text; it is stored as two bytes, high byte first.
-  Array.Copy(EncodeInt16Bytes(objetivo.Title), 0, bTabla, tpl.NameOffset, 2)
-  bTabla(tpl.WidthOffset) = Convert.ToByte(objetivo.Width)
-  bTabla(tpl.HeightOffset) = Convert.ToByte(objetivo.Height)
+  Array.Copy(EncodeInt16Bytes(objetivo.Title), 0, bTabla, tpl.TitleOffset, 2)
+  bTabla(tpl.DataRecordLengthOffset) = Convert.ToByte(objetivo.DataRecordLength)
+  bTabla(tpl.ColumnCountOffset) = Convert.ToByte(objetivo.ColumnCount)
   bTabla(tpl.SeventhOffset) = &H0
   bTabla(tpl.EighthOffset) = &H0
   '50 Bytes disponibles TPLEXTRA02    As String * 50 '+50Da 419
-  lLen = tpl.OwnerCursor
-  ' Owner is cut to OwnerCursor characters so Substring never reads past its end; a Nothing Owner
-  ' throws.
-  If objetivo.Owner.Length < lLen Then lLen = CShort(objetivo.Owner.Length)
-  bGrupo = EncodeAsciiBytes(objetivo.Owner.Substring(0, lLen))
-  ' ResizeBytes returns OwnerCursor + 1 bytes padded with zeros, and only OwnerCursor of them are
-  ' copied.
-  Array.Copy(ResizeBytes(bGrupo, tpl.OwnerCursor), 0, bTabla, tpl.OwnerOffset, tpl.OwnerCursor)
+  lLen = tpl.SecurityNameLength
+  ' SecurityName is cut to SecurityNameLength characters so Substring never reads past its end; a
+  ' Nothing SecurityName throws.
+  If objetivo.SecurityName.Length < lLen Then lLen = CShort(objetivo.SecurityName.Length)
+  bGrupo = EncodeAsciiBytes(objetivo.SecurityName.Substring(0, lLen))
+  ' ResizeBytes returns SecurityNameLength + 1 bytes padded with zeros, and only SecurityNameLength
+  ' of them are copied.
+  Array.Copy(ResizeBytes(bGrupo, tpl.SecurityNameLength), 0, bTabla, tpl.SecurityNameOffset, tpl.SecurityNameLength)
   bTabla(tpl.TrailerLength) = &H0 'invisible siempre disponible
   bTabla(tpl.FlagOffset) = Convert.ToByte(If(objetivo.IsStarred, 1, 0))
   Array.Copy(EncodeMbfDate(objetivo.StartDate), 0, bTabla, tpl.StartDateOffset, 4)
   Array.Copy(EncodeMbfDate(objetivo.EndDate), 0, bTabla, tpl.EndDateOffset, 4)
-  ' Marker must convert to a single character with a code below 256.
-  bTabla(tpl.MarkerOffset) = Convert.ToByte(Convert.ToChar(objetivo.Marker)) 'Spesor
+  ' Period must convert to a single character with a code below 256.
+  bTabla(tpl.PeriodOffset) = Convert.ToByte(Convert.ToChar(objetivo.Period)) 'Spesor
   bTabla(tpl.LevelOffset) = Convert.ToByte(objetivo.Level) ' composicion
-  ' No Substring is needed here, because ResizeBytes cuts a longer Label to LabelCursor bytes.
-  bGrupo = EncodeAsciiBytes(objetivo.Label)
-  Array.Copy(ResizeBytes(bGrupo, tpl.LabelCursor), 0, bTabla, tpl.LabelOffset, tpl.LabelCursor)
+  ' No Substring is needed here, because ResizeBytes cuts a longer Symbol to SymbolLength bytes.
+  bGrupo = EncodeAsciiBytes(objetivo.Symbol)
+  Array.Copy(ResizeBytes(bGrupo, tpl.SymbolLength), 0, bTabla, tpl.SymbolOffset, tpl.SymbolLength)
   bTabla(tpl.ReservedH) = &H0 'cola del string composicion
   bTabla(tpl.ReservedI) = &H0 'TPLDESCRIPTION
   bTabla(tpl.ReservedJ) = &H0 'TPLDESCRIPTION
@@ -50,13 +50,13 @@ End Function
 ''' </summary>
 ''' <param name="Componente">Codigo, Filtro, Descripcion del Componente</param>
 ''' <returns>Un array de bytes (byte()) con el contenido a grabar</returns>
-Friend Function BuildLargeRecord(ByRef Componente As TrackRecord) As Byte()
-  ' Builds the 192-byte record at the ProtocolCodes offsets. Number must encode to at least two
+Friend Function BuildTrackRecord(ByRef Componente As TrackRecord) As Byte()
+  ' Builds the 192-byte record at the TrackRecordLayout offsets. Number must encode to at least two
   ' bytes, because exactly two are copied and a shorter array makes Array.Copy throw. bFinal
   ' starts all zero, so the zero-filled blocks below only rewrite zeros unless an earlier write
   ' reached the same range.
   Dim bFinal(0 To 191) As Byte
-  Dim tca As New ProtocolCodes
+  Dim tca As New TrackRecordLayout
   Dim bTablaAux() As Byte
   Dim bBytesTemp() As Byte
   Dim lLen As Short
@@ -81,12 +81,12 @@ Friend Function BuildLargeRecord(ByRef Componente As TrackRecord) As Byte()
   '50TIPOFIGA0001    As String * 50 '+50Dt 207
   'SOLO DESPUES DE ESO SE OPERAN CADENAS
   bTablaAux = EncodeAsciiBytes(Componente.Number) : Array.Copy(bTablaAux, 0, bFinal, tca.Code07, 2)
-  bFinal(tca.Code09) = Convert.ToByte(Componente.Kind) 'bOrden
+  bFinal(tca.Code09) = Convert.ToByte(Componente.FileNumber) 'bOrden
   'bytes 2 a 4 vacios , grupo cadena luego del grupo vacio sección
   ReDim bTablaAux(0 To 2)
   bTablaAux(0) = &H0 : bTablaAux(1) = &H0 : bTablaAux(2) = &H0
   Array.Copy(bTablaAux, 0, bFinal, tca.Code10, tca.Code11)
-  bFinal(tca.Code12) = Convert.ToByte(Componente.Flags) 'modo editor (TIPODESCH01)
+  bFinal(tca.Code12) = Convert.ToByte(Componente.ColumnCount) 'modo editor (TIPODESCH01)
   '00010000 + TIPO_IMG_STO
   bFinal(tca.Code13) = &H7F 'la doc
   ReDim bTablaAux(0 To 0)
@@ -96,7 +96,7 @@ Friend Function BuildLargeRecord(ByRef Componente As TrackRecord) As Byte()
   bFinal(tca.Code16) = Convert.ToByte(If(Componente.IsSelected, 1, 0))
   bFinal(tca.Code17) = &H0 'descriptor, siempre va en 01 porque se extrae del otro archivo
   'longitud de la descripcion
-  bBytesTemp = EncodeAsciiBytes(Componente.Description)
+  bBytesTemp = EncodeAsciiBytes(Componente.Symbol)
   Array.Copy(ResizeBytes(bBytesTemp, tca.Code19), 0, bFinal, tca.Code18, tca.Code19)
   'bytes 8 a 19 vacios : TIPO_ICONO (1), IMAGENNUMERO/TIPO_IMG_STO (1), TIPO_IMG_PGI (1), IMAGENCOMPACTO/TIPO_IMG_CAN (1),TIPOFIGA0002/CLasificacion1 (2),TIPOFIGA0003/CLasificacion2 (2),TPLSPREAD1         As Single '+4Da 783
   ReDim bTablaAux(0 To 6)
@@ -104,20 +104,20 @@ Friend Function BuildLargeRecord(ByRef Componente As TrackRecord) As Byte()
   Array.Copy(bTablaAux, 0, bFinal, tca.Code20, tca.Code21)
   'LongitudClave
   lLen = tca.Code23
-  If Componente.Title.Length < lLen Then lLen = CShort(Componente.Title.Length)
-  bBytesTemp = EncodeAsciiBytes(Componente.Title.Substring(0, lLen))
+  If Componente.SecurityName.Length < lLen Then lLen = CShort(Componente.SecurityName.Length)
+  bBytesTemp = EncodeAsciiBytes(Componente.SecurityName.Substring(0, lLen))
   Array.Copy(ResizeBytes(bBytesTemp, tca.Code23), 0, bFinal, tca.Code22, tca.Code23)
   'Agregar cadena seguida de bytes vacios TIPO_IMG_PGI FORMACODIGO
   ReDim bTablaAux(0 To 11)
   bTablaAux(0) = &H0 : bTablaAux(1) = &H0 : bTablaAux(2) = &H0 : bTablaAux(3) = &H0 : bTablaAux(4) = &H0 : bTablaAux(5) = &H0 : bTablaAux(6) = &H0 : bTablaAux(7) = &H0 : bTablaAux(8) = &H0 : bTablaAux(9) = &H0 : bTablaAux(10) = &H0 : bTablaAux(11) = &H0
   Array.Copy(bTablaAux, 0, bFinal, tca.Code24, tca.Code25)
   'detallecodigo        As Byte   '+1Da 634
-  bFinal(tca.Code38) = Convert.ToByte(Convert.ToChar(Componente.Code))
+  bFinal(tca.Code38) = Convert.ToByte(Convert.ToChar(Componente.Period))
   ReDim bTablaAux(0 To 2)
   bTablaAux(0) = &H0 : bTablaAux(1) = &H0 : bTablaAux(2) = &H0
   Array.Copy(bTablaAux, 0, bFinal, tca.Code30, tca.Code31)
   ' Dates in this record are IEEE singles from EncodeSingleDate, not the MBF form used by
-  ' BuildSourceRecord.
+  ' BuildMasterRecord.
   Array.Copy(EncodeSingleDate(Componente.StartDate), 0, bFinal, tca.Code26, 4)
   'bytes de vacio FIGBYTES2
   ReDim bTablaAux(0 To 2)
@@ -137,8 +137,8 @@ Friend Function BuildLargeRecord(ByRef Componente As TrackRecord) As Byte()
   bTablaAux(0) = &H0 : bTablaAux(1) = &H0 : bTablaAux(2) = &H0 : bTablaAux(3) = &H0
   Array.Copy(bTablaAux, 0, bFinal, tca.Code54, 4)
   'Longitud del codigo TPLLONGITUDCLAVE  As Byte
-  bBytesTemp = EncodeAsciiBytes(Componente.Title)
-  ' Title is written a second time. This copy is cut or padded to Code59 bytes, while the first
+  bBytesTemp = EncodeAsciiBytes(Componente.SecurityName)
+  ' SecurityName is written a second time. This copy is cut or padded to Code59 bytes, while the first
   ' was cut to Code23.
   Array.Copy(ResizeBytes(bBytesTemp, tca.Code59), 0, bFinal, tca.Code58, tca.Code59)
   Return bFinal
@@ -148,35 +148,35 @@ End Function
 ''' </summary>
 ''' <param name="Generico">Conjunto de datos del componente a Procesar</param>
 ''' <returns>Array de bytes con el contenido a grabar</returns>
-Friend Function BuildMediumRecord(ByRef Generico As SettingsRecord) As Byte()
-  ' Builds the 150-byte record at the RecordLayout offsets.
+Friend Function BuildExtendedRecord(ByRef Generico As ExtendedRecord) As Byte()
+  ' Builds the 150-byte record at the ExtendedRecordLayout offsets.
   Dim b(0 To 149) As Byte
-  Dim gen As New RecordLayout
+  Dim gen As New ExtendedRecordLayout
   Dim bTablaAux() As Byte
   b(gen.Slot08) = &H1 'bstAtomico (Valor requerido 100%)
   '10 Bytes en filtro
-  bTablaAux = EncodeAsciiBytes(Generico.Author)
-  ' ResizeBytes cuts or zero-pads Author to AuthorLength bytes, so longer text is dropped without
+  bTablaAux = EncodeAsciiBytes(Generico.Symbol)
+  ' ResizeBytes cuts or zero-pads Symbol to SymbolLength bytes, so longer text is dropped without
   ' error.
-  Array.Copy(ResizeBytes(bTablaAux, gen.AuthorLength), 0, b, gen.AuthorOffset, gen.AuthorLength)
+  Array.Copy(ResizeBytes(bTablaAux, gen.SymbolLength), 0, b, gen.SymbolOffset, gen.SymbolLength)
   '30 Bytes clave
-  bTablaAux = EncodeAsciiBytes(Generico.Body)
-  bTablaAux = ResizeBytes(bTablaAux, gen.TextLength)
-  Array.Copy(bTablaAux, 0, b, gen.TextOffset, gen.TextLength)
+  bTablaAux = EncodeAsciiBytes(Generico.SecurityName)
+  bTablaAux = ResizeBytes(bTablaAux, gen.SecurityNameLength)
+  Array.Copy(bTablaAux, 0, b, gen.SecurityNameOffset, gen.SecurityNameLength)
   b(61) = &H0
   'bytes vacios: 1 Byte asociado a tipoarea:17
-  b(gen.TitleOffset) = Convert.ToByte(Convert.ToChar(Generico.Title))
+  b(gen.PeriodOffset) = Convert.ToByte(Convert.ToChar(Generico.Period))
   ReDim bTablaAux(0 To 1)
   bTablaAux(0) = &H0
   bTablaAux(1) = &H0
   Array.Copy(bTablaAux, 0, b, gen.Slot21, gen.Slot22)
   'bytes 2 asociado a :18
-  b(gen.IdOffset) = Convert.ToByte((Generico.RecordId) And 255)
-  b(gen.Slot24) = Convert.ToByte((Generico.RecordId And 65280) >> 8)
+  b(gen.FileNumberOffset) = Convert.ToByte((Generico.FileNumber) And 255)
+  b(gen.Slot24) = Convert.ToByte((Generico.FileNumber And 65280) >> 8)
   ReDim bTablaAux(0 To 3)
   bTablaAux(0) = &H0 : bTablaAux(1) = &H0 : bTablaAux(2) = &H0 : bTablaAux(3) = &H0
   Array.Copy(bTablaAux, 0, b, gen.Slot25, gen.Slot26) 'bytes vacios
-  b(gen.HeaderOffset) = &H7F 'TPLORDENVISIBLEENCODIGOS debe tener un valor lógico
+  b(gen.ColumnFlagsOffset) = &H7F 'TPLORDENVISIBLEENCODIGOS debe tener un valor lógico
   'BYTES VACIOS: TPLFLUGO,UFD_IMG_STO,UFD_ORIGEN_IMG,UFD_ICONO,TPLOPCIONEXTRA,TPLAPROL1,TPLAPROL2,TPLAPROL3
   ReDim bTablaAux(0 To 7)
   bTablaAux(0) = &H0 : bTablaAux(1) = &H0 : bTablaAux(2) = &H0 : bTablaAux(3) = &H0 : bTablaAux(4) = &H0 : bTablaAux(5) = &H0 : bTablaAux(6) = &H0 : bTablaAux(7) = &H0
@@ -344,7 +344,7 @@ Friend Function GetNextFileNumber(ByVal Carpeta As String)
   If File.Exists(Carpeta & "tpg.dbs") Then
     Dim bContenidoTemporal() As Byte
     bContenidoTemporal = LoadFileBytes(Carpeta & "tpg.dbs")
-    Dim g As New RecordLayout
+    Dim g As New ExtendedRecordLayout
     ' Low byte at Slot05, high byte at Slot06: bytes 2C 01 give 300. Values above 32767 make
     ' Convert.ToInt16 throw OverflowException.
     Return Convert.ToInt16(bContenidoTemporal(g.Slot05) + bContenidoTemporal(g.Slot06) * 256.0)
@@ -352,7 +352,7 @@ Friend Function GetNextFileNumber(ByVal Carpeta As String)
   Dim bContenido() As Byte
   ' If the file cannot be read, LoadFileBytes returns Nothing and the index below throws.
   bContenido = LoadFileBytes(Carpeta & "sto.dbc")
-  Dim plan As New RecordLayout2
+  Dim plan As New MasterRecordLayout
   ' Starts one past the byte at ThirdOffset of sto.dbc and skips every k whose FIG file already
   ' exists. With byte 4 and FIG5tpl.dbc and FIG6tpl.dbc present, the result is 7.
   Dim k As Integer = Convert.ToInt32(bContenido(plan.ThirdOffset) + 1)

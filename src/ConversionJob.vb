@@ -64,19 +64,19 @@ Friend NotInheritable Class ConversionJob
             Me._forceUpdate = forceUpdate
             If load Then
                 Dim headerBytes() As Byte, trackBytes() As Byte
-                Dim codes As ProtocolCodes
+                Dim codes As TrackRecordLayout
                 Dim tracks() As TrackRecord
                 Dim count As Integer
-                Dim sourceLayout As RecordLayout2 = New RecordLayout2
-                codes = New ProtocolCodes
+                Dim sourceLayout As MasterRecordLayout = New MasterRecordLayout
+                codes = New TrackRecordLayout
                 headerBytes = BinaryFileCodec.LoadFileBytes(folderPath + StringResources.LookupString(1014484709))
                 ' The first record-sized block is not counted as a record, so a file five records
                 ' long gives count 4. CInt rounds, so a length that is not a whole multiple is
                 ' rounded to the nearest count.
                 count = CInt(headerBytes.Length / sourceLayout.RecordLength - 1)
-                Dim sources() As BinaryRecord = New BinaryRecord(count - 1) {}
+                Dim sources() As MasterRecord = New MasterRecord(count - 1) {}
                 For i As Integer = 0 To count - 1
-                    sources(i) = New BinaryRecord
+                    sources(i) = New MasterRecord
                     sources(i).ReadRecord(headerBytes, i)
                 Next
                 trackBytes = BinaryFileCodec.LoadFileBytes(folderPath + StringResources.LookupString(1014497031))
@@ -97,15 +97,15 @@ Friend NotInheritable Class ConversionJob
                 ' Items from the optional settings file are appended after the paired ones, so
                 ' their list indices follow the track file's count.
                 If IO.File.Exists(Me._folderPath + StringResources.LookupString(1014497045)) Then
-                    Dim settingsLayout As RecordLayout
-                    Dim settings() As SettingsRecord
+                    Dim settingsLayout As ExtendedRecordLayout
+                    Dim settings() As ExtendedRecord
                     Dim settingsBytes() As Byte
-                    settingsLayout = New RecordLayout
+                    settingsLayout = New ExtendedRecordLayout
                     settingsBytes = BinaryFileCodec.LoadFileBytes(folderPath + StringResources.LookupString(1014497045))
                     count = CInt(settingsBytes.Length / settingsLayout.RecordSize - 1)
-                    settings = New SettingsRecord(count - 1) {}
+                    settings = New ExtendedRecord(count - 1) {}
                     For i As Integer = 0 To count - 1
-                        settings(i) = New SettingsRecord
+                        settings(i) = New ExtendedRecord
                         settings(i).ReadRecord(settingsBytes, i)
                     Next
                     For i As Integer = 0 To count - 1
@@ -318,8 +318,8 @@ Friend NotInheritable Class ConversionJob
 
     Public Function IndexOfSource(ByVal e As String) As Integer
         For i As Integer = 0 To Me._items.Count - 1
-            ' Applies the same substring rule to Symbol.
-            If Me._items(i).Symbol.ToLower.IndexOf(e.ToLower) >= 0 Then
+            ' Applies the same substring rule to SecurityName.
+            If Me._items(i).SecurityName.ToLower.IndexOf(e.ToLower) >= 0 Then
                 Return i
             End If
         Next
@@ -583,10 +583,10 @@ Friend NotInheritable Class ConversionJob
                     ' receives this object's own _forceUpdate, which is a separate flag.
                     If Me._mode = ChartKind.Best OrElse Not Me.GetItem(i).IsCurrent() OrElse My.Forms.MainForm.Config.ForceUpdate Then
                         processed = CInt(Me.GetItem(i).Refresh(Me._mode, Me._forceUpdate, Me._paused))
-                        My.Forms.MainForm.AppendLog(Me.GetItem(i).Name + StringResources.LookupString(1014492795) + Me.GetItem(i).Symbol + StringResources.LookupString(1014492677) + CStr(processed) + StringResources.LookupString(1014495500))
+                        My.Forms.MainForm.AppendLog(Me.GetItem(i).Name + StringResources.LookupString(1014492795) + Me.GetItem(i).SecurityName + StringResources.LookupString(1014492677) + CStr(processed) + StringResources.LookupString(1014495500))
                         Me.GetItem(i).Save(True, String.Empty)
                     Else
-                        My.Forms.MainForm.AppendLog(Me.GetItem(i).Name + StringResources.LookupString(1014492795) + Me.GetItem(i).Symbol + StringResources.LookupString(1014492705))
+                        My.Forms.MainForm.AppendLog(Me.GetItem(i).Name + StringResources.LookupString(1014492795) + Me.GetItem(i).SecurityName + StringResources.LookupString(1014492705))
                         processed = 0
                     End If
                     total += processed

@@ -33,8 +33,8 @@ Friend Module FileHelper
         ' The files go where ConversionJob's constructor looks for them.
         Dim filePath As String = folder
         If filePath(filePath.Length - 1) <> StringResources.LookupString(1014484744) Then filePath &= StringResources.LookupString(1014484744)
-        If Not File.Exists(filePath & StringResources.LookupString(1014484709)) Then File.WriteAllBytes(filePath & StringResources.LookupString(1014484709), New Byte(New RecordLayout2().RecordLength - 1) {})
-        If Not File.Exists(filePath & StringResources.LookupString(1014497031)) Then File.WriteAllBytes(filePath & StringResources.LookupString(1014497031), New Byte(New ProtocolCodes().Code01 - 1) {})
+        If Not File.Exists(filePath & StringResources.LookupString(1014484709)) Then File.WriteAllBytes(filePath & StringResources.LookupString(1014484709), New Byte(New MasterRecordLayout().RecordLength - 1) {})
+        If Not File.Exists(filePath & StringResources.LookupString(1014497031)) Then File.WriteAllBytes(filePath & StringResources.LookupString(1014497031), New Byte(New TrackRecordLayout().Code01 - 1) {})
         For Each entry As String() In ReadIndex()
             If entry(0) = folder Then Exit Sub
         Next

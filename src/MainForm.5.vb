@@ -124,7 +124,7 @@ Partial Friend NotInheritable Class MainForm
         End If
         ' Kopfinformation eintragen
         headerState = 0
-        title = history.GetName() & StringResources.LookupString(1014492795) & history.GetSymbol()
+        title = history.GetName() & StringResources.LookupString(1014492795) & history.GetSecurityName()
         HeaderLabel.Text = title
         Label55.Text = history.LastDate.ToString(StringResources.LookupString(1014487600))
         If symbolType = Config.CustomTypeName Then

@@ -50,7 +50,7 @@ Partial Friend NotInheritable Class MainForm
                 AppendLog(child)
             Next
 
-            AppendLog(e.Text & StringResources.LookupString(1014492795) & _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Symbol & StringResources.LookupString(1014492677) & scanResult & StringResources.LookupString(1014495500))
+            AppendLog(e.Text & StringResources.LookupString(1014492795) & _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).SecurityName & StringResources.LookupString(1014492677) & scanResult & StringResources.LookupString(1014495500))
 
             _cacheStore.GetItemAt(idxTab).FindItemByName(e.Text).Save(True, String.Empty)
             ShowNodeHistory(_cacheStore.GetItemAt(idxTab).FindItemByName(e.Text), e)
@@ -74,7 +74,7 @@ Partial Friend NotInheritable Class MainForm
     ''' is drawn again from the saved file.
     ''' </summary>
     Friend Sub ShowNodeHistory(ByVal history As PriceHistory, ByVal node As TreeNode)
-        node.ToolTipText = history.GetName() & StringResources.LookupString(1014492795) & history.GetSymbol() & StringResources.LookupString(1014484596) & history.LastDate.ToString(StringResources.LookupString(1014487600)) & StringResources.LookupString(1014484596) & history.BuildChangeText()
+        node.ToolTipText = history.GetName() & StringResources.LookupString(1014492795) & history.GetSecurityName() & StringResources.LookupString(1014484596) & history.LastDate.ToString(StringResources.LookupString(1014487600)) & StringResources.LookupString(1014484596) & history.BuildChangeText()
         If node Is NavigationTree.SelectedNode Then
             RefreshNodeView(node)
         End If

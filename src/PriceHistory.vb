@@ -3,13 +3,13 @@ Imports System.Threading
 
 ''' <summary>
 ''' One security's chart-data file and the bars loaded from it. isExtended selects the index kind:
-''' SettingsRecord entries in one file, or BinaryRecord master plus TrackRecord entry records.
+''' ExtendedRecord entries in one file, or MasterRecord master plus TrackRecord entry records.
 ''' </summary>
 Friend NotInheritable Class PriceHistory
     Private fullPath As String = String.Empty       '1* File path včetně DAT, obsahuje název souboru včetně přípony
     Private recLength As Integer = 0                '2* Délka jednoho datového záznamu v DAT souboru
     Private recNum As Integer = -1
-    Friend Symbol As String = String.Empty
+    Friend SecurityName As String = String.Empty
     Public Name As String = String.Empty
     Friend FirstDate As Date
     Friend LastDate As Date
@@ -47,27 +47,27 @@ Friend NotInheritable Class PriceHistory
     ''' The private constructors take the index position, so FindIndex can return it without
     ''' scanning. The Friend ones leave it at -1.
     ''' </summary>
-    Private Sub New(ByVal filePath As String, ByRef meta As BinaryRecord, ByRef definition As TrackRecord, ByVal position As Integer)
+    Private Sub New(ByVal filePath As String, ByRef meta As MasterRecord, ByRef definition As TrackRecord, ByVal position As Integer)
         If Not File.Exists(filePath) Then
             Throw New Exception(StringResources.LookupString(1014497265) & filePath)
         End If
         ' recLength divides the file length in every record-count calculation, so it must be
         ' positive.
-        If meta.Width <= 0 Then
+        If meta.DataRecordLength <= 0 Then
             Throw New Exception(StringResources.LookupString(1014497160))
         End If
 
         Me.fullPath = filePath
-        Me.recLength = meta.Width
-        Me.ColumnCount = meta.Height
-        Me.Symbol = meta.Owner
-        ' definition.Title overwrites the meta.Owner value assigned on the line above.
-        Me.Symbol = definition.Title
-        Me.Name = meta.Label
+        Me.recLength = meta.DataRecordLength
+        Me.ColumnCount = meta.ColumnCount
+        Me.SecurityName = meta.SecurityName
+        ' definition.SecurityName overwrites the meta.SecurityName value assigned on the line above.
+        Me.SecurityName = definition.SecurityName
+        Me.Name = meta.Symbol
         Me.FirstDate = meta.StartDate
         Me.LastDate = meta.EndDate
-        Me.fileNumber = meta.Kind
-        Me.Period = meta.Marker
+        Me.fileNumber = meta.FileNumber
+        Me.Period = meta.Period
         Me.Kind = meta.Level
         Me.IsCompressed = meta.IsStarred
         Me.Label = meta.Title
@@ -77,51 +77,51 @@ Friend NotInheritable Class PriceHistory
         Me.IsAdjusted = meta.IsActive
         Me.isExtended = False
         Me.listPosition = position
-        Me.Format = definition.Attributes
+        Me.Format = definition.ColumnFlags
     End Sub
-    Private Sub New(ByVal filePath As String, ByRef meta As SettingsRecord, ByVal position As Integer)
+    Private Sub New(ByVal filePath As String, ByRef meta As ExtendedRecord, ByVal position As Integer)
         If Not File.Exists(filePath) Then
             Throw New Exception(StringResources.LookupString(1014497265) & filePath)
         End If
-        If meta.PartLength <= 0 Then
+        If meta.DataRecordLength <= 0 Then
             Throw New Exception(StringResources.LookupString(1014497160))
         End If
 
         Me.isExtended = True
         Me.fullPath = filePath
-        Me.recLength = meta.PartLength
-        Me.ColumnCount = meta.PartKind
-        Me.Symbol = meta.Body
-        Me.Name = meta.Author
+        Me.recLength = meta.DataRecordLength
+        Me.ColumnCount = meta.ColumnCount
+        Me.SecurityName = meta.SecurityName
+        Me.Name = meta.Symbol
         Me.FirstDate = meta.CreatedOn
         Me.LastDate = meta.ModifiedOn
-        Me.fileNumber = meta.RecordId
-        Me.Period = meta.Title
+        Me.fileNumber = meta.FileNumber
+        Me.Period = meta.Period
         Me.Kind = meta.Revision
         Me.IsCompressed = meta.IsActive
         Me.Label = meta.Label
         Me.IsAdjusted = meta.IsDeleted
         Me.listPosition = position
-        Me.Format = meta.Header
+        Me.Format = meta.ColumnFlags
     End Sub
-    Friend Sub New(ByVal filePath As String, ByRef meta As BinaryRecord, ByRef definition As TrackRecord)
+    Friend Sub New(ByVal filePath As String, ByRef meta As MasterRecord, ByRef definition As TrackRecord)
         If Not File.Exists(filePath) Then
             Throw New Exception(StringResources.LookupString(1014497265) & filePath)
         End If
-        If meta.Width <= 0 Then
+        If meta.DataRecordLength <= 0 Then
             Throw New Exception(StringResources.LookupString(1014497212))
         End If
 
         Me.fullPath = filePath
-        Me.recLength = meta.Width
-        Me.ColumnCount = meta.Height
-        Me.Symbol = meta.Owner
-        Me.Symbol = definition.Title
-        Me.Name = meta.Label
+        Me.recLength = meta.DataRecordLength
+        Me.ColumnCount = meta.ColumnCount
+        Me.SecurityName = meta.SecurityName
+        Me.SecurityName = definition.SecurityName
+        Me.Name = meta.Symbol
         Me.FirstDate = meta.StartDate
         Me.LastDate = meta.EndDate
-        Me.fileNumber = meta.Kind
-        Me.Period = meta.Marker
+        Me.fileNumber = meta.FileNumber
+        Me.Period = meta.Period
         Me.Kind = meta.Level
         Me.IsCompressed = meta.IsStarred
         Me.Label = meta.Title
@@ -130,31 +130,31 @@ Friend NotInheritable Class PriceHistory
         Me.CloseScale = definition.Scale
         Me.IsAdjusted = meta.IsActive
         Me.isExtended = False
-        Me.Format = definition.Attributes
+        Me.Format = definition.ColumnFlags
     End Sub
-    Friend Sub New(ByVal filePath As String, ByRef meta As SettingsRecord)
+    Friend Sub New(ByVal filePath As String, ByRef meta As ExtendedRecord)
         If Not File.Exists(filePath) Then
             Throw New Exception(StringResources.LookupString(1014497265) & filePath)
         End If
-        If meta.PartLength <= 0 Then
+        If meta.DataRecordLength <= 0 Then
             Throw New Exception(StringResources.LookupString(1014497212))
         End If
 
         Me.isExtended = True
         Me.fullPath = filePath
-        Me.recLength = meta.PartLength
-        Me.ColumnCount = meta.PartKind
-        Me.Symbol = meta.Body
-        Me.Name = meta.Author
+        Me.recLength = meta.DataRecordLength
+        Me.ColumnCount = meta.ColumnCount
+        Me.SecurityName = meta.SecurityName
+        Me.Name = meta.Symbol
         Me.FirstDate = meta.CreatedOn
         Me.LastDate = meta.ModifiedOn
-        Me.fileNumber = meta.RecordId
-        Me.Period = meta.Title
+        Me.fileNumber = meta.FileNumber
+        Me.Period = meta.Period
         Me.Kind = meta.Revision
         Me.IsCompressed = meta.IsActive
         Me.Label = meta.Label
         Me.IsAdjusted = meta.IsDeleted
-        Me.Format = meta.Header
+        Me.Format = meta.ColumnFlags
     End Sub
     Friend Sub New(ByVal filePath As String, ByVal stockTick As String, ByVal stockNm As String, ByVal wkDay As Date, ByVal dataDef As Integer)
         ' filePath must be non-empty, since its last character is read. A separator is appended
@@ -166,22 +166,22 @@ Friend NotInheritable Class PriceHistory
         ' A dataDef below 255 together with no existing file of the first kind creates a standard
         ' index entry. Any other combination adds an extended entry.
         If dataDef < 255 AndAlso Not File.Exists(filePath & StringResources.LookupString(1014497136)) Then
-            Dim meta As New BinaryRecord()
+            Dim meta As New MasterRecord()
             Dim definition As New TrackRecord()
             Dim d() As Byte = New Byte(0) {}
             ' Convert.ToByte throws OverflowException when the next file number exceeds 255.
             d(0) = Convert.ToByte(BinaryFileCodec.GetNextFileNumber(Path.GetDirectoryName(filePath)))
-            meta.Kind = d(0)
-            definition.Kind = meta.Kind
-            meta.Label = stockTick
-            definition.Description = stockTick
+            meta.FileNumber = d(0)
+            definition.FileNumber = meta.FileNumber
+            meta.Symbol = stockTick
+            definition.Symbol = stockTick
             meta.StartDate = wkDay.Date
             meta.EndDate = wkDay.Date
             definition.StartDate = meta.StartDate
             definition.ModifiedDate = meta.StartDate
             definition.EndDate = meta.EndDate
-            meta.Owner = stockNm
-            definition.Title = meta.Owner
+            meta.SecurityName = stockNm
+            definition.SecurityName = meta.SecurityName
             meta.IsStarred = False
             definition.IsSelected = False
             meta.Title = CStr(25856)
@@ -189,19 +189,19 @@ Friend NotInheritable Class PriceHistory
             meta.Level = 0
             definition.Index = 0
             ' A record is 7 columns of 4 bytes each, 7 * 4 = 28 bytes wide.
-            meta.Width = 28
-            meta.Marker = StringResources.LookupString(1014497151)
-            definition.Code = StringResources.LookupString(1014497151)
+            meta.DataRecordLength = 28
+            meta.Period = StringResources.LookupString(1014497151)
+            definition.Period = StringResources.LookupString(1014497151)
             meta.IsActive = False
             definition.IsEnabled = False
             definition.Number = 66
-            meta.Height = 7
-            definition.Flags = 7
-            definition.Attributes = New ByteFlags(127)
+            meta.ColumnCount = 7
+            definition.ColumnCount = 7
+            definition.ColumnFlags = New ByteFlags(127)
 
-            Dim record() As Byte = BinaryFileCodec.BuildSourceRecord(meta)
+            Dim record() As Byte = BinaryFileCodec.BuildMasterRecord(meta)
             BinaryFileCodec.WriteBinaryFile(record, Path.GetDirectoryName(filePath), StringResources.LookupString(1014484709), 0, True)
-            record = BinaryFileCodec.BuildLargeRecord(definition)
+            record = BinaryFileCodec.BuildTrackRecord(definition)
             BinaryFileCodec.WriteBinaryFile(record, Path.GetDirectoryName(filePath), StringResources.LookupString(1014497031), 0, True)
 
             ' The new file number goes into header positions 1 and 3 of both index files.
@@ -217,23 +217,23 @@ Friend NotInheritable Class PriceHistory
             BinaryFileCodec.WriteBinaryFile(d, Path.GetDirectoryName(filePath), meta.Describe(), 0, True)
 
             Me.fullPath = Path.GetDirectoryName(filePath) & StringResources.LookupString(1014484744) & meta.Describe()
-            Me.recLength = meta.Width
-            Me.ColumnCount = meta.Height
-            Me.Symbol = meta.Owner
-            Me.Name = meta.Label
+            Me.recLength = meta.DataRecordLength
+            Me.ColumnCount = meta.ColumnCount
+            Me.SecurityName = meta.SecurityName
+            Me.Name = meta.Symbol
             Me.FirstDate = DateTime.Parse(CStr(meta.StartDate))
             Me.LastDate = DateTime.Parse(CStr(meta.EndDate))
-            Me.fileNumber = meta.Kind
-            Me.Period = meta.Marker
+            Me.fileNumber = meta.FileNumber
+            Me.Period = meta.Period
             Me.IsCompressed = meta.IsStarred
             Me.Label = meta.Title
             Me.Currency = CStr(definition.ModifiedDate)
             Me.IsAdjusted = meta.IsActive
             Me.isExtended = False
-            Me.Format = definition.Attributes
+            Me.Format = definition.ColumnFlags
         Else
-            Dim settings As New SettingsRecord()
-            Dim layout As New RecordLayout()
+            Dim settings As New ExtendedRecord()
+            Dim layout As New ExtendedRecordLayout()
             Dim byR() As Byte = BinaryFileCodec.LoadFileBytes(filePath & StringResources.LookupString(1014497045))
             Dim fileIdBytes() As Byte = New Byte(1) {}
             Dim recordCountBytes() As Byte = New Byte(1) {}
@@ -244,13 +244,13 @@ Friend NotInheritable Class PriceHistory
 
             settings.CreatedOn = wkDay.Date
             settings.ModifiedOn = wkDay.Date
-            settings.Body = stockNm
-            settings.Author = stockTick
-            settings.Title = StringResources.LookupString(1014497151)
+            settings.SecurityName = stockNm
+            settings.Symbol = stockTick
+            settings.Period = StringResources.LookupString(1014497151)
             ' The new entry takes the current id, and the header is then stepped on to the next
             ' one.
-            settings.RecordId = CShort(fileId)
-            settings.Header = New ByteFlags(127)
+            settings.FileNumber = CShort(fileId)
+            settings.ColumnFlags = New ByteFlags(127)
 
             fileId += 1
             recordCount += 1
@@ -260,7 +260,7 @@ Friend NotInheritable Class PriceHistory
             recordCountBytes(0) = Convert.ToByte(recordCount And 255)
             recordCountBytes(1) = Convert.ToByte((recordCount And 65280) >> 8)
 
-            Dim record() As Byte = BinaryFileCodec.BuildMediumRecord(settings)
+            Dim record() As Byte = BinaryFileCodec.BuildExtendedRecord(settings)
             BinaryFileCodec.WriteBinaryFile(record, filePath, StringResources.LookupString(1014497045), 0, True)
             ' The count is stored twice, at Slot01 and at Slot03. Both copies get the same value.
             BinaryFileCodec.WriteBinaryFile(recordCountBytes, filePath, StringResources.LookupString(1014497045), layout.Slot01 + 1, False)
@@ -274,18 +274,18 @@ Friend NotInheritable Class PriceHistory
             Me.fullPath = Path.GetDirectoryName(filePath) & StringResources.LookupString(1014484744) & settings.Summarize()
             Me.recLength = 28
             Me.ColumnCount = 7
-            Me.Symbol = settings.Body
-            Me.Name = settings.Author
+            Me.SecurityName = settings.SecurityName
+            Me.Name = settings.Symbol
             Me.FirstDate = DateTime.Parse(CStr(settings.CreatedOn))
             Me.LastDate = DateTime.Parse(CStr(settings.ModifiedOn))
-            Me.fileNumber = settings.RecordId
-            Me.Period = settings.Title
+            Me.fileNumber = settings.FileNumber
+            Me.Period = settings.Period
             Me.IsCompressed = False
             ' This is the same label text the standard branch sets through meta.Title.
             Me.Label = CStr(25856)
             Me.IsAdjusted = False
             Me.isExtended = True
-            Me.Format = settings.Header
+            Me.Format = settings.ColumnFlags
         End If
     End Sub
 
@@ -295,8 +295,8 @@ Friend NotInheritable Class PriceHistory
     Friend Function GetName() As String
         Return Name
     End Function
-    Friend Function GetSymbol() As String
-        Return Symbol
+    Friend Function GetSecurityName() As String
+        Return SecurityName
     End Function
     Friend Function GetCount() As Long
         Return addedCount
@@ -587,11 +587,11 @@ Friend NotInheritable Class PriceHistory
         If isExtended Then
             Dim byRecords() As Byte = BinaryFileCodec.LoadFileBytes(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014497012))
             Dim found As Integer = -1
-            Dim layout As New RecordLayout()
+            Dim layout As New ExtendedRecordLayout()
             Dim lastRecord As Integer = CInt(byRecords.Length / layout.RecordSize - 1)
             Do While found < 0 AndAlso i < lastRecord
                 ' Entries start after one header block, so entry i sits at (i + 1) * RecordSize.
-                If Name = BinaryFileCodec.ReadNullTerminatedString(byRecords, (i + 1) * layout.RecordSize + layout.AuthorOffset, layout.AuthorLength) Then
+                If Name = BinaryFileCodec.ReadNullTerminatedString(byRecords, (i + 1) * layout.RecordSize + layout.SymbolOffset, layout.SymbolLength) Then
                     found = i
                 End If
                 i += 1
@@ -605,12 +605,12 @@ Friend NotInheritable Class PriceHistory
 
         Dim masterRecords() As Byte = BinaryFileCodec.LoadFileBytes(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014496899))
         Dim masterFound As Integer = -1
-        Dim masterLayout As New RecordLayout2()
+        Dim masterLayout As New MasterRecordLayout()
         If masterRecords IsNot Nothing AndAlso masterRecords.Length > 0 Then
             Dim masterLast As Integer = CInt(masterRecords.Length / masterLayout.RecordLength - 1)
             Do While masterFound < 0 AndAlso i < masterLast
                 ' The master label field is compared as a 14-byte padded string.
-                If Name = BinaryFileCodec.ReadPaddedString(masterRecords, (i + 1) * masterLayout.RecordLength + masterLayout.LabelOffset, 14) Then
+                If Name = BinaryFileCodec.ReadPaddedString(masterRecords, (i + 1) * masterLayout.RecordLength + masterLayout.SymbolOffset, 14) Then
                     masterFound = i
                 End If
                 i += 1
@@ -960,8 +960,8 @@ Friend NotInheritable Class PriceHistory
             End If
             If Not isExtended Then
                 Try
-                    Dim layout As New RecordLayout2()
-                    Dim codes As New ProtocolCodes()
+                    Dim layout As New MasterRecordLayout()
+                    Dim codes As New TrackRecordLayout()
                     If index < 0 Then
                         ' An empty-message exception is used only to reach the Catch below, which
                         ' rethrows it with the security name attached.
@@ -1015,7 +1015,7 @@ Friend NotInheritable Class PriceHistory
                 ' As on the standard path, a security the index does not hold is refused: index -1
                 ' would put the date into the header block.
                 If index < 0 Then Throw New Exception(StringResources.LookupString(1014495262) & Name)
-                Dim layout As New RecordLayout()
+                Dim layout As New ExtendedRecordLayout()
                 Dim dateOffset As Integer = (index + 1) * layout.RecordSize + layout.ModifiedOffset + 1
                 If Not BarsLoaded Then
                     LoadAllBars()
@@ -1058,8 +1058,8 @@ Friend NotInheritable Class PriceHistory
             End If
             If Not isExtended Then
                 Try
-                    Dim layout As New RecordLayout2()
-                    Dim codes As New ProtocolCodes()
+                    Dim layout As New MasterRecordLayout()
+                    Dim codes As New TrackRecordLayout()
                     If index < 0 Then
                         Throw New Exception(String.Empty)
                     End If
@@ -1100,7 +1100,7 @@ Friend NotInheritable Class PriceHistory
                 End Try
             Else
                 If index < 0 Then Throw New Exception(StringResources.LookupString(1014495262) & Name)
-                Dim layout As New RecordLayout()
+                Dim layout As New ExtendedRecordLayout()
                 Dim dateOffset As Integer = (index + 1) * layout.RecordSize + layout.ModifiedOffset + 1
                 If Not BarsLoaded Then
                     LoadAllBars()
@@ -1140,17 +1140,17 @@ Friend NotInheritable Class PriceHistory
         Dim count As Integer
         Dim total As Integer
         If isExtended Then
-            Dim layout As New RecordLayout()
+            Dim layout As New ExtendedRecordLayout()
             Dim byRecords() As Byte = BinaryFileCodec.LoadFileBytes(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744) & StringResources.LookupString(1014497045))
             ' The first RecordSize block is the header, so the number of entries is length /
             ' RecordSize - 1.
             total = CInt(byRecords.Length / layout.RecordSize - 1)
-            Dim kept() As SettingsRecord = New SettingsRecord(total - 1) {}
+            Dim kept() As ExtendedRecord = New ExtendedRecord(total - 1) {}
             count = 0
             For i As Integer = 0 To total - 1
-                Dim entry As New SettingsRecord()
+                Dim entry As New ExtendedRecord()
                 entry.ReadRecord(byRecords, i)
-                If entry.RecordId <> fileNumber Then
+                If entry.FileNumber <> fileNumber Then
                     kept(count) = entry
                     count += 1
                 End If
@@ -1167,7 +1167,7 @@ Friend NotInheritable Class PriceHistory
             Array.Copy(byRecords, header, header.Length)
             BinaryFileCodec.WriteBinaryFile(header, Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497045), 1, False)
             For i As Integer = 0 To kept.Length - 1
-                BinaryFileCodec.WriteBinaryFile(BinaryFileCodec.BuildMediumRecord(kept(i)), Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497045), 0, True)
+                BinaryFileCodec.WriteBinaryFile(BinaryFileCodec.BuildExtendedRecord(kept(i)), Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497045), 0, True)
             Next
             Dim countBytes() As Byte = New Byte(1) {}
             countBytes(0) = Convert.ToByte(kept.Length And 255)
@@ -1176,24 +1176,24 @@ Friend NotInheritable Class PriceHistory
             BinaryFileCodec.WriteBinaryFile(countBytes, Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497045), layout.Slot03 + 1, False)
         Else
             Try
-                Dim masterLayout As New RecordLayout2()
+                Dim masterLayout As New MasterRecordLayout()
                 Dim masterRecords() As Byte = BinaryFileCodec.LoadFileBytes(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014496899))
                 total = CInt(masterRecords.Length / masterLayout.RecordLength - 1)
-                Dim sources() As BinaryRecord = New BinaryRecord(total - 1) {}
+                Dim sources() As MasterRecord = New MasterRecord(total - 1) {}
                 count = 0
                 For i As Integer = 0 To total - 1
-                    Dim record As New BinaryRecord()
+                    Dim record As New MasterRecord()
                     record.ReadRecord(masterRecords, i)
-                    ' Master and entry records are kept unless their Kind equals this security's
+                    ' Master and entry records are kept unless their FileNumber equals this security's
                     ' fileNumber.
-                    If record.Kind <> fileNumber Then
+                    If record.FileNumber <> fileNumber Then
                         sources(count) = record
                         count += 1
                     End If
                 Next
                 ReDim Preserve sources(count - 1)
 
-                Dim codes As New ProtocolCodes()
+                Dim codes As New TrackRecordLayout()
                 Dim entryRecords() As Byte = BinaryFileCodec.LoadFileBytes(Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014496244))
                 total = CInt(entryRecords.Length / codes.Code01 - 1)
                 Dim tracks() As TrackRecord = New TrackRecord(total - 1) {}
@@ -1201,7 +1201,7 @@ Friend NotInheritable Class PriceHistory
                 For i As Integer = 0 To total - 1
                     Dim track As New TrackRecord()
                     track.ReadFrom(entryRecords, i)
-                    If track.Kind <> fileNumber Then
+                    If track.FileNumber <> fileNumber Then
                         tracks(count) = track
                         count += 1
                     End If
@@ -1224,10 +1224,10 @@ Friend NotInheritable Class PriceHistory
                 BinaryFileCodec.WriteBinaryFile(blank, Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497031), 1, False)
 
                 For i As Integer = 0 To sources.Length - 1
-                    BinaryFileCodec.WriteBinaryFile(BinaryFileCodec.BuildSourceRecord(sources(i)), Path.GetDirectoryName(fullPath), StringResources.LookupString(1014484709), 0, True)
+                    BinaryFileCodec.WriteBinaryFile(BinaryFileCodec.BuildMasterRecord(sources(i)), Path.GetDirectoryName(fullPath), StringResources.LookupString(1014484709), 0, True)
                 Next
                 For i As Integer = 0 To tracks.Length - 1
-                    BinaryFileCodec.WriteBinaryFile(BinaryFileCodec.BuildLargeRecord(tracks(i)), Path.GetDirectoryName(fullPath), StringResources.LookupString(1014497031), 0, True)
+                    BinaryFileCodec.WriteBinaryFile(BinaryFileCodec.BuildTrackRecord(tracks(i)), Path.GetDirectoryName(fullPath), StringResources.LookupString(1014497031), 0, True)
                 Next
 
                 Dim countByte() As Byte = New Byte(0) {}

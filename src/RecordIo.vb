@@ -162,7 +162,7 @@ Friend NotInheritable Class RecordIo
             ' ImportXml passes Condition as the symbol and Filekey as the third constructor
             ' argument, where ImportDelimited passes Key.
             xmlCollTable_Filekey.AppendChild(xmlD.CreateTextNode(tgtCollection.Name))
-            xmlCollTable_State.AppendChild(xmlD.CreateTextNode(tgtCollection.Symbol))
+            xmlCollTable_State.AppendChild(xmlD.CreateTextNode(tgtCollection.SecurityName))
             xmlCollTable_Period.AppendChild(xmlD.CreateTextNode(tgtCollection.Period))
 
             xmlCollTable.AppendChild(xmlCollTable_Filekey)

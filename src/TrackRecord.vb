@@ -1,20 +1,20 @@
 Friend NotInheritable Class TrackRecord
     Public Number As Short
-    Public Kind As Short
+    Public FileNumber As Short
     Public Name As String
-    Public Flags As Short
-    Public Title As String
+    Public ColumnCount As Short
+    Public SecurityName As String
     Public IsEnabled As Boolean
     Public StartDate As Date
     Public EndDate As Date
     Public ModifiedDate As Date
-    Public Code As String
+    Public Period As String
     Public Index As Short
-    Public Description As String
+    Public Symbol As String
     Public IsSelected As Boolean
     Public Ratio As Single
     Public Scale As Single
-    Public Attributes As ByteFlags
+    Public ColumnFlags As ByteFlags
 
     ''' <summary>
     ''' Record i starts at (i + 1) * Code01, so the first Code01 bytes of the file are skipped; for
@@ -22,29 +22,29 @@ Friend NotInheritable Class TrackRecord
     ''' to the ByRef Short.
     ''' </summary>
     Public Function ReadFrom(ByRef data() As Byte, ByRef recordIndex As Short) As Object
-        Dim codes As New ProtocolCodes
+        Dim codes As New TrackRecordLayout
         Dim longName As String
         Dim offset As Long = (recordIndex + 1) * codes.Code01
         ' CShort throws when the padded text is empty or not a number.
         Me.Number = CShort(BinaryFileCodec.ReadPaddedString(data, offset + codes.Code07, codes.Code08))
-        Me.Kind = data(offset + codes.Code09)
-        Me.Flags = data(offset + codes.Code12)
-        Me.Attributes = New ByteFlags(data(offset + codes.Code13))
+        Me.FileNumber = data(offset + codes.Code09)
+        Me.ColumnCount = data(offset + codes.Code12)
+        Me.ColumnFlags = New ByteFlags(data(offset + codes.Code13))
         ' Only the value 42 marks the record selected; any other byte clears it.
         If data(offset + codes.Code16) = 42 Then
             Me.IsSelected = True
         Else
             Me.IsSelected = False
         End If
-        Me.Description = BinaryFileCodec.ReadPaddedString(data, offset + codes.Code18, codes.Code19)
+        Me.Symbol = BinaryFileCodec.ReadPaddedString(data, offset + codes.Code18, codes.Code19)
         longName = BinaryFileCodec.ReadPaddedString(data, offset + codes.Code58, codes.Code59)
         ' The long name wins. The short name field is read only when the long one is empty.
         If longName <> String.Empty Then
-            Me.Title = longName
+            Me.SecurityName = longName
         Else
-            Me.Title = BinaryFileCodec.ReadPaddedString(data, offset + codes.Code22, codes.Code23)
+            Me.SecurityName = BinaryFileCodec.ReadPaddedString(data, offset + codes.Code22, codes.Code23)
         End If
-        Me.Code = Chr(data(offset + codes.Code38))
+        Me.Period = Chr(data(offset + codes.Code38))
         Me.StartDate = BinaryFileCodec.DateFromFloat(BinaryFileCodec.ReadSingle(data, offset + codes.Code26))
         Me.EndDate = BinaryFileCodec.DateFromFloat(BinaryFileCodec.ReadSingle(data, offset + codes.Code32))
         Me.ModifiedDate = BinaryFileCodec.ReadDateFromBytes(data, offset + codes.Code45)
@@ -53,7 +53,7 @@ Friend NotInheritable Class TrackRecord
     End Function
 
     Public Function GetDisplayLabel() As String
-        Dim label As String = StringResources.LookupString(1014484558) + CStr(Me.Kind) + StringResources.LookupString(1014497254)
+        Dim label As String = StringResources.LookupString(1014484558) + CStr(Me.FileNumber) + StringResources.LookupString(1014497254)
         Return label
     End Function
 End Class

@@ -32,53 +32,53 @@ Public Class BinaryFileCodecTests
     End Sub
 
     <Fact>
-    Public Sub SourceRecordReadsBack()
-        Dim written As New BinaryRecord With {.Kind = 7, .Title = "25856", .Width = 28, .Height = 7,
-            .Owner = "Owner name longer than sixteen", .StartDate = New Date(2001, 2, 3), .EndDate = New Date(2019, 12, 31),
-            .Marker = "D", .Level = 0, .Label = "TICK"}
-        Dim read As New BinaryRecord
-        read.ReadRecord(BehindHeader(BinaryFileCodec.BuildSourceRecord(written)), 0)
-        Assert.Equal(7S, read.Kind)
-        Assert.Equal(28S, read.Width)
-        Assert.Equal(7S, read.Height)
-        Assert.Equal("Owner name longe", read.Owner)
+    Public Sub MasterRecordReadsBack()
+        Dim written As New MasterRecord With {.FileNumber = 7, .Title = "25856", .DataRecordLength = 28, .ColumnCount = 7,
+            .SecurityName = "A name longer than sixteen", .StartDate = New Date(2001, 2, 3), .EndDate = New Date(2019, 12, 31),
+            .Period = "D", .Level = 0, .Symbol = "TICK"}
+        Dim read As New MasterRecord
+        read.ReadRecord(BehindHeader(BinaryFileCodec.BuildMasterRecord(written)), 0)
+        Assert.Equal(7S, read.FileNumber)
+        Assert.Equal(28S, read.DataRecordLength)
+        Assert.Equal(7S, read.ColumnCount)
+        Assert.Equal("A name longer th", read.SecurityName)
         Assert.Equal(written.StartDate, read.StartDate)
         Assert.Equal(written.EndDate, read.EndDate)
-        Assert.Equal("D", read.Marker)
-        Assert.Equal("TICK", read.Label)
+        Assert.Equal("D", read.Period)
+        Assert.Equal("TICK", read.Symbol)
         Assert.False(read.IsStarred)
     End Sub
 
     <Fact>
-    Public Sub TrackRecordReadsBackWithTheLongTitle()
-        Dim written As New TrackRecord With {.Number = 66, .Kind = 3, .Flags = 7, .Description = "TICK",
-            .Title = "A title longer than the sixteen-byte short field", .Code = "D",
+    Public Sub TrackRecordReadsBackWithTheLongName()
+        Dim written As New TrackRecord With {.Number = 66, .FileNumber = 3, .ColumnCount = 7, .Symbol = "TICK",
+            .SecurityName = "A title longer than the sixteen-byte short field", .Period = "D",
             .StartDate = New Date(2001, 2, 3), .EndDate = New Date(2019, 12, 31), .ModifiedDate = New Date(2020, 1, 2)}
         Dim read As New TrackRecord
-        read.ReadFrom(BehindHeader(BinaryFileCodec.BuildLargeRecord(written)), 0)
+        read.ReadFrom(BehindHeader(BinaryFileCodec.BuildTrackRecord(written)), 0)
         Assert.Equal(66S, read.Number)
-        Assert.Equal(3S, read.Kind)
-        Assert.Equal(7S, read.Flags)
-        Assert.Equal("TICK", read.Description)
-        Assert.Equal(written.Title, read.Title)
-        Assert.Equal("D", read.Code)
+        Assert.Equal(3S, read.FileNumber)
+        Assert.Equal(7S, read.ColumnCount)
+        Assert.Equal("TICK", read.Symbol)
+        Assert.Equal(written.SecurityName, read.SecurityName)
+        Assert.Equal("D", read.Period)
         Assert.Equal(written.StartDate, read.StartDate)
         Assert.Equal(written.EndDate, read.EndDate)
         Assert.Equal(written.ModifiedDate, read.ModifiedDate)
-        Assert.False(read.Attributes.HasTime)
-        Assert.True(read.Attributes.HasAmount And read.Attributes.HasLow)
+        Assert.False(read.ColumnFlags.HasTime)
+        Assert.True(read.ColumnFlags.HasAmount And read.ColumnFlags.HasLow)
     End Sub
 
     <Fact>
-    Public Sub SettingsRecordReadsBackAndCutsTheBodyAtAZeroByte()
-        Dim written As New SettingsRecord With {.RecordId = 300, .Author = "TICK", .Body = "Some name",
-            .Title = "D", .CreatedOn = New Date(2001, 2, 3), .ModifiedOn = New Date(2019, 12, 31)}
-        Dim read As New SettingsRecord
-        read.ReadRecord(BehindHeader(BinaryFileCodec.BuildMediumRecord(written)), 0)
-        Assert.Equal(300S, read.RecordId)
-        Assert.Equal("TICK", read.Author)
-        Assert.Equal("Some name", read.Body)
-        Assert.Equal("D", read.Title)
+    Public Sub ExtendedRecordReadsBackAndCutsTheSecurityNameAtAZeroByte()
+        Dim written As New ExtendedRecord With {.FileNumber = 300, .Symbol = "TICK", .SecurityName = "Some name",
+            .Period = "D", .CreatedOn = New Date(2001, 2, 3), .ModifiedOn = New Date(2019, 12, 31)}
+        Dim read As New ExtendedRecord
+        read.ReadRecord(BehindHeader(BinaryFileCodec.BuildExtendedRecord(written)), 0)
+        Assert.Equal(300S, read.FileNumber)
+        Assert.Equal("TICK", read.Symbol)
+        Assert.Equal("Some name", read.SecurityName)
+        Assert.Equal("D", read.Period)
         Assert.Equal(written.CreatedOn, read.CreatedOn)
         Assert.Equal(written.ModifiedOn, read.ModifiedOn)
     End Sub

@@ -24,11 +24,11 @@ Public Class DataJobsTests
                            Directory.CreateDirectory(folder)
                            Dim header As New List(Of Byte)(New Byte(52) {}), track As New List(Of Byte)(New Byte(191) {})
                            For k As Integer = 1 To securities
-                               Dim meta As New BinaryRecord With {.Kind = CShort(k), .Title = "25856", .Width = 28, .Height = 7, .Owner = "S" & i & k,
-                                   .StartDate = Date.Today, .EndDate = Date.Today, .Marker = "D", .Label = "S" & i & k}
-                               header.AddRange(BinaryFileCodec.BuildSourceRecord(meta))
-                               track.AddRange(BinaryFileCodec.BuildLargeRecord(New TrackRecord With {.Number = 66, .Kind = CShort(k), .Flags = 7,
-                                   .Description = meta.Label, .Title = meta.Label, .Code = "D", .StartDate = Date.Today, .EndDate = Date.Today}))
+                               Dim meta As New MasterRecord With {.FileNumber = CShort(k), .Title = "25856", .DataRecordLength = 28, .ColumnCount = 7, .SecurityName = "S" & i & k,
+                                   .StartDate = Date.Today, .EndDate = Date.Today, .Period = "D", .Symbol = "S" & i & k}
+                               header.AddRange(BinaryFileCodec.BuildMasterRecord(meta))
+                               track.AddRange(BinaryFileCodec.BuildTrackRecord(New TrackRecord With {.Number = 66, .FileNumber = CShort(k), .ColumnCount = 7,
+                                   .Symbol = meta.Symbol, .SecurityName = meta.Symbol, .Period = "D", .StartDate = Date.Today, .EndDate = Date.Today}))
                                Dim bars As Sample() = Enumerable.Repeat(New Sample(Date.Today, 1, 2, 3, 4, 5, 6), k - 1).ToArray()
                                File.WriteAllBytes(folder & Sep & meta.Describe(), New Byte(27) {}.Concat(BinaryFileCodec.BuildTableBytes(bars, 7, New ByteFlags(127))).ToArray())
                            Next
@@ -328,7 +328,7 @@ Public Class DataJobsTests
 
     ''' <summary>A security of the seven-value period (the code the program gives a new one) on file.</summary>
     Private Shared Function Security(data As String) As PriceHistory
-        Return New PriceHistory(data, New BinaryRecord With {.Width = 28, .Height = 7, .Marker = StringResources.LookupString(1014497151)}, New TrackRecord With {.Attributes = New ByteFlags(127)})
+        Return New PriceHistory(data, New MasterRecord With {.DataRecordLength = 28, .ColumnCount = 7, .Period = StringResources.LookupString(1014497151)}, New TrackRecord With {.ColumnFlags = New ByteFlags(127)})
     End Function
 
     ''' <summary>
@@ -336,12 +336,12 @@ Public Class DataJobsTests
     ''' and the next id at Slot05, then one entry per name, with ids 1, 2, ...
     ''' </summary>
     Private Shared Function ExtendedIndex(ParamArray names As String()) As Byte()
-        Dim layout As New RecordLayout(), header As Byte() = New Byte(149) {}
+        Dim layout As New ExtendedRecordLayout(), header As Byte() = New Byte(149) {}
         header(layout.Slot01) = CByte(names.Length)
         header(layout.Slot03) = CByte(names.Length)
         header(layout.Slot05) = CByte(names.Length + 1)
-        Return header.Concat(names.SelectMany(Function(name, k) BinaryFileCodec.BuildMediumRecord(New SettingsRecord With {
-            .RecordId = CShort(k + 1), .Author = name, .Body = name, .Title = "D", .CreatedOn = Date.Today, .ModifiedOn = Date.Today}))).ToArray()
+        Return header.Concat(names.SelectMany(Function(name, k) BinaryFileCodec.BuildExtendedRecord(New ExtendedRecord With {
+            .FileNumber = CShort(k + 1), .Symbol = name, .SecurityName = name, .Period = "D", .CreatedOn = Date.Today, .ModifiedOn = Date.Today}))).ToArray()
     End Function
 
     ' SortBars after LoadBars, which reads only the last two bars for the change text, sorts the
@@ -386,7 +386,7 @@ Public Class DataJobsTests
                             File.WriteAllBytes(Path.Combine(folder, StringResources.LookupString(1014497045)), ExtendedIndex("B"))
                             File.WriteAllBytes(Path.Combine(folder, "sto.dbc"), {})
                             File.WriteAllBytes(Path.Combine(folder, "tpl.dbc"), {})
-                            Dim history As New PriceHistory(data, New SettingsRecord With {.PartLength = 28, .PartKind = 7, .Author = "A", .Title = StringResources.LookupString(1014497151)})
+                            Dim history As New PriceHistory(data, New ExtendedRecord With {.DataRecordLength = 28, .ColumnCount = 7, .Symbol = "A", .Period = StringResources.LookupString(1014497151)})
                             Assert.Throws(Of Exception)(Sub() history.Save(True, String.Empty))
                             Assert.Equal(ExtendedIndex("B"), File.ReadAllBytes(Path.Combine(folder, StringResources.LookupString(1014497045))))
                         End Sub)
@@ -398,12 +398,12 @@ Public Class DataJobsTests
     Public Sub RebuildOfTheExtendedIndexKeepsTheOtherEntriesAndTheNextId()
         WithDataFile(0, Sub(folder, data)
                             File.WriteAllBytes(folder & Sep & StringResources.LookupString(1014497045), ExtendedIndex("A", "B"))
-                            Dim history As New PriceHistory(data, New SettingsRecord With {.RecordId = 1, .PartLength = 28, .Author = "A", .Title = "D"})
+                            Dim history As New PriceHistory(data, New ExtendedRecord With {.FileNumber = 1, .DataRecordLength = 28, .Symbol = "A", .Period = "D"})
                             history.Rebuild()
-                            Dim layout As New RecordLayout(), kept As New SettingsRecord()
+                            Dim layout As New ExtendedRecordLayout(), kept As New ExtendedRecord()
                             Dim written As Byte() = File.ReadAllBytes(Path.Combine(folder & Sep, StringResources.LookupString(1014497045)))
                             kept.ReadRecord(written, 0)
-                            Assert.Equal({300, 2, 1, 1, 3}, {written.Length, kept.RecordId, written(layout.Slot01), written(layout.Slot03), written(layout.Slot05)})
+                            Assert.Equal({300, 2, 1, 1, 3}, {written.Length, kept.FileNumber, written(layout.Slot01), written(layout.Slot03), written(layout.Slot05)})
                         End Sub)
     End Sub
 End Class

@@ -17,7 +17,7 @@ Public Class RecordIoTests
         RunSta(Sub()
                    My.Forms.MainForm.Config = New AppSettings()
                    Dim target As String = Path.GetTempFileName()
-                   Dim history As New PriceHistory(target, New BinaryRecord With {.Width = 28}, New TrackRecord)
+                   Dim history As New PriceHistory(target, New MasterRecord With {.DataRecordLength = 28}, New TrackRecord)
                    history.Bars = {New Sample(Date.Today, 1, 2, 3, 4, 5, 6)}
                    history.BarsLoaded = True
                    Try

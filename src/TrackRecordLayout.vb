@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Fixed Short values set in the constructor; each instance holds its own public, writable copy.
 ''' </summary>
-Friend NotInheritable Class ProtocolCodes
+Friend NotInheritable Class TrackRecordLayout
     Public Code01 As Short
     Public Code02 As Short
     Public Code03 As Short

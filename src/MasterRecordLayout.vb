@@ -2,7 +2,7 @@
 ''' Byte offsets inside one 53-byte record, from 0 to 52. ReadRecord uses only the named fields; the
 ''' others are not read.
 ''' </summary>
-Friend NotInheritable Class RecordLayout2
+Friend NotInheritable Class MasterRecordLayout
     ''' <summary>
     ''' Changing this shifts every record start in ReadRecord.
     ''' </summary>
@@ -14,19 +14,19 @@ Friend NotInheritable Class RecordLayout2
     Public FourthOffset As Short = 3
     Public FifthOffset As Short = 4
 
-    Public KindOffset As Short = 0
-    Public NameOffset As Short = 1
+    Public FileNumberOffset As Short = 0
+    Public TitleOffset As Short = 1
     Public SixthOffset As Short = 2
-    Public WidthOffset As Short = 3
-    Public HeightOffset As Short = 4
+    Public DataRecordLengthOffset As Short = 3
+    Public ColumnCountOffset As Short = 4
     Public SeventhOffset As Short = 5
     Public EighthOffset As Short = 6
-    Public OwnerOffset As Short = 7
+    Public SecurityNameOffset As Short = 7
     ''' <summary>
-    ''' Passed with OwnerOffset to ReadPaddedString. 7 + 16 = 23, which is where TrailerLength
+    ''' Passed with SecurityNameOffset to ReadPaddedString. 7 + 16 = 23, which is where TrailerLength
     ''' begins.
     ''' </summary>
-    Public OwnerCursor As Short = 16
+    Public SecurityNameLength As Short = 16
     Public TrailerLength As Short = 23
     Public FlagOffset As Short = 24 ' "Y" or "*"
     Public StartDateOffset As Short = 25
@@ -37,15 +37,15 @@ Friend NotInheritable Class RecordLayout2
     Public ReservedD As Short = 30
     Public ReservedE As Short = 31
     Public ReservedF As Short = 32
-    Public MarkerOffset As Short = 33
+    Public PeriodOffset As Short = 33
     Public LevelOffset As Short = 34
     Public ReservedG As Short = 35
-    Public LabelOffset As Short = 36
+    Public SymbolOffset As Short = 36
 
     ''' <summary>
     ''' 36 + 14 = 50, the first position after the label.
     ''' </summary>
-    Public LabelCursor As Short = 14
+    Public SymbolLength As Short = 14
 
     Public ReservedH As Short = 50
     Public ReservedI As Short = 51

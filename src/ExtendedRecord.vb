@@ -1,19 +1,19 @@
-Friend NotInheritable Class SettingsRecord
-    Public RecordId As Short
+Friend NotInheritable Class ExtendedRecord
+    Public FileNumber As Short
     Public Label As String
-    Public PartLength As Short
-    Public PartKind As Short
-    Public Body As String
+    Public DataRecordLength As Short
+    Public ColumnCount As Short
+    Public SecurityName As String
     Public IsDeleted As Boolean
     Public Notes As String
     Public AccessedOn As Date
     Public CreatedOn As Date
     Public ModifiedOn As Date
-    Public Title As String
+    Public Period As String
     Public Revision As Short
-    Public Author As String
+    Public Symbol As String
     Public IsActive As Boolean
-    Public Header As ByteFlags
+    Public ColumnFlags As ByteFlags
 
     ''' <summary>
     ''' Fills this object's fields and always returns Nothing, so callers read the fields. An index
@@ -23,28 +23,28 @@ Friend NotInheritable Class SettingsRecord
         Dim length As Integer
         Dim offset As Long
 
-        Dim layout As New RecordLayout
+        Dim layout As New ExtendedRecordLayout
         ' Record n starts one full record in, so the first 150 bytes are skipped: index 0 reads
         ' from byte 150 and index 2 from byte 450.
         offset = (recordIndex + 1) * layout.RecordSize
-        Me.RecordId = CShort(BinaryFileCodec.ReadInt16AtOffset(data, offset + layout.IdOffset))
-        Header = New ByteFlags(data(CInt(offset + layout.HeaderOffset)))
+        Me.FileNumber = CShort(BinaryFileCodec.ReadInt16AtOffset(data, offset + layout.FileNumberOffset))
+        ColumnFlags = New ByteFlags(data(CInt(offset + layout.ColumnFlagsOffset)))
         ' These two are fixed values and are not read from the record.
-        PartLength = 28
-        PartKind = 7
+        DataRecordLength = 28
+        ColumnCount = 7
         CreatedOn = BinaryFileCodec.ReadDateFromBytes(data, CInt(offset + layout.CreatedOffset))
         ModifiedOn = BinaryFileCodec.ReadDateFromBytes(data, CInt(offset + layout.ModifiedOffset))
-        Title = Me.getCode(data, CInt(offset + layout.TitleOffset))
-        Author = Me.getString(data, CInt(offset + layout.AuthorOffset), layout.AuthorLength)
+        Period = Me.getCode(data, CInt(offset + layout.PeriodOffset))
+        Symbol = Me.getString(data, CInt(offset + layout.SymbolOffset), layout.SymbolLength)
 
-        length = Me.FindNullTerminator(data, CInt(offset + layout.TextOffset), layout.TextLength)
+        length = Me.FindNullTerminator(data, CInt(offset + layout.SecurityNameOffset), layout.SecurityNameLength)
         ' A zero byte inside the 45-byte text cuts the body there. With no zero byte, all 45
         ' padded bytes are kept.
         If length < 45 Then
-            Body = BinaryFileCodec.ReadPaddedString(data, CInt(offset + layout.TextOffset), layout.TextLength)
-            Body = Body.Substring(0, length)
+            SecurityName = BinaryFileCodec.ReadPaddedString(data, CInt(offset + layout.SecurityNameOffset), layout.SecurityNameLength)
+            SecurityName = SecurityName.Substring(0, length)
         Else
-            Body = BinaryFileCodec.ReadPaddedString(data, CInt(offset + layout.TextOffset), layout.TextLength)
+            SecurityName = BinaryFileCodec.ReadPaddedString(data, CInt(offset + layout.SecurityNameOffset), layout.SecurityNameLength)
         End If
 
         Return Nothing
@@ -54,7 +54,7 @@ Friend NotInheritable Class SettingsRecord
     Public Function Summarize() As String
         Dim sInfo As String
 
-        sInfo = StringResources.LookupString(1014484558) & CInt(Me.RecordId) & StringResources.LookupString(1014448473)
+        sInfo = StringResources.LookupString(1014484558) & CInt(Me.FileNumber) & StringResources.LookupString(1014448473)
         Return sInfo
 
     End Function

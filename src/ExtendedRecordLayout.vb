@@ -1,7 +1,7 @@
 ''' <summary>
 ''' Offsets are relative to the start of each 150-byte record.
 ''' </summary>
-Friend NotInheritable Class RecordLayout
+Friend NotInheritable Class ExtendedRecordLayout
     Public RecordSize As Short = 150
     Public Slot01 As Short = 10
     Public Slot02 As Short = 11
@@ -15,10 +15,10 @@ Friend NotInheritable Class RecordLayout
     ''' The author spans bytes 1 to 14, and the text spans bytes 16 to 60, ending before the title
     ''' byte at 62.
     ''' </summary>
-    Public AuthorOffset As Short = 1
-    Public AuthorLength As Short = 14
-    Public TextOffset As Short = 16
-    Public TextLength As Short = 45
+    Public SymbolOffset As Short = 1
+    Public SymbolLength As Short = 14
+    Public SecurityNameOffset As Short = 16
+    Public SecurityNameLength As Short = 45
     Public Slot13 As Short = 40
     Public Slot14 As Short = 41
     Public Slot15 As Short = 42
@@ -26,19 +26,19 @@ Friend NotInheritable Class RecordLayout
     Public Slot17 As Short = 46
     Public Slot18 As Short = 47
     Public Slot19 As Short = 13
-    Public TitleOffset As Short = 62
+    Public PeriodOffset As Short = 62
     Public Slot21 As Short = 63
     Public Slot22 As Short = 1
 
     ''' <summary>
     ''' The id is two bytes, 65 and 66.
     ''' </summary>
-    Public IdOffset As Short = 65
+    Public FileNumberOffset As Short = 65
     Public Slot24 As Short = 66
     Public Slot25 As Short = 67
 
     Public Slot26 As Short = 2
-    Public HeaderOffset As Short = 70
+    Public ColumnFlagsOffset As Short = 70
     Public Slot28 As Short = 71
     Public Slot29 As Short = 7
     Public Slot30 As Short = 80

@@ -1,18 +1,18 @@
 ''' <summary>
-''' One entry of a fixed-layout byte table. Field positions come from RecordLayout2.
+''' One entry of a fixed-layout byte table. Field positions come from MasterRecordLayout.
 ''' </summary>
-Friend NotInheritable Class BinaryRecord
-    Public Kind As Short
+Friend NotInheritable Class MasterRecord
+    Public FileNumber As Short
     Public Title As String
-    Public Width As Short
-    Public Height As Short
-    Public Owner As String
+    Public DataRecordLength As Short
+    Public ColumnCount As Short
+    Public SecurityName As String
     Public IsActive As Boolean
     Public StartDate As Date
     Public EndDate As Date
-    Public Marker As String
+    Public Period As String
     Public Level As Short
-    Public Label As String
+    Public Symbol As String
     Public IsStarred As Boolean
     Public Sub New()
 
@@ -24,14 +24,14 @@ Friend NotInheritable Class BinaryRecord
     ''' cannot be reached.
     ''' </summary>
     Public Function ReadRecord(ByRef bytes() As Byte, ByRef section As Short) As Object
-        Dim barrGuide As New RecordLayout2
+        Dim barrGuide As New MasterRecordLayout
         Dim nSect As Short = (section + 1) * barrGuide.RecordLength
 
-        Kind = bytes(CShort(nSect + barrGuide.KindOffset))
-        Title = BinaryFileCodec.ReadInt16AtOffset(bytes, CShort(nSect + barrGuide.NameOffset))
-        Width = bytes(CShort(nSect + barrGuide.WidthOffset))
-        Height = bytes(CShort(nSect + barrGuide.HeightOffset))
-        Owner = BinaryFileCodec.ReadPaddedString(bytes, CShort(nSect + barrGuide.OwnerOffset), barrGuide.OwnerCursor)
+        FileNumber = bytes(CShort(nSect + barrGuide.FileNumberOffset))
+        Title = BinaryFileCodec.ReadInt16AtOffset(bytes, CShort(nSect + barrGuide.TitleOffset))
+        DataRecordLength = bytes(CShort(nSect + barrGuide.DataRecordLengthOffset))
+        ColumnCount = bytes(CShort(nSect + barrGuide.ColumnCountOffset))
+        SecurityName = BinaryFileCodec.ReadPaddedString(bytes, CShort(nSect + barrGuide.SecurityNameOffset), barrGuide.SecurityNameLength)
         ' IsActive and IsStarred test the same byte, so at most one of them is set.
         If bytes(CShort(nSect + barrGuide.FlagOffset)) = &H59 Then
             IsActive = True
@@ -40,9 +40,9 @@ Friend NotInheritable Class BinaryRecord
         End If
         StartDate = BinaryFileCodec.ReadPackedDate(bytes, CShort(nSect + barrGuide.StartDateOffset))
         EndDate = BinaryFileCodec.ReadPackedDate(bytes, CShort(nSect + barrGuide.EndDateOffset))
-        Marker = Chr(bytes(CShort(nSect + barrGuide.MarkerOffset)))
+        Period = Chr(bytes(CShort(nSect + barrGuide.PeriodOffset)))
         Level = bytes(CShort(nSect + barrGuide.LevelOffset))
-        Label = BinaryFileCodec.ReadPaddedString(bytes, CShort(nSect + barrGuide.LabelOffset), barrGuide.LabelCursor)
+        Symbol = BinaryFileCodec.ReadPaddedString(bytes, CShort(nSect + barrGuide.SymbolOffset), barrGuide.SymbolLength)
         If bytes(CShort(nSect + barrGuide.FlagOffset)) = &H2A Then
             IsStarred = True
         Else
@@ -52,7 +52,7 @@ Friend NotInheritable Class BinaryRecord
     End Function
 
     Public Function Describe() As String
-        Dim tmp As String = "Collection_" & Kind & StringResources.LookupString(1014497254)
+        Dim tmp As String = "Collection_" & FileNumber & StringResources.LookupString(1014497254)
         Return tmp
     End Function
 End Class
