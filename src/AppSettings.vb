@@ -2,7 +2,7 @@ Imports System.Globalization
 Imports System.IO
 ''' <summary>
 ''' The program's own settings (MainForm.Config). Load reads them from the settings file through
-''' KeyValueFile, one key and value per entry, and WriteLog writes them all back. A key missing
+''' KeyValueFile, one key and value per entry, and Save writes them all back. A key missing
 ''' from the file keeps its default below.
 ''' </summary>
 Friend NotInheritable Class AppSettings
@@ -186,7 +186,7 @@ Friend NotInheritable Class AppSettings
     ''' <summary>
     ''' Replaces the settings file with one entry per stored setting, in the form Load reads.
     ''' </summary>
-    Friend Sub WriteLog()
+    Friend Sub Save()
         Dim file As New KeyValueFile(FilePath)
         file.Clear()
         WriteText(file, "Culture", Culture.Name)
@@ -238,7 +238,7 @@ Friend NotInheritable Class AppSettings
     End Sub
 
     ''' <summary>
-    ''' Appends one whole entry; WriteLog has emptied the file first.
+    ''' Appends one whole entry; Save has emptied the file first.
     ''' </summary>
     Private Sub WriteText(ByVal file As KeyValueFile, ByVal key As String, ByVal value As String)
         file.Append(key & StringResources.LookupString(1014483741) & value & StringResources.LookupString(1014484171))

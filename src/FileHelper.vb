@@ -13,7 +13,7 @@ Friend Module FileHelper
     ''' <summary>
     ''' Returns the text that the bytes encode as ASCII, one character a byte.
     ''' </summary>
-    Friend Function ase(ByVal bytes As Byte()) As String
+    Friend Function AsciiText(ByVal bytes As Byte()) As String
         Return System.Text.Encoding.ASCII.GetString(bytes)
     End Function
 

@@ -22,7 +22,7 @@ Friend NotInheritable Class HistoryParser
             _entries(ad) = aa
             ad += 1S
         Next
-        Dim agr As New EntryDateComparer2
+        Dim agr As New HistoryEntryComparer
         Array.Sort(_entries, agr)
     End Sub
 End Class

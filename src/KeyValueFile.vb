@@ -32,7 +32,6 @@ Friend NotInheritable Class KeyValueFile
         Finally
             If fs IsNot Nothing Then
                 fs.Close()
-                fs.Close()
             End If
         End Try
     End Sub

@@ -444,7 +444,7 @@ Partial Friend NotInheritable Class MainForm
                 End If
 
                 If Config.LogEnabled Then
-                    Config.WriteLog()
+                    Config.Save()
                 End If
 
             Catch ex As Exception

@@ -81,7 +81,7 @@ Partial Friend NotInheritable Class MainForm
     ''' </summary>
     Friend Sub MarkPointsFrom(ByVal symbol As String, ByVal groupName As String, ByVal fromDay As Integer, ByVal points As DataPointCollection)
         ' With event display turned off, no markers or tooltips are touched.
-        If SettingsAccess.AppSettings().showCorpActions_flag = False Then Exit Sub
+        If My.Settings.showCorpActions_flag = False Then Exit Sub
         Dim pointIndex As Integer = 0
         Dim section As ConfigSection = GetOrAddSeriesEntry(symbol, groupName)
         Dim entry As AccountRecord

@@ -69,10 +69,10 @@ Partial Friend Class MainForm
     Private Sub OnShowCorpActionsClick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox01.CheckedChanged
         ' Checking the box also sets Catalog.Items to Nothing; unchecking leaves it as it is.
         If CheckBox01.Checked Then
-            SettingsAccess.AppSettings.showCorpActions_flag = True
+            My.Settings.showCorpActions_flag = True
             Catalog.Items = Nothing
         Else
-            SettingsAccess.AppSettings.showCorpActions_flag = False
+            My.Settings.showCorpActions_flag = False
         End If
         ' The chart is rebuilt only in this view mode, by clicking whichever button matches the
         ' current ChartStyle.

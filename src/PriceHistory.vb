@@ -546,9 +546,9 @@ Friend NotInheritable Class PriceHistory
         ' A data file that holds only its header leaves Bars Nothing: there is nothing to sort.
         If Bars Is Nothing Then Return
         Dim i As Integer
-        Dim comparer As EntryDateComparer
+        Dim comparer As BarDateComparer
         Dim sorted() As Sample = Bars
-        comparer = New EntryDateComparer(Period)
+        comparer = New BarDateComparer(Period)
         Array.Sort(sorted, comparer)
         Bars = New Sample(0) {}
         If removeDuplicates Then

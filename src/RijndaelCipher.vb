@@ -28,12 +28,12 @@ Friend NotInheritable Class RijndaelCipher
         Dim b2 As Byte() = New Byte() {75, 69, 89, 80, 76, 65, 67, 69, 72, 79, 76, 68, 69, 82, 75, 69, 89, 80, 76, _
         65, 67, 69, 72, 79, 76, 68, 69, 82, 75, 69}
         Dim s1, s2 As String
-        s2 = FileHelper.ase(New Byte() {88, 88})
-        s1 = FileHelper.ase(New Byte() {88, 88})
+        s2 = FileHelper.AsciiText(New Byte() {88, 88})
+        s1 = FileHelper.AsciiText(New Byte() {88, 88})
         If keyLength = 16 Then
-            sIV = FileHelper.ase(b1) + s2
+            sIV = FileHelper.AsciiText(b1) + s2
         ElseIf keyLength = 32 Then
-            sIV = FileHelper.ase(b2) + s1
+            sIV = FileHelper.AsciiText(b2) + s1
         End If
     End Sub
 
@@ -58,9 +58,7 @@ Friend NotInheritable Class RijndaelCipher
         Dim temp2 As String
         temp1 = RandomString(agreementLen)
         temp2 = sED(sIV, temp1, sToEncrypt)
-        Dim galnoTec_main As String
-        galnoTec_main = Replace(temp1 & temp2, StringResources.LookupString(1014495995), StringResources.LookupString(1014492725))
-        Return galnoTec_main
+        Return Replace(temp1 & temp2, StringResources.LookupString(1014495995), StringResources.LookupString(1014492725))
     End Function
 
     Friend Function RandomString(ByVal sLen As Integer) As String

@@ -10,8 +10,6 @@ Public Class SD_SecurityList
             Dim tmpItem As New SD_Security
             ' Fifteen fields by position; fewer throws.
             Dim aux0() As String = Split(itemArray, "|")
-
-            aux0 = Split(itemArray, "|")
             tmpItem.symbol = aux0(0)
             tmpItem.name = aux0(1)
             tmpItem.description = aux0(2)
@@ -52,7 +50,7 @@ Public Class SD_SecurityList
             Return Nothing
         End Get
     End Property
-    ReadOnly Property get_SecurityIndex(ByVal _symbol As String) As Integer
+    ReadOnly Property SecurityIndex(ByVal _symbol As String) As Integer
         Get
 
 

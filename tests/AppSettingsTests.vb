@@ -16,7 +16,7 @@ Public Class AppSettingsTests
     End Sub
 
     <Fact>
-    Public Sub MissingFileLoadsDefaultsAndWriteLogKeepsWhatTheUserChanged()
+    Public Sub MissingFileLoadsDefaultsAndSaveKeepsWhatTheUserChanged()
         Dim filePath As String = TempSettingsPath()
         Try
             Dim first As New AppSettings With {.FilePath = filePath}
@@ -29,7 +29,7 @@ Public Class AppSettingsTests
             first.Exchanges = New String() {"NYSE", "NASDAQ"}
             first.OpenHour = 9.5D
             first.HistoryText = "A" & StringResources.LookupString(1014485702)
-            first.WriteLog()
+            first.Save()
 
             Dim second As New AppSettings With {.FilePath = filePath}
             Assert.True(second.Load())
@@ -69,7 +69,7 @@ Public Class AppSettingsTests
             Assert.True(settings.IsExpired)
             Assert.False(settings.IsRegistered)
             Assert.Equal(String.Empty, settings.ServerUrl)
-            settings.WriteLog()
+            settings.Save()
             Assert.DoesNotContain("IsValid", File.ReadAllText(filePath))
         Finally
             File.Delete(filePath)

@@ -291,7 +291,7 @@ Public Class DataJobsTests
                            Assert.Equal(StringResources.LookupString(1014465108), ChartView(form).Legends(StringResources.LookupString(1014490082)).CustomItems(0).Cells(0).Text)
                            Assert.Throws(Of FormatException)(Sub() form.ActionButtonTwo.PerformClick())
                            form.CheckBox01.Checked = Not form.CheckBox01.Checked
-                           Assert.Equal(form.CheckBox01.Checked, SettingsAccess.AppSettings().showCorpActions_flag)
+                           Assert.Equal(form.CheckBox01.Checked, My.Settings.showCorpActions_flag)
                            Assert.Throws(Of FormatException)(Sub() form.MenuItemNine.PerformClick())
                            Using answers As New Answers(Press(DialogResult.OK))
                                form.MenuItemTen.PerformClick()

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' compares history entries by date, oldest first
 ''' </summary>
-Friend NotInheritable Class EntryDateComparer2
+Friend NotInheritable Class HistoryEntryComparer
     Implements System.Collections.IComparer
 
     Public Function Compare(ByVal o1 As Object, ByVal o2 As Object) As Integer Implements IComparer.Compare

@@ -1,7 +1,7 @@
 ''' <summary>
 ''' compares samples by date; for one sort key equal dates are ordered by value
 ''' </summary>
-Friend NotInheritable Class EntryDateComparer
+Friend NotInheritable Class BarDateComparer
     Implements System.Collections.IComparer
 
     Private mvSortBy As String
