@@ -1,10 +1,10 @@
 Imports System.IO
 
 ''' <summary>
-''' The data jobs of the main window, each fired through its own control, on data folders that the
+''' The data commands of the main window, each fired through its own control, on data folders that the
 ''' program's own classes make and that LoadData enters from the folder index.
 ''' </summary>
-Public Class DataJobsTests
+Public Class DataCommandTests
     Private Shared ReadOnly Sep As String = StringResources.LookupString(1014484744)
 
     ''' <summary>
@@ -32,8 +32,8 @@ Public Class DataJobsTests
                                Dim bars As Sample() = Enumerable.Repeat(New Sample(Date.Today, 1, 2, 3, 4, 5, 6), k - 1).ToArray()
                                File.WriteAllBytes(folder & Sep & meta.Describe(), New Byte(27) {}.Concat(BinaryFileCodec.BuildTableBytes(bars, 7, New ByteFlags(127))).ToArray())
                            Next
-                           ' AddFolderNode looks for them at the entry (MainForm.5.vb:524), ConversionJob
-                           ' after adding the separator again (ConversionJob.vb:59): both get them.
+                           ' AddFolderNode looks for them at the entry, ConversionJob's constructor after
+                           ' adding the separator again: both get them.
                            For Each at As String In {folder, folder & Sep}
                                File.WriteAllBytes(at & StringResources.LookupString(1014484709), header.ToArray())
                                File.WriteAllBytes(at & StringResources.LookupString(1014497031), track.ToArray())
@@ -68,7 +68,7 @@ Public Class DataJobsTests
 
     ' Add a security: the code is asked with the program's title; AddItem writes the folder's first
     ' header and track blocks, then the new history stops where the next file number is read from
-    ' the header file under its shared name (BinaryFileCodec.2.vb:354), so no child node is added.
+    ' the header file under its shared name (GetNextFileNumber), so no child node is added.
     <Fact>
     Public Sub AddSecurityAsksTheCodeAndWritesTheFirstBlocks()
         WithFolders(1, Sub(form, folders)
@@ -128,9 +128,9 @@ Public Class DataJobsTests
     End Sub
 
     ' Update all on a stock folder: each security is refreshed, but Refresh downloads nothing, as
-    ' the period code 1014497151 is compared with the one byte the record keeps (PriceHistory.vb:722);
-    ' the line is logged, then Save looks for the master file under its shared name beside the
-    ' folder (PriceHistory.vb:602, a box) and throws at the same period code (PriceHistory.vb:945, 1125),
+    ' the period code 1014497151 is compared with the one byte the record keeps (Refresh); the line
+    ' is logged, then Save looks for the master file under its shared name beside the folder
+    ' (FindIndex, a box) and throws at the same period code (Save's period checks),
     ' which ends the run with the controls still disabled.
     <Fact>
     Public Sub UpdateAllRefreshesAndStopsWhereTheSecurityIsSaved()
@@ -147,9 +147,9 @@ Public Class DataJobsTests
     End Sub
 
     ' Export all: SaveRecords writes each security's file beside the folder it makes for them
-    ' (both names are the node text plus a hidden one, MainForm.5.vb:303-306): the one without bars
+    ' (both names are the node text plus a hidden one, SaveRecords): the one without bars
     ' gets the heading line, the one with a bar stops at its first bar, which LoadAllBars left
-    ' unread for the period code (PriceHistory.vb:498, MainForm.5.vb:314), and is logged as failed.
+    ' unread for the period code (LoadAllBars, SaveRecords), and is logged as failed.
     ' With every folder done the stop button is disabled again, so a close passes.
     <Fact>
     Public Sub ExportAllWritesEachSecurityAndLeavesTheFormFreeToClose()
@@ -182,7 +182,7 @@ Public Class DataJobsTests
     End Sub
 
     ' New folder: the type is asked, the folder made and its node added; the job stops in
-    ' ConversionJob's constructor, which adds the separator a second time (ConversionJob.vb:59).
+    ' ConversionJob's constructor, which adds the separator a second time.
     <Fact>
     Public Sub NewFolderIsMadeAndItsJobStopsAtTheSeparator()
         WithFolders(0, Sub(form, folders)
@@ -222,12 +222,12 @@ Public Class DataJobsTests
     End Function
 
     ' Add an existing folder: it is picked and its type asked; the index enters it with the
-    ' separator appended (MainForm.5.vb:493), CreateIndex and ConversionJob append it again
-    ' (FileHelper.vb:35, ConversionJob.vb:59: a character compared with the hidden separator), so
+    ' separator appended (AddFolder), CreateIndex and ConversionJob's constructor append it again
+    ' (each compares a character with the hidden separator), so
     ' the empty files go beside it and the job looks there (the test makes that folder); the
     ' node is added and selected, named as the settings say (the short name is split on the
-    ' separator, FileHelper.vb:98, so it is the path as chosen). Adding it again asks no
-    ' FolderAlreadyInUse, as the jobs' paths carry the separator twice (MainForm.5.vb:495).
+    ' separator by GetShortName, so it is the path as chosen). Adding it again asks no
+    ' FolderAlreadyInUse, as the jobs' paths carry the separator twice (AddFolder).
     <Fact>
     Public Sub AddFolderEntersItAndAddsItsNodeTwice()
         WithFolders(0, Sub(form, folders)
@@ -274,12 +274,12 @@ Public Class DataJobsTests
                        End Sub)
     End Sub
 
-    ' The jobs of one security (show, zoom, export one, update selected) all read the
+    ' The commands of one security (show, zoom, export one, update selected) all read the
     ' folder node's Tag; its fields split on 1014484171 put the flag where the index is read
-    ' (MainForm.5.vb:41, MainForm.7.vb:157, MainForm.5.vb:284, MainForm.6.vb:22). Update selected
+    ' (RefreshNodeView, LoadNodeByIndex, OnExportSelectedClick, ProcessNode). Update selected
     ' gives the controls and the cursor back when it stops, so a close then passes.
     <Fact>
-    Public Sub SecurityJobsStopAtTheFolderTag()
+    Public Sub SecurityCommandsStopAtTheFolderTag()
         WithFolders(1, Sub(form, folders)
                            Dim folder As TreeNode = form.NavigationTree.Nodes(0)
                            form.NavigationTree.SelectedNode = folder

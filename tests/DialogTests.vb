@@ -1,8 +1,8 @@
 Imports System.IO
 Imports System.Reflection
 
-''' <summary>Jobs 6, 9, 10 and 11 of the main window (issue 11), begun behind the licence check.</summary>
-Public Class DialogJobsTests
+''' <summary>The options, welcome, data-server and closing dialogs of the main window, begun behind the licence check.</summary>
+Public Class DialogTests
 
     ''' <summary>Fires act under its own Answers (a reused dialog is answered once per Answers).</summary>
     Private Shared Function Seen(act As Action, ParamArray answers As Action(Of Form)()) As List(Of String)
@@ -23,9 +23,9 @@ Public Class DialogJobsTests
                                                       End Sub))
     End Function
 
-    ' Job 6: OK with nothing changed asks nothing; a changed path and notification box ask for the
-    ' restart (No) and are kept where the next start reads them; Cancel keeps nothing; Yes sets
-    ' IsLocked and goes on to Application.Restart, which here (no entry assembly in the test's
+    ' The options dialog: OK with nothing changed asks nothing; a changed path and notification box
+    ' ask for the restart (No) and are kept where the next start reads them; Cancel keeps nothing; Yes
+    ' sets IsLocked and goes on to Application.Restart, which here (no entry assembly in the test's
     ' domain) throws at its first line, before it would exit and start a process.
     <Fact>
     Public Sub OptionsAskForTheRestartAndKeepTheChoice()
@@ -66,7 +66,7 @@ Public Class DialogJobsTests
                End Sub)
     End Sub
 
-    ' Job 6: a restart asked while a run is busy: the close that Application.Restart makes (here
+    ' A restart asked while a run is busy: the close that Application.Restart makes (here
     ' it throws first, so the test closes) is cancelled, and the cache stays for the clock.
     <Fact>
     Public Sub RestartWhileBusyKeepsTheCache()
@@ -85,7 +85,7 @@ Public Class DialogJobsTests
                End Sub)
     End Sub
 
-    ' Job 9: on a first run the welcome comes on Shown; its new-portfolio button writes the chosen
+    ' On a first run the welcome comes on Shown; its new-portfolio button writes the chosen
     ' server to FooterText and the file named by Title, and the main form then clicks ToolButtonOne
     ' (its new-folder dialog is answered Cancel). showWelcomeItem opens it again: closing it by its Close
     ' button writes the radio choice to the file only, and clicks nothing.
@@ -111,7 +111,7 @@ Public Class DialogJobsTests
                End Sub)
     End Sub
 
-    ' Job 10: each server fills its page; OK needs the disclaimer ticked (a warning otherwise);
+    ' Each server fills its page; OK needs the disclaimer ticked (a warning otherwise);
     ' ticking it asks the disclaimer, whose acceptance is kept, so the next opening asks nothing;
     ' the exchanges button opens OptionDetailsForm; OK writes the choice to the file named by Title
     ' and to FooterText, which the next opening selects; Cancel leaves both. An acceptance through
@@ -160,7 +160,7 @@ Public Class DialogJobsTests
                End Sub)
     End Sub
 
-    ' Job 11: while a run is busy (stop button enabled) the close asks and is cancelled, and Yes
+    ' While a run is busy (stop button enabled) the close asks and is cancelled, and Yes
     ' clicks the stop button; idle, the form closes saving My.Settings and the settings file, and
     ' the next start applies them; ResizeLayout keeps the tree width when the window is resized.
     <Fact>

@@ -1,7 +1,7 @@
 Public Class HistoryParserTests
 
-    ' HistoryParser itself reads its text from the main form, which cannot be built here (README),
-    ' so its last step is taken as it takes it: Array.Sort with HistoryEntryComparer.
+    ' HistoryParser reads its text from the main form's settings; its last step is taken here as it
+    ' takes it: Array.Sort with HistoryEntryComparer.
     <Fact>
     Public Sub EntriesSortOldestFirstWhateverTheirForm()
         Dim late As New HistoryEntry(New Date(2021, 5, 3), "B", "joined text", "extra")

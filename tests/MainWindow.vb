@@ -6,9 +6,9 @@ Imports System.Threading
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' Begins behind the licence check (NOTES.md section 6): makes My.Forms.MainForm on the test's
+''' Begins behind the licence check: makes My.Forms.MainForm on the test's
 ''' own STA thread, takes MainForm_Load off the Load event, and does the steps MainForm_Load does
-''' before the check and after it, so that each job's control event can then be fired.
+''' before the check and after it, so that each command's control event can then be fired.
 ''' </summary>
 Friend Module MainWindow
 

@@ -45,7 +45,7 @@ Public Class RecordIoTests
 
     ' The exported yyyyMMdd date is read as it was written, whatever the culture's date order; the
     ' import then goes on to make the new history, which stops where the next file number is read
-    ' from the header file under its shared name (BinaryFileCodec.2.vb:354, after a box).
+    ' from the header file under its shared name (GetNextFileNumber, after a box).
     <Fact>
     Public Sub ImportXmlReadsTheDateUnderMonthFirstCulture()
         RunSta(Sub()

@@ -2,8 +2,8 @@ Imports System.ComponentModel
 
 Public Class ResourceTests
 
-    ' MainForm itself cannot be built here (README), so its resources are read as its
-    ' InitializeComponent reads them: a ComponentResourceManager on the form type, with the same keys.
+    ' MainForm's resources are read as its InitializeComponent reads them: a
+    ' ComponentResourceManager on the form type, with the same keys.
     <Fact>
     Public Sub MainFormResourcesHoldWhatInitializeComponentReads()
         Dim resources As New ComponentResourceManager(GetType(MainForm))

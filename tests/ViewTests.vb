@@ -1,8 +1,8 @@
 Imports System.ComponentModel
 Imports System.Windows.Forms.DataVisualization.Charting
 
-' Issue 11, jobs 1-5, 7, 8, 12 and 13: each fired through its control's own event behind the check.
-Public Class ViewJobsTests
+' The views and links of the main window, each fired through its control's own event behind the check.
+Public Class ViewTests
 
     Private Shared Function Id(n As Integer) As String
         Return StringResources.LookupString(n)
@@ -31,7 +31,7 @@ Public Class ViewJobsTests
         Return text
     End Function
 
-    ' Job 1: the start applies the saved chart type, flag and size and reads back the saved server.
+    ' The start applies the saved chart type, flag and size and reads back the saved server.
     <Fact>
     Public Sub StartAppliesTheSavedView()
         RunSta(Sub()
@@ -59,7 +59,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 2: each item of the chart-type combo sets the price series' type.
+    ' Each item of the chart-type combo sets the price series' type.
     <Fact>
     Public Sub ChartTypeFollowsTheCombo()
         Run(Sub(form)
@@ -85,7 +85,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 3: the tooltip on a rising point, a click without points (ignored), then a click on one.
+    ' The tooltip on a rising point, a click without points (ignored), then a click on one.
     <Fact>
     Public Sub ChartReadOuts()
         Run(Sub(form)
@@ -126,7 +126,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 4: ten values from 1 to 30 in a new line series; a second click gives that series new
+    ' Ten values from 1 to 30 in a new line series; a second click gives that series new
     ' values and adds none.
     <Fact>
     Public Sub RandomSeries()
@@ -146,7 +146,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 5: copying an empty log leaves the clipboard; a log is copied line by line, then cleared.
+    ' Copying an empty log leaves the clipboard; a log is copied line by line, then cleared.
     <Fact>
     Public Sub LogPanel()
         Run(Sub(form)
@@ -164,7 +164,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 7: help, about (menu and help-topic item) and the version box.
+    ' Help, about (menu and help-topic item) and the version box.
     <Fact>
     Public Sub HelpAboutAndVersion()
         Run(Sub(form)
@@ -179,7 +179,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 8: help, website and support show their own box when the address (a number) cannot
+    ' Help, website and support show their own box when the address (a number) cannot
     ' open; the help and home addresses (unset) and the fixed one fail out of the click.
     <Fact>
     Public Sub WebLinks()
@@ -201,7 +201,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 12: a page without the marker takes the full-page layout and is recorded once, the other
+    ' A page without the marker takes the full-page layout and is recorded once, the other
     ' browser records with its prefix, Button04 undoes the layout, a marked page leaves it. Mono's
     ' WebBrowser navigates nowhere here, so Navigated is raised as a page would raise it.
     <Fact>
@@ -223,7 +223,7 @@ Public Class ViewJobsTests
         End Sub)
     End Sub
 
-    ' Job 13: the licence dialog shows Config's title, prompt and value; the check still refuses.
+    ' The licence dialog shows Config's title, prompt and value; the check still refuses.
     <Fact>
     Public Sub LicenceDialogShowsConfigTexts()
         Run(Sub(form)
