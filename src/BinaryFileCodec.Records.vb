@@ -421,8 +421,8 @@ Friend Function BuildTableBytes(ByVal Componentes() As Sample, ByVal Perimetro A
     Array.Copy(os, 0, b, indice * Perimetro * 4 + bAux, 4)
     bAux = bAux + 4
     If PCs.HasAmount Then
-      ' EncodeMbfSingle turns 0 into bytes 00 00 00 02, not four zeros. Writing zeros directly
-      ' lets ReadMbfSingle read the value back as 0.
+      ' Zero is written as four zero bytes, as EncodeMbfSingle also gives it, and ReadMbfSingle
+      ' reads them back as 0.
       If Componentes(indice).Amount = 0 Then
         Dim bb(0 To 3) As Byte
         'Se requiere hacer uso del formato NULL []( )
