@@ -609,7 +609,7 @@ Friend NotInheritable Class PriceHistory
         If masterRecords IsNot Nothing AndAlso masterRecords.Length > 0 Then
             Dim masterLast As Integer = CInt(masterRecords.Length / masterLayout.RecordLength - 1)
             Do While masterFound < 0 AndAlso i < masterLast
-                ' The master label field is compared as a 14-byte padded string.
+                ' The master symbol field is compared as a 14-byte padded string.
                 If Name = BinaryFileCodec.ReadPaddedString(masterRecords, (i + 1) * masterLayout.RecordLength + masterLayout.SymbolOffset, 14) Then
                     masterFound = i
                 End If
@@ -1163,7 +1163,7 @@ Friend NotInheritable Class PriceHistory
             End If
             ' The header is written back as it was read, so the next id at Slot05 is kept; only
             ' the counts below change.
-            Dim header() As Byte = New Byte(149) {}
+            Dim header() As Byte = New Byte(layout.RecordSize - 1) {}
             Array.Copy(byRecords, header, header.Length)
             BinaryFileCodec.WriteBinaryFile(header, Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497045), 1, False)
             For i As Integer = 0 To kept.Length - 1
@@ -1217,10 +1217,10 @@ Friend NotInheritable Class PriceHistory
 
                 ' The index files are deleted and started again with zeroed headers of 53 and 192
                 ' bytes. The kept records are then appended after them.
-                Dim blank() As Byte = New Byte(52) {}
+                Dim blank() As Byte = New Byte(masterLayout.RecordLength - 1) {}
                 blank.Initialize()
                 BinaryFileCodec.WriteBinaryFile(blank, Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014484709), 1, False)
-                blank = New Byte(191) {}
+                blank = New Byte(codes.Code01 - 1) {}
                 BinaryFileCodec.WriteBinaryFile(blank, Path.GetDirectoryName(fullPath) & StringResources.LookupString(1014484744), StringResources.LookupString(1014497031), 1, False)
 
                 For i As Integer = 0 To sources.Length - 1

@@ -37,7 +37,7 @@ Friend NotInheritable Class ScheduleState
     Friend Function IsWeekend() As Boolean
         Dim objDayOfWeek As DayOfWeek = My.Forms.MainForm.Config.CurrentDate.DayOfWeek
         ' Sunday is 0 and Saturday is 6, so only Monday to Friday (1 to 5) return False.
-        If objDayOfWeek > 0 AndAlso objDayOfWeek < DayOfWeek.Saturday Then
+        If objDayOfWeek > DayOfWeek.Sunday AndAlso objDayOfWeek < DayOfWeek.Saturday Then
             Return False
         End If
         Return True
